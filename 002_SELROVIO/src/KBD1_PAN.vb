@@ -1,0 +1,59 @@
+Imports SELROVIO_LIB.kbd
+Imports SELROVIO_LIB.Funzioni
+Imports SELROVIO_LIB.plant
+Public Class KBD1_PAN
+    Dim meKBD As tKBD
+    Dim myCFGKBD As KBD1_CONFIG
+
+    Dim position As Integer
+    Dim plant_position As Integer
+    Dim impianto As tPLANT
+    Public Sub New(ByVal kbdCFG As tKBD, ByVal p As Integer, ByVal p_p As Integer, ByVal imp As tPLANT)
+
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+        ' Aggiungere le eventuali istruzioni di inizializzazione dopo la chiamata a InitializeComponent().'
+        meKBD = kbdCFG
+        impianto = imp
+        position = p
+        plant_position = p_p
+        Me.update_panel()
+    End Sub
+
+    Sub update_panel()
+        Me.BUS_FRONT_LAB.Text = "BUS " & meKBD.busid
+        Me.NAME_FRONT_LAB.Text = meKBD.name
+    End Sub
+
+    ''' <summary>
+    ''' Returns the dialog result. Only OK replaces the stored keypad, and the labels are refreshed
+    ''' either way.
+    ''' </summary>
+    Function setCONFIG() As DialogResult
+        myCFGKBD = New KBD1_CONFIG(meKBD, impianto)
+        myCFGKBD.ShowDialog()
+        Dim dr As DialogResult = myCFGKBD.DialogResult
+        If dr = DialogResult.OK Then
+            ' Compared before overwriting, so saving is enabled only when the accepted keypad
+            ' differs.
+            If Not Equals(meKBD, myCFGKBD.getKBD) Then
+                ObjManager.update_save_button()
+            End If
+            meKBD = myCFGKBD.getKBD
+        End If
+        ' Forms shown with ShowDialog are not disposed on close.
+        myCFGKBD.Dispose()
+        Me.update_panel()
+        setCONFIG = dr
+    End Function
+
+
+    ''' <summary>
+    ''' The picture covers most of the panel, so it handles double-clicks too.
+    ''' </summary>
+    Private Sub KBD1_PAN_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles FRONT_PIC.DoubleClick, Me.DoubleClick
+        If setCONFIG() = Windows.Forms.DialogResult.OK Then
+            ProjMan.update_kbd_proj(meKBD, position, plant_position)
+        End If
+    End Sub
+End Class

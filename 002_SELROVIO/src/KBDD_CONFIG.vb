@@ -1,0 +1,34 @@
+Imports SELROVIO_LIB.kbd
+Imports SELROVIO_LIB.Funzioni
+Imports SELROVIO_LIB.plant
+
+Public Class KBDD_CONFIG
+    Dim mekbd As tKBD
+    Dim kbd_Cfg As KDCFG_CTL
+    Dim impianto As tPLANT
+    Public Sub New(ByVal cfgkbd As tKBD, ByVal imp As tPLANT)
+        InitializeComponent()
+        mekbd = cfgkbd
+        impianto = imp
+
+        kbd_Cfg = New KDCFG_CTL(mekbd, impianto)
+
+        kbd_Cfg.Location = New System.Drawing.Point(0, 0)
+        AddHandler kbd_Cfg.result, AddressOf kbd_CFG_result
+
+        Me.Controls.Add(kbd_Cfg)
+        Me.Text = "BMD-VA  " & mekbd.name
+    End Sub
+    Public Function getKBD() As tKBD
+        getKBD = mekbd
+    End Function
+
+    ''' <summary>
+    ''' Setting DialogResult closes the modal dialog. Only OK replaces the stored keypad, so after
+    ''' Cancel getKBD returns the keypad passed in.
+    ''' </summary>
+    Private Sub kbd_CFG_result(ByVal dr As Windows.Forms.DialogResult, ByVal kbd As tKBD)
+        If dr = DialogResult.OK Then mekbd = kbd
+        Me.DialogResult = dr
+    End Sub
+End Class

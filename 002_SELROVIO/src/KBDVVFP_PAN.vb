@@ -1,0 +1,54 @@
+Imports SELROVIO_LIB
+
+Public Class KBDVVFP_PAN
+    Private meKBD As SELROVIO_LIB.kbd.tKBD
+    Private myCFGKBD As KBD1_CONFIG
+    Private position As Integer
+    Private plant_position As Integer
+    Private impianto As plant.tPLANT
+
+    Public Sub New(ByVal kbdCFG As kbd.tKBD, ByVal p As Integer, ByVal p_p As Integer, ByVal imp As plant.tPLANT)
+
+        ' This call is required by the designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+        meKBD = kbdCFG
+        impianto = imp
+        position = p
+        plant_position = p_p
+        update_panel()
+    End Sub
+
+    Public Sub update_panel()
+        BUS_FRONT_LAB.Text = "BUS " & meKBD.busid
+        NAME_FRONT_LAB.Text = meKBD.name
+    End Sub
+    Public Function setCONFIG() As System.Windows.Forms.DialogResult
+        myCFGKBD = New KBD1_CONFIG(meKBD, impianto)
+        myCFGKBD.ShowDialog()
+        Dim r As DialogResult = myCFGKBD.DialogResult
+        If r = Windows.Forms.DialogResult.OK Then
+            ' This check must come before meKBD is reassigned below. Otherwise it would always see
+            ' equal values and never flag unsaved changes.
+            If Not Object.Equals(meKBD, myCFGKBD.getKBD) Then
+                ObjManager.update_save_button()
+            End If
+            meKBD = myCFGKBD.getKBD()
+        End If
+        myCFGKBD.Dispose()
+        update_panel()
+        Return r
+    End Function
+    ''' <summary>
+    ''' The panel and the picture each need the handler. Double-clicks on the picture, which fills
+    ''' most of the panel, never reach the panel itself.
+    ''' </summary>
+    Private Sub KBD_PAN_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick, FRONT_PIC.DoubleClick
+        Dim r As DialogResult = setCONFIG()
+        If r = Windows.Forms.DialogResult.OK Then
+            ProjMan.update_kbd_proj(meKBD, position, plant_position)
+        End If
+    End Sub
+
+End Class

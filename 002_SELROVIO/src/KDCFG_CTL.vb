@@ -1,0 +1,211 @@
+Imports SELROVIO_LIB
+Imports SELROVIO_LIB.header
+Partial Public Class KDCFG_CTL
+
+
+    ''' <summary>
+    ''' Raised with OK from save_state and with Cancel from the cancel button, carrying meKBD.
+    ''' </summary>
+    Public Event result(ByVal dr As DialogResult, kbd As kbd.tKBD)
+
+    Private meKBD As kbd.tKBD
+    Private impianto As plant.tPLANT
+    Private tasto_premuto As Integer
+
+
+    Public Sub New()
+
+        ' This call is required by the designer.
+        InitializeComponent()
+
+    End Sub
+    Public Sub New(cfgKBD As kbd.tKBD, imp As plant.tPLANT)
+        Me.New()
+
+        ' set label
+        Me.KEY_SETTINGS_GRP.Text = Funzioni.GetMess(136)
+        Label2.Text = Funzioni.GetMess(184)
+        Label1.Text = Funzioni.GetMess(320)
+        KBD_NAME_LAB.Text = Funzioni.GetMess(154)
+        MIC_CHECK.Text = Funzioni.GetMess(228)
+        KBD_CANC_BUT.Text = Funzioni.GetMess(25)
+        KBD_SETTINGS_GRP.Text = Funzioni.GetMess(99)
+        kmnuDelKey.Text = Funzioni.GetMess(54)
+        GroupBox2.Text = Funzioni.GetMess(302)
+        Dim v, b, m, t As Integer
+        cfgKBD.GetEqualizerMeanValues(v, b, m, t)
+        EQ_VOL_PAN.cfgEQ(v, b, m, t, "")
+        meKBD = cfgKBD
+        impianto = imp
+        ' meKBD and impianto must be set before these calls, which read them.
+        EnableEqualizer()
+        KBD_BUS_0.Checked = (meKBD.bus = "0")
+        KBD_BUS_1.Checked = (meKBD.bus = "1")
+        MIC_CHECK.Checked = meKBD.checkMIC
+        KBD_NAME.Text = meKBD.name
+        populate_tree()
+        update_buttons()
+        update_valid_addresses(meKBD.id)
+    End Sub
+    Sub EnableEqualizer()
+        ' The equalizer is editable only while at least one key is valid, so this is rechecked
+        ' after each key edit or removal.
+        EQ_VOL_PAN.Enabled = meKBD.AtLeastOneKeysIsValid
+    End Sub
+    Sub populate_tree()
+        KEYS_TREE.Nodes.Clear()
+        ' Slots 0 to 2 are the three message keys and slot 4 is the dialer; slot 3 is never
+        ' listed.
+        For n = 0 To 4
+            If n = 3 Then
+                Continue For
+            End If
+            Dim k As New TreeNode
+            With k
+                .Name = (n + 1).ToString
+                Select Case meKBD.keys(n).type
+                    Case KeyType.KEY_NULL
+                        .Text = Funzioni.GetMess(212)
+                    Case KeyType.KEY_SOUND
+                        .Text = (n + 1).ToString & " - " & meKBD.keys(n).exPACK.name & " - ALL"
+                        .Nodes.AddRange(get_tree(meKBD.keys(n).exPACK.payload))
+                    Case KeyType.KEY_DIALER
+                        .Text = "DIALER - " & meKBD.keys(n).exPACK.name
+                        .Nodes.AddRange(get_tree(meKBD.keys(n).exPACK.payload))
+                    Case Else
+                        .Text = (n + 1).ToString & " - " & meKBD.keys(n).exPACK.name & " - " & Funzioni.get_destination_name_loop(meKBD.keys(n).exPACK.destination, impianto)
+                        .Nodes.AddRange(get_tree(meKBD.keys(n).exPACK.payload))
+                End Select
+            End With
+            KEYS_TREE.Nodes.Add(k)
+        Next
+    End Sub
+    ''' <summary>
+    ''' Builds one child node per sound in the sequence, up to three, stopping at the first
+    ''' AUDIO_NULL.
+    ''' </summary>
+    Function get_tree(snd As exec_pack.soundPak) As TreeNode()
+        Dim sss(2) As TreeNode
+        For n = 0 To 2
+            Dim x As exec_pack.audioInfo = snd.seq(n)
+            If x.type = AudioType.AUDIO_NULL Then
+                ' Trims to the sounds before the null one: a null at slot 2 leaves 2 nodes, a null
+                ' at slot 0 gives an empty array.
+                ReDim Preserve sss(n - 1)
+                Exit For
+            End If
+            sss(n) = New TreeNode(Funzioni.convert_audio_names_type(x.type))
+        Next
+        Return sss
+    End Function
+    Sub update_valid_addresses(identificativo As String)
+
+        'ّ rileva gli identificativi n uso
+        ' ه popola la comboBox affinché l'utente possa scegliere un identificativo non in uso
+        Dim kkk As List(Of kbd.tKBD) = impianto.tastiere
+        KBD_BUS_ID.Items.Clear()
+        Dim usato As Boolean
+        ' Offers bus IDs 1 to 54 except those used by other keyboards; this keyboard's own ID
+        ' stays in the list so it can be kept.
+        For ID = 1 To (54)
+            usato = False
+            For index = 0 To kkk.Count - 1
+                ' CInt throws if any stored id is not numeric.
+                If CInt(kkk(index).id) = ID And CInt(kkk(index).id) <> CInt(identificativo) Then
+                    usato = True
+                End If
+            Next
+            If usato = False Then
+                KBD_BUS_ID.Items.Add(ID)
+            End If
+        Next
+        ' The items are Integers, so the match needs an Integer; an own ID outside 1 to 54 leaves
+        ' nothing selected.
+        KBD_BUS_ID.SelectedItem = CInt(identificativo)
+    End Sub
+    Private Sub KBD_CANC_BUT_Click(sender As Object, e As EventArgs) Handles KBD_CANC_BUT.Click
+        RaiseEvent result(Windows.Forms.DialogResult.Cancel, meKBD)
+    End Sub
+
+    Private Sub save_state(sender As Object, e As EventArgs) Handles KBD_OK_BUT.Click
+        ' ّ salva lo stato dei controlli in memoria
+        ' ه aggiorna impianto in memoria
+        ' ُ aggiorna lo stato del project manager
+        If KBD_BUS_0.Checked Then
+            meKBD.bus = "0"
+        End If
+        If KBD_BUS_1.Checked Then
+            meKBD.bus = "1"
+        End If
+        meKBD.id = KBD_BUS_ID.SelectedItem.ToString
+        If MIC_CHECK.Checked Then
+            meKBD.checkMIC = True
+        End If
+        ' An empty name box keeps the previous name.
+        If KBD_NAME.Text <> "" Then
+            meKBD.name = KBD_NAME.Text
+        End If
+        meKBD.UpdateEqualizerValues(EQ_VOL_PAN.NUM_VOL.Value, EQ_VOL_PAN.NUM_BASS.Value, EQ_VOL_PAN.NUM_MID.Value, EQ_VOL_PAN.NUM_TREB.Value)
+        ObjManager.update_save_button()
+        RaiseEvent result(Windows.Forms.DialogResult.OK, meKBD)
+    End Sub
+
+    Private Sub K_BUT_Click(sender As Object, e As EventArgs) Handles K_BUT_1.Click, K_BUT_2.Click, K_BUT_3.Click
+        Dim cmd As String = CType(sender, Button).Name
+        ' The key number is read from the button name after the second underscore: "K_BUT_2" gives
+        ' 2, key index 1, so renaming the buttons breaks this.
+        Dim dm As Integer = cmd.Split("_")(2)
+        edit_key(dm - 1)
+        EnableEqualizer()
+    End Sub
+    Sub edit_key(i As Integer)
+        Dim ris As DialogResult = keyCONFIG(i)
+        ' Other results skip the project update, but the tree and buttons are still refreshed.
+        If ris = Windows.Forms.DialogResult.OK Or ris = Windows.Forms.DialogResult.Cancel Or ris = Windows.Forms.DialogResult.Abort Then
+            Funzioni.ProjMan.update_key_proj(meKBD.keys(i), i, meKBD.uniqueID, impianto)
+        End If
+        populate_tree()
+        update_buttons()
+
+    End Sub
+    Private Sub show_dropdown(sender As Object, e As MouseEventArgs) Handles K_BUT_1.MouseDown, K_BUT_2.MouseDown, K_BUT_3.MouseDown
+        If e.Button = MouseButtons.Right Then
+            Dim dm As String = CType(sender, Button).Name
+            ' Stored for kmnuDelKey_Click, which cannot otherwise tell which button opened the
+            ' menu.
+            tasto_premuto = CInt(dm.Split("_")(2)) - 1
+            kMNU.Tag = "MENU" & sender.name.ToString.ToCharArray.Last
+            kMNU.Show(MousePosition)
+        End If
+    End Sub
+
+    Private Sub kmnuDelKey_Click(sender As Object, e As EventArgs) Handles kmnuDelKey.Click
+        Dim indice As Integer = tasto_premuto
+        Dim exK As kbd.tKey = meKBD.keys(indice)
+        ' An unconfigured key has nothing to clear.
+        If exK.type = KeyType.KEY_NULL Then
+            MsgBox(Funzioni.GetMess(395), MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
+        If MsgBox(Funzioni.GetMess(108), MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel) <> MsgBoxResult.Ok Then
+            Exit Sub
+        End If
+        exK.DeleteKey()
+        Funzioni.ProjMan.update_key_proj(exK, indice, meKBD.uniqueID, impianto)
+        ObjManager.update_save_button()
+        EnableEqualizer()
+        populate_tree()
+        update_buttons()
+    End Sub
+
+    Private Sub PCK_SEL_BUT_Click(sender As Object, e As EventArgs) Handles PCK_SEL_BUT.Click
+        edit_key(4)
+    End Sub
+
+    Private Sub AB_SHOW_BUT_Click(sender As Object, e As EventArgs) Handles AB_SHOW_BUT.Click
+        Dim exP As kbd.tKey = meKBD.keys(4)
+        Dim dialSel As New DIAL_SEL(True, Me.impianto)
+        dialSel.ShowDialog()
+        dialSel.Dispose()
+    End Sub
+End Class

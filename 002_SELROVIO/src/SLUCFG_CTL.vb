@@ -1,0 +1,132 @@
+Imports SELROVIO_LIB
+
+Public Class SLUCFG_CTL
+    Dim meSLU As New slu.tSLU
+    Dim aggiungi_zac As Boolean = False
+    Dim aggiungi_mml As Boolean = False
+
+    'vengono emessi risultati quando il pannello esce in DR.OK
+    Public Event result(ByVal dr As System.Windows.Forms.DialogResult, ByVal slu As SELROVIO_LIB.slu.tSLU)
+
+    Public Sub New(ByVal cfgSLU As slu.tSLU)
+        InitializeComponent()
+
+        SLOT_2_BUT.Text = Funzioni.GetMess(24)
+        SLOT_3_BUT.Text = Funzioni.GetMess(24)
+        SLOT_4_BUT.Text = Funzioni.GetMess(24)
+        SLOT_5_BUT.Text = Funzioni.GetMess(24)
+        SLOT_6_BUT.Text = Funzioni.GetMess(24)
+        SLOT_7_BUT.Text = Funzioni.GetMess(24)
+        EQ_BUT_AUX.Text = Funzioni.GetMess(150)
+        EQ_BUT_AUX2.Text = Funzioni.GetMess(369)
+        EQ_BUT_KBD.Text = Funzioni.GetMess(151)
+        CANC_BUT.Text = Funzioni.GetMess(316)
+        SLU_NAME_LAB.Text = Funzioni.GetMess(415)
+
+        SLU_NAME.Text = cfgSLU.name
+
+        meSLU = cfgSLU
+        populate_slot()
+        GPI_PANEL.set_GPI(meSLU.gpi0, meSLU.gpi1)
+
+        OK_BUT.Enabled = True
+        slotDEL.Enabled = True
+        slotZACA.Enabled = True
+        slotZACAB.Enabled = True
+        slotMML.Enabled = True
+        EN_SPARE.Checked = meSLU.hasBCK
+        EN_SHARE.Checked = meSLU.hasSHR
+        EN_SPARE.Text = Funzioni.GetMess(187)
+        EN_SHARE.Text = Funzioni.GetMess(348)
+        RB_Ups.Checked = False
+        RB_Ups.Checked = False
+        slotMOD.Text = Funzioni.GetMess(106)
+        slotDEL.Text = Funzioni.GetMess(48)
+        GPI_PANEL.Enabled = True
+
+    End Sub
+    Public Function getSLU() As slu.tSLU
+        Return meSLU
+    End Function
+
+    Private Sub OK_BUT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_BUT.Click
+        saveState()
+    End Sub
+
+    Public Sub saveState()
+        ' These fields get fixed values on every save, whatever the panel shows.
+        meSLU.aux.en = True
+        meSLU.aux2.en = True
+        meSLU.bus = "1:1:1"
+        meSLU.kbd.en = True
+        meSLU.hasBCK = EN_SPARE.Checked
+        meSLU.hasSHR = EN_SHARE.Checked
+        meSLU.name = "Main Unit"
+        meSLU.gpi0 = GPI_PANEL.getGPI(0)
+        meSLU.gpi1 = GPI_PANEL.getGPI(1)
+        ' An empty name still completes with OK. It stores a default name and shows a warning.
+        If (SLU_NAME.Text = "") Then
+            meSLU.name = "MAIN Unit"
+            MessageBox.Show(Funzioni.GetMess(416), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Else
+            meSLU.name = SLU_NAME.Text
+        End If
+        RaiseEvent result(Windows.Forms.DialogResult.OK, meSLU)
+    End Sub
+    Public Sub update_dropdown(ByVal slotINT As Integer)
+        slotMOD.Enabled = False
+        slotDEL.Enabled = False
+        slotZACA.Enabled = False
+        slotZACAB.Enabled = False
+        slotMML.Enabled = False
+        ' For slot 3 the title reads "SLOT 1:1:3".
+        mnuSLOT.Text = "SLOT 1:1:" + slotINT.ToString
+        ' A filled slot offers only modify and delete. An empty slot offers adding a module.
+        If (meSLU.slot.ContainsKey(slotINT)) Then
+            slotMOD.Enabled = True
+            slotDEL.Enabled = True
+        Else
+            slotZACA.Enabled = True
+            slotZACAB.Enabled = True
+            ' se è presente una base senza questa enable dispari 
+            If (TypeOf meSLU.slot(slotINT - 1) Is zac.tZAC And slotINT Mod 2 <> 0) Then slotMML.Enabled = True
+        End If
+    End Sub
+
+    Private Sub Slot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SLOT_2_BUT.MouseDown, _
+        SLOT_3_BUT.MouseDown, SLOT_4_BUT.MouseDown, SLOT_5_BUT.MouseDown, SLOT_6_BUT.MouseDown, SLOT_7_BUT.MouseDown
+        ' The slot number comes from the button name: "SLOT_4_BUT" gives 4, so renaming a slot
+        ' button breaks this handler.
+        Dim slotINT As Integer = sender.Name.Split("_")(1)
+        update_dropdown(slotINT)
+        ' The menu is attached only while it is shown and detached afterwards, so it opens only
+        ' through this handler, after update_dropdown has set which items apply.
+        CType(sender, Windows.Forms.Button).ContextMenuStrip = mnuSLOT
+        CType(sender, Windows.Forms.Button).ContextMenuStrip.Show(MousePosition)
+        CType(sender, Windows.Forms.Button).ContextMenuStrip = Nothing
+    End Sub
+    ''' <summary>
+    ''' Any code not listed shows the empty-slot image.
+    ''' </summary>
+    Public Function selSLOTIMG(ByVal imGSTR As String) As Image
+        Select Case imGSTR
+            Case "Z"
+                Return My.Resources.ZAC
+            Case "ZAB"
+                Return My.Resources.ZAC_AB
+            Case "S"
+                Return My.Resources.SAC
+            Case "M"
+                Return My.Resources.MML
+            Case "MV"
+                Return My.Resources.MVL
+            Case Else
+                Return My.Resources.SLOT_VUOTO
+        End Select
+    End Function
+
+    Private Sub CANC_BUT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CANC_BUT.Click
+        ' Cancel does not call saveState, so edits made in the panel are not written to meSLU.
+        RaiseEvent result(Windows.Forms.DialogResult.Cancel, meSLU)
+    End Sub
+End Class
