@@ -209,7 +209,7 @@ Public Module Funzioni
         Dim ris As String = ""
         Dim ok As USB_RX_STATE
         ok = UsbManager.send_to_usb(35, Nothing)
-        If ok = USB_RX_STATE.RX_RICART_USB_NO_ERROR Then ris = BitConverter.ToUInt32(UsbManager.get_usb_rx_data(), 0)
+        If ok = USB_RX_STATE.USB_RX_OK Then ris = BitConverter.ToUInt32(UsbManager.get_usb_rx_data(), 0)
         Return ris
     End Function
 

@@ -127,7 +127,7 @@ Public Module SluTypes
         Function get_kbd_by_addr(ByVal addr As String) As Object
             ' Every value in KBDS must be a Keyboard, or the For Each cast throws.
             For Each oKBD As Keyboard In KBDS.Values
-                If oKBD.busid = addr Then Return oKBD
+                If oKBD.get_busid = addr Then Return oKBD
             Next
             Return Nothing
         End Function
@@ -165,9 +165,9 @@ Public Module SluTypes
 
             ''via gli id già utilizzati
             For Each oKBD As Keyboard In KBDS.Values
-                If CInt(oKBD.bus) = bus Then
-                    If Not CInt(oKBD.id) = id Then
-                        valids.Remove(oKBD.id)
+                If CInt(oKBD.get_bus) = bus Then
+                    If Not CInt(oKBD.get_id) = id Then
+                        valids.Remove(CInt(oKBD.get_id))
                     End If
                 End If
             Next
@@ -507,7 +507,7 @@ Public Module SluTypes
             ' Returns the first keyboard with a nonzero uniqueID at bus_id, or 0. A keyboard whose
             ' uniqueID is 0 cannot be told apart from no match.
             For Each okbd As Keyboard In KBDS.Values
-                If okbd.busid = bus_id Then
+                If okbd.get_busid = bus_id Then
                     n = okbd.uniqueID
                 End If
                 If n Then Exit For

@@ -71,7 +71,7 @@ Public Class project
     Public Sub open_xml(filename As String)
         If Not IO.File.Exists(filename) Then Exit Sub
         Dim prj As XmlDocument = open_raw_project(filename)
-        prj.Save("c:/evtemp/prova_loop.xml")
+        prj.Save(IO.Path.Combine(IO.Path.GetTempPath(), "prova_loop.xml"))
         myAudio.load_project(prj)
 
     End Sub
@@ -1284,6 +1284,9 @@ Public Class project
         If Not IO.File.Exists(Filename) Then Exit Sub
         Dim prj As XmlDocument = open_raw_project(Filename)
         myAudio.reset_master_dab(prj)
+        Dim prjstream As New IO.MemoryStream
+        prj.Save(New Xml.XmlTextWriter(prjstream, Text.ASCIIEncoding.ASCII))
+        IO.File.WriteAllBytes(Filename, Enc.Cripta("20-10-17-08-19-83-20-10", System.Text.ASCIIEncoding.ASCII.GetString(prjstream.ToArray)))
     End Sub
     Public Sub load_plant_slu(Filename As String, ByRef impianto As plant.tPLANT)
         If Not IO.File.Exists(Filename) Then Exit Sub
