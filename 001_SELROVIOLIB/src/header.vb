@@ -13,6 +13,10 @@ Public Module header
         CMD_WAV_FILE
         CMD_MIC
         CMD_MUSIC
+        PC
+        PC_FB
+        SYS
+        SYS_CTRL
     End Enum
     Public Enum AudioCH As Integer
         MONO = 0

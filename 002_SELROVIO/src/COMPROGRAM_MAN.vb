@@ -40,7 +40,7 @@ Public Class COMPROGRAM_MAN
     ''' ProgressBar.Value throw.
     ''' </summary>
     Public Sub SetProgressBar()
-        Dim plants As List(Of plant.tPLANT) = ProjMan.plant_list
+        Dim plants As List(Of plant.tPLANT) = ProjMan.get_plant_list()
         Dim check As Boolean = False
         Dim master As New plant.tPLANT
 
@@ -80,7 +80,7 @@ Public Class COMPROGRAM_MAN
             For Each key In kbd.keys
                 ' Exit For leaves only the key loop, so ok is tested again to leave the keyboard
                 ' loop.
-                If (key.key_type = header.KeyType.KEY_TYPE_DACC_LOOP) Or (key.key_type = header.KeyType.KEY_TYPE_GACC_LOOP) Then
+                If (key.type = header.KeyType.ETH_KEY) Or (key.type = header.KeyType.CMD_KEY) Then
                     ok = True
                     Exit For
                 End If
@@ -94,7 +94,7 @@ Public Class COMPROGRAM_MAN
     End Function
     Public Function HasKeyboard(imp As plant.tPLANT) As Boolean
         Dim ok As Boolean = False
-        Dim lista As List(Of kbd.tKBD) = imp.tastiere
+        Dim lista As List(Of KeyboardModule.Keyboard) = imp.tastiere
         If lista.Count > 0 Then
             ok = True
         End If
@@ -140,8 +140,8 @@ Public Class COMPROGRAM_MAN
     Private Function check_files(checklist As String()) As Boolean
         '###### VERIFICA CHE I FILES ESISTANO
         Dim all As Boolean = True
-        Dim plants As List(Of plant.tPLANT) = ProjMan.plant_list
-        Dim name As String = ProjMan.impianto_da_programmare
+        Dim plants As List(Of plant.tPLANT) = ProjMan.get_plant_list()
+        Dim name As String = ProjMan.get_impianto_da_programmare()
         Dim fileName As String = ""
         Dim filePath As String = ""
 
@@ -196,7 +196,7 @@ Public Class COMPROGRAM_MAN
     End Sub
     Private Sub ask_options()
         Dim ok As Boolean = True
-        Dim ris As USB_LIB.USB_CTL.USB_RX_STATE = UsbManager.send_to_usb(COMMAND.USB_GET_OPTIONS, Nothing)
+        Dim ris As USB_LIB.USB_CTL.USB_RX_STATE = UsbManager.send_to_usb(USB_IO.USB_COMMAND_ID.USB_GET_OPTIONS, Nothing)
 
         If (ris = USB_LIB.USB_CTL.USB_RX_STATE.USB_RX_OK) Then
             Dim opt As Byte = UsbManager.usb_rx_data(0)
@@ -250,8 +250,8 @@ Public Class COMPROGRAM_MAN
         timeMAN.setTIME()
         '###### TROVA IL PERCORSO DEL PROGRAMMA
         Dim impotsel As Boolean
-        Dim plants As List(Of plant.tPLANT) = ProjMan.plant_list
-        Dim name As String = ProjMan.impianto_da_programmare
+        Dim plants As List(Of plant.tPLANT) = ProjMan.get_plant_list()
+        Dim name As String = ProjMan.get_impianto_da_programmare()
         Dim fileName As String = ""
         Dim filePath As String = ""
 
@@ -328,6 +328,22 @@ Public Class COMPROGRAM_MAN
 
         Return esito
 
+    End Function
+
+    ''' <summary>
+    ''' Erases the table on the device, then writes data one row of tab.rowLEN bytes at a time; with
+    ''' verify, each row is read back by its index (cmdREAD) and compared. True only when every
+    ''' command answers USB_RX_OK and every row reads back equal.
+    ''' </summary>
+    Public Function store_tab(tab As Compiler.tBINTABLE, data As Byte(), verify As Boolean) As Boolean
+        If UsbManager.send_to_usb(tab.cmdERASE, Nothing) <> USB_RX_STATE.USB_RX_OK Then Return False
+        For i As Integer = 0 To data.Length \ tab.rowLEN - 1
+            Dim row(tab.rowLEN - 1) As Byte
+            Array.Copy(data, i * tab.rowLEN, row, 0, tab.rowLEN)
+            If UsbManager.send_to_usb(tab.cmdSAVE, row) <> USB_RX_STATE.USB_RX_OK Then Return False
+            If verify AndAlso (UsbManager.send_to_usb(tab.cmdREAD, convNUM(i)) <> USB_RX_STATE.USB_RX_OK OrElse Not TSTeq(UsbManager.usb_rx_data, row)) Then Return False
+        Next
+        Return True
     End Function
 
     ''' <summary>

@@ -5,7 +5,7 @@ Imports SELROVIO_LIB.Types
 Imports SELROVIO_LIB.prj
 Imports SELROVIO_LIB.plant
 Imports SELROVIO_LIB.zac
-Imports SELROVIO_LIB.USB_IO
+Imports USB_LIB.USB_CTL.USB_IO
 Imports System.Xml
 Imports System.IO
 Imports System.Text
@@ -106,7 +106,7 @@ Partial Public Class Compiler
             If has_master Then
                 Dim nomi_impianti As New List(Of String)
 
-                Dim lista_impianti = Funzioni.ProjMan.plant_list
+                Dim lista_impianti = Funzioni.ProjMan.get_plant_list()
                 nomi_impianti.Clear()
                 For i = 0 To lista_impianti.Count - 1
                     nomi_impianti.Add(lista_impianti(i).plant_name)
@@ -159,7 +159,7 @@ Partial Public Class Compiler
     Public Function CheckMaster() As Boolean
         Dim master_found As Boolean = False
 
-        Dim list = Funzioni.ProjMan.plant_list
+        Dim list = Funzioni.ProjMan.get_plant_list()
         For i = 0 To list.Count - 1
 
             If list(i).ismaster Then
@@ -207,7 +207,7 @@ Partial Public Class Compiler
 
         Dim buff As Byte() = New Byte(1) {}
         Dim tmp_ext_id As Short
-        For Each tab In src_files
+        For Each tab As Byte() In src_files
             buff(0) = tab(10)
             buff(1) = tab(11)
             tmp_ext_id = BitConverter.ToInt16(buff, 0)
@@ -229,7 +229,7 @@ Partial Public Class Compiler
     ''' </summary>
     Public Sub CancellaLoop()
         'Recupero il gruppo
-        Dim lista_impianti = ProjMan.plant_list
+        Dim lista_impianti = ProjMan.get_plant_list()
         Dim impianto_selezionato As New tPLANT
 
         'carico le tabelle
@@ -425,7 +425,7 @@ Partial Public Class Compiler
 
                 ' DAB rows are reset to ext id 0 and address FF FF instead of being removed. This
                 ' keeps the DAB row count unchanged, so row j still matches
-                ' ProjMan.dab_entries(j).
+                ' ProjMan.get_dab_entries()(j).
                 For j = 0 To indici_da_cancellare_dab.Count - 1
                     'azzerare le righe
                     dab_files(indici_da_cancellare_dab(j)) = ArrayConcat(buff_empty, buff_space)
@@ -482,7 +482,7 @@ Partial Public Class Compiler
     Public Sub LoopCompile(ByVal indice_barra As Integer)
         'Devo gestire i GPI!
 
-        Dim slu_master = master_plant.slu
+        Dim slu_master = master_plant.get_slu()
         Dim kbdList = master_plant.tastiere
         Dim isMaster As Boolean = False
         Dim hasKBD As Boolean = False
@@ -498,7 +498,7 @@ Partial Public Class Compiler
         Dim lista_impianti_gruppo_gpi As List(Of String)
         Dim count_membri_plant As Integer
 
-        If (slu_master.gpi0.ENABLE = GPIEN.ENABLED And slu_master.gpi0.exPack.payload.seq(0).type >= AudioType.zacMsg) Then
+        If (slu_master.gpi0.ENABLE = GPIEN.ENABLED And slu_master.gpi0.exPack.payload.seq(0).type >= AudioType.MSG_ZAC_0) Then
             hasGPI = True
             progressivo_extid += 1
             destinazione_tmp = slu_master.gpi0.exPack.destination
@@ -521,7 +521,7 @@ Partial Public Class Compiler
 
         End If
 
-        If (slu_master.gpi1.ENABLE = GPIEN.ENABLED And slu_master.gpi1.exPack.payload.seq(0).type >= AudioType.zacMsg) Then
+        If (slu_master.gpi1.ENABLE = GPIEN.ENABLED And slu_master.gpi1.exPack.payload.seq(0).type >= AudioType.MSG_ZAC_0) Then
             hasGPI = True
 
             progressivo_extid += 1
@@ -546,16 +546,16 @@ Partial Public Class Compiler
         'Aggiungere il GPI all'interno della struttura SLOTS.bin
 
         'Devo convertire i GPI dello slu in GPIC
-        For Each zone_slot As tZAC In slu_master.zacs
+        For Each zone_slot As tZAC In slu_master.get_zacs()
 
             ' Only the enable bits go into the slot: 1 for GPI 0 and 16 for GPI 1, the same bits
             ' as in conv2GPIC. Trigger and mode bits are not set here.
             Dim GPIC As Byte = 0
-            If zone_slot.gpi_0.ENABLE = GPIEN.ENABLED And zone_slot.gpi_0.exPack.payload.seq(0).type >= AudioType.zacMsg Then
+            If zone_slot.gpi_0.ENABLE = GPIEN.ENABLED And zone_slot.gpi_0.exPack.payload.seq(0).type >= AudioType.MSG_ZAC_0 Then
                 GPIC = 1
             End If
 
-            If zone_slot.gpi_1.ENABLE = GPIEN.ENABLED And zone_slot.gpi_1.exPack.payload.seq(0).type >= AudioType.zacMsg Then
+            If zone_slot.gpi_1.ENABLE = GPIEN.ENABLED And zone_slot.gpi_1.exPack.payload.seq(0).type >= AudioType.MSG_ZAC_0 Then
                 GPIC = GPIC + 16
             End If
 
@@ -570,7 +570,7 @@ Partial Public Class Compiler
             End If
 
             'verifico se ce' loop gpi
-            If (zone_slot.gpi_0.ENABLE = GPIEN.ENABLED And zone_slot.gpi_0.exPack.payload.seq(0).type >= AudioType.zacMsg) Then
+            If (zone_slot.gpi_0.ENABLE = GPIEN.ENABLED And zone_slot.gpi_0.exPack.payload.seq(0).type >= AudioType.MSG_ZAC_0) Then
                 hasGPI = True
 
                 progressivo_extid += 1
@@ -593,7 +593,7 @@ Partial Public Class Compiler
 
             End If
 
-            If (zone_slot.gpi_1.ENABLE = GPIEN.ENABLED And zone_slot.gpi_1.exPack.payload.seq(0).type >= AudioType.zacMsg) Then
+            If (zone_slot.gpi_1.ENABLE = GPIEN.ENABLED And zone_slot.gpi_1.exPack.payload.seq(0).type >= AudioType.MSG_ZAC_0) Then
                 hasGPI = True
 
                 progressivo_extid += 1
@@ -623,7 +623,7 @@ Partial Public Class Compiler
             For i_key = 0 To keys.Count - 1
                 contatore_num_slave = 0
                 '"Scrittura evento tastiera"
-                If keys(i_key).key_type = KeyType.exp_pack Or keys(i_key).key_type = KeyType.exp_pack_T9 Or keys(i_key).key_type = KeyType.exp_pack_anl Then
+                If keys(i_key).type = KeyType.ETH_KEY Or keys(i_key).type = KeyType.CMD_KEY Or keys(i_key).type = KeyType.ALARM_KEY Then
 
                     hasKBD = True
 
@@ -648,19 +648,19 @@ Partial Public Class Compiler
                     LoopBinaryWrite(lista_impianti_gruppo_gpi, selected_group_members, kbdList(i_kbd), i_key, keys(i_key), selected_group.name)
 
 
-                ElseIf keys(i_key).key_type = KeyType.none Then
+                ElseIf keys(i_key).type = KeyType.none Then
 
                     ' A key set to none removes the row a previous compile left for it.
                     LoopBinaryNone(kbdList(i_kbd), i_key)
 
 
-                ElseIf keys(i_key).key_type = KeyType.exDialer Then
+                ElseIf keys(i_key).type = KeyType.DIALER_KEY Then
 
                     'Qui effettuo la conta da dialer a impianti.
                     hasKBD = True
 
                     LoopBinaryDialer(kbdList(i_kbd), i_key, keys(i_key))
-                ElseIf keys(i_key).key_type = KeyType.exp_pack_T9 Then
+                ElseIf keys(i_key).type = KeyType.CMD_KEY Then
                     'qui effettuo la conta da dialer a impianti ma facendo un giro dei repo .. :/
 
                 End If
@@ -676,12 +676,12 @@ Partial Public Class Compiler
     ''' <summary>
     ''' For each used DAB entry, writes the master's DAB row at the same index and the matching
     ''' event on every other plant of the destination group. The master's DAB table must have at
-    ''' least as many rows as ProjMan.dab_entries.
+    ''' least as many rows as ProjMan.get_dab_entries().
     ''' </summary>
-    Public Sub LoopBinaryDialer(ByVal keyboard As kbd.tKBD, ByVal posizione_tasto_in_keyboard As Integer, ByVal Key As kbd.tKey)
+    Public Sub LoopBinaryDialer(ByVal keyboard As KeyboardModule.Keyboard, ByVal posizione_tasto_in_keyboard As Integer, ByVal Key As KeyboardModule.tKey)
 
 
-        Dim lista_impianti = ProjMan.plant_list
+        Dim lista_impianti = ProjMan.get_plant_list()
 
         Dim dab_files As List(Of Byte())
         Dim addr_files As List(Of Byte())
@@ -711,14 +711,14 @@ Partial Public Class Compiler
 
             'SCORRO IL DAB dialerDICE ASSOCIATION 
 
-            For j = 0 To ProjMan.dab_entries.Count - 1
+            For j = 0 To ProjMan.get_dab_entries().Count - 1
 
-                If Not ProjMan.dab_entries(j).isUsed Then 'incrociare le dest
+                If Not ProjMan.get_dab_entries()(j).isUsed Then 'incrociare le dest
                     Continue For
                 End If
 
 
-                bus_slave = ProjMan.dab_entries(j).dest
+                bus_slave = ProjMan.get_dab_entries()(j).get_dest()
                 ' The destination has the form "group - plant". The part after the dash also
                 ' becomes the name in the ADDR row.
                 If bus_slave.Contains("GL:") Then
@@ -770,8 +770,8 @@ Partial Public Class Compiler
 
                         dab_files(j) = ArrayConcat(new_ext_id, addr_dialer)
 
-                        lista_impianti(i).file_dab = dab_files
-                        lista_impianti(i).file_addr = addr_files
+                        lista_impianti(i).set_file_dab(dab_files)
+                        lista_impianti(i).set_file_addr(addr_files)
 
                         LoopBinarySlave(dialer_selected_group_plants, dialer_selected_group_members, keyboard, posizione_tasto_in_keyboard, Key, plant_slave, lista_impianti(i).plant_name, progressivo_extid)
 
@@ -792,17 +792,17 @@ Partial Public Class Compiler
     ''' ADDR row when no other event still uses it. The indices of the remaining rows are then
     ''' renumbered.
     ''' </summary>
-    Public Sub LoopBinaryNone(ByVal keyboard As kbd.tKBD, ByVal posizione_tasto_in_keyboard As Integer)
+    Public Sub LoopBinaryNone(ByVal keyboard As KeyboardModule.Keyboard, ByVal posizione_tasto_in_keyboard As Integer)
 
 
-        Dim lista_impianti = ProjMan.plant_list
+        Dim lista_impianti = ProjMan.get_plant_list()
 
         Dim src_files As List(Of Byte())
         Dim pe_files As List(Of Byte())
         Dim addr_files As List(Of Byte())
 
         Dim bus As Byte = 6
-        Dim busSORG As Byte = convKBD_BUSID(keyboard.bus, keyboard.id)
+        Dim busSORG As Byte = convKBD_BUSID(keyboard.get_bus(), keyboard.get_id())
         Dim seq_org_pe, seq_org_addr As Short
         Dim seq_buff As Byte() = New Byte(1) {}
         Dim seq_buff_addr As Byte() = New Byte(1) {}
@@ -847,7 +847,7 @@ Partial Public Class Compiler
                     End If
 
                     src_files.RemoveAt(j)
-                    lista_impianti(i).file_src = src_files
+                    lista_impianti(i).set_file_src(src_files)
                     find = True
                     Exit For
                 End If
@@ -863,7 +863,7 @@ Partial Public Class Compiler
                 ' Each event owns its PE row, since the write paths always append one, so the row
                 ' is removed without checking for other users.
                 pe_files.RemoveAt(seq_org_pe)
-                lista_impianti(i).file_pe = pe_files
+                lista_impianti(i).set_file_pe(pe_files)
 
                 'controllo la riga di ricarico
                 'KEYBOARD
@@ -889,7 +889,7 @@ Partial Public Class Compiler
                         If Not seq_org_addr < 0 Then
                             addr_files.RemoveAt(seq_org_addr)
                             cancella_addr = True
-                            lista_impianti(i).file_addr = addr_files
+                            lista_impianti(i).set_file_addr(addr_files)
                         Else
                             cancella_addr = False
                         End If
@@ -901,7 +901,7 @@ Partial Public Class Compiler
                     If Not seq_org_addr < 0 Then
                         addr_files.RemoveAt(seq_org_addr)
                         cancella_addr = True
-                        lista_impianti(i).file_addr = addr_files
+                        lista_impianti(i).set_file_addr(addr_files)
                     Else
                         cancella_addr = False
                     End If
@@ -941,7 +941,7 @@ Partial Public Class Compiler
                     src_files(j) = row_src
                 Next
 
-                lista_impianti(i).file_src = src_files
+                lista_impianti(i).set_file_src(src_files)
             End If
 
         Next
@@ -957,7 +957,7 @@ Partial Public Class Compiler
     Public Sub ScriviStruttureInBinari()
         'provvede a mantenere sincronizzati i dati binari e xml
 
-        Dim lista_impianti = ProjMan.plant_list
+        Dim lista_impianti = ProjMan.get_plant_list()
 
         Dim src_files As List(Of Byte())
         Dim pe_files As List(Of Byte())
@@ -1107,7 +1107,7 @@ Partial Public Class Compiler
     ''' Same procedure for the GPI_Parameter node, rebuilt from gpi0 and gpi1 through a temporary
     ''' file, which also needs c:/evtemp.
     ''' </summary>
-    Public Sub aggiorna_gpi_slu(ByVal path_impianto As String, ByVal master As tSLU)
+    Public Sub aggiorna_gpi_slu(ByVal path_impianto As String, ByVal master As SluTypes.SluUnit)
 
         If Not System.IO.File.Exists(path_impianto) Then
             Exit Sub
@@ -1223,7 +1223,7 @@ Partial Public Class Compiler
 
         Dim impianto_selezionato As New tPLANT
 
-        Dim lista_impianti = ProjMan.plant_list
+        Dim lista_impianti = ProjMan.get_plant_list()
         'ho ottenuto l impianto
 
 
@@ -1257,7 +1257,7 @@ Partial Public Class Compiler
             slu_files.Add(new_id_slu)
 
             impianto_selezionato.file_slu = slu_files
-            impianto_selezionato.slu_id = 0
+            impianto_selezionato.set_slu_id(0)
             aggiorna_loop_id_slu(impianto_selezionato.plant_path, 0)
 
         Next
@@ -1275,20 +1275,20 @@ Partial Public Class Compiler
         If g0.ENABLE = GPIEN.ENABLED Then
             gc += 1  '2^0
         End If
-        If g0.TRIGGER = GPITRIG.H2L Then
+        If g0.TRIGGER = GPITRIG.FALLING_EDGE Then
             gc += 2
         End If
-        If g0.MODE = GPIMODE.TOGGLE Then
+        If g0.MODE = GPIMODE.ON_OFF Then
             gc += 4
         End If
 
         If g1.ENABLE = GPIEN.ENABLED Then
             gc += 16
         End If
-        If g1.TRIGGER = GPITRIG.H2L Then
+        If g1.TRIGGER = GPITRIG.FALLING_EDGE Then
             gc += 32
         End If
-        If g1.MODE = GPIMODE.TOGGLE Then
+        If g1.MODE = GPIMODE.ON_OFF Then
             gc += 64
         End If
 
@@ -1301,7 +1301,7 @@ Partial Public Class Compiler
     ''' master. It never looks for an existing row, so earlier loop rows must already be cleared by
     ''' CancellaLoop.
     ''' </summary>
-    Public Sub LoopBinarySlave(ByVal lista_impianti_gruppo As List(Of String), ByVal membri_gruppo As List(Of String), ByVal keyboard As kbd.tKBD, ByVal posizione_tasto_in_keyboard As Integer, ByVal Key As kbd.tKey, ByVal nome_gruppo As String, ByVal nome_master As String, ByVal prog As Short)
+    Public Sub LoopBinarySlave(ByVal lista_impianti_gruppo As List(Of String), ByVal membri_gruppo As List(Of String), ByVal keyboard As KeyboardModule.Keyboard, ByVal posizione_tasto_in_keyboard As Integer, ByVal Key As KeyboardModule.tKey, ByVal nome_gruppo As String, ByVal nome_master As String, ByVal prog As Short)
         'ATTENZIONE ALLA GESTIONE DEI MIX!!!!
         'Codice di attribuzione per i mix
         'Verrà messo solo sullo slave il tasto e la destinazione che sarà comune, l'indirizzamento dipende dal nome del mix.
@@ -1335,7 +1335,7 @@ Partial Public Class Compiler
             Next
             ' ho i membri del mio gruppo mi concentro sul plant che ho estratto da essi
             'adesso mi occupo di riferire il messaggio solo a lui
-            Dim plant_list = ProjMan.plant_list
+            Dim plant_list = ProjMan.get_plant_list()
 
 
             For j = 0 To plant_list.Count - 1
@@ -1359,7 +1359,7 @@ Partial Public Class Compiler
             Dim seq_pe As Byte() = New Byte(1) {}
 
             Dim bus As Byte = 6
-            Dim busSORG As Byte = convKBD_BUSID(keyboard.bus, keyboard.id)
+            Dim busSORG As Byte = convKBD_BUSID(keyboard.get_bus(), keyboard.get_id())
             Dim seq_addr As Byte() = New Byte(1) {}
             Dim seq_ext As Byte() = New Byte(1) {}
             Dim opzioni As Byte
@@ -1473,7 +1473,7 @@ Partial Public Class Compiler
 
             ' ho i membri del mio gruppo mi concentro sul plant che ho estratto da essi
             'adesso mi occupo di riferire il messaggio solo a lui
-            Dim plant_list = ProjMan.plant_list
+            Dim plant_list = ProjMan.get_plant_list()
             For j = 0 To plant_list.Count - 1
 
                 If plant_list(j).plant_name = lista_impianti_gruppo(Index_plant) Then
@@ -1631,7 +1631,7 @@ Partial Public Class Compiler
     ''' Works the same way as LoopBinaryWriteGPI, but for a keyboard key: the source comes from
     ''' convKBD_BUSID and the key number is i_key + 1.
     ''' </summary>
-    Public Sub LoopBinaryWrite(ByVal lista_impianti_gruppo As List(Of String), ByVal membri_gruppo As List(Of String), ByVal keyboard As kbd.tKBD, ByVal posizione_tasto_in_keyboard As Integer, ByVal Key As kbd.tKey, ByVal nome_gruppo As String)
+    Public Sub LoopBinaryWrite(ByVal lista_impianti_gruppo As List(Of String), ByVal membri_gruppo As List(Of String), ByVal keyboard As KeyboardModule.Keyboard, ByVal posizione_tasto_in_keyboard As Integer, ByVal Key As KeyboardModule.tKey, ByVal nome_gruppo As String)
         'ATTENZIONE ALLA GESTIONE DEI MIX!!!!
         'Codice di attribuzione per i mix
         'Verrà messo solo sullo slave il tasto e la destinazione che sarà comune, l'indirizzamento dipende dal nome del mix.
@@ -1664,7 +1664,7 @@ Partial Public Class Compiler
 
             ' ho i membri del mio gruppo mi concentro sul plant che ho estratto da essi
             'adesso mi occupo di riferire il messaggio solo a lui
-            Dim plant_list = ProjMan.plant_list
+            Dim plant_list = ProjMan.get_plant_list()
             For j = 0 To plant_list.Count - 1
 
                 If plant_list(j).plant_name = lista_impianti_gruppo(Index_plant) Then
@@ -1688,7 +1688,7 @@ Partial Public Class Compiler
 
 
             Dim bus As Byte = 6
-            Dim busSORG As Byte = convKBD_BUSID(keyboard.bus, keyboard.id)
+            Dim busSORG As Byte = convKBD_BUSID(keyboard.get_bus(), keyboard.get_id())
 
 
             '***do convert KEY to BusID***********************************************************************************
@@ -1993,7 +1993,7 @@ Partial Public Class Compiler
     ''' </summary>
     Public Function convPAYLOAD(ByVal myPLD As Object, ByVal myTYPE As PackType, ByVal infomaster As Boolean) As Byte()
         Select Case myTYPE
-            Case PackType.soundPack
+            Case PackType.SOUND_PACKET
                 Return convSOUNDPACK(CType(myPLD, soundPak), infomaster)
             Case Else
                 Return New Byte() {ERR}
@@ -2034,16 +2034,16 @@ Partial Public Class Compiler
     Public Function convTYPE(ByVal myTYPE As AudioType, ByVal infomaster As Boolean) As Byte
 
         Select Case myTYPE
-            Case AudioType.AT_CMD_MUSIC
+            Case AudioType.CMD_MUSIC
                 Return 18 'Versione 1 di Tipizzazione Audio
 
-            Case AudioType.wave
+            Case AudioType.WAVE_FILE
                 'Wav file
                 Return 2
 
             ' On a slave a zone message becomes type 5 with id 2 (see convID) instead of the
             ' repository entry used on the master.
-            Case AudioType.zacMsg
+            Case AudioType.MSG_ZAC_0
                 If infomaster Then
                     Return 2
                 Else
@@ -2072,10 +2072,10 @@ Partial Public Class Compiler
                 'SISTEMA
                 Return 1
 
-            Case AudioType.AT_CMD_MSG_ZAC
+            Case AudioType.CMD_MSG_ZAC_0
                 Return 17
 
-            Case AudioType.AT_CMD_WAV_FILE
+            Case AudioType.CMD_WAV_FILE
                 Return 17
 
             Case AudioType.none
@@ -2138,25 +2138,25 @@ Partial Public Class Compiler
                 Return 0
             Case AudioType.sys_ctrl
                 Return 1
-            Case AudioType.AT_CMD_MSG_ZAC
+            Case AudioType.CMD_MSG_ZAC_0
                 Return 0
-            Case AudioType.AT_CMD_WAV_FILE
+            Case AudioType.CMD_WAV_FILE
                 Return 1
             Case AudioType.eth
                 Return 0
 
-            Case AudioType.zacMsg
+            Case AudioType.MSG_ZAC_0
                 If infomaster Then
-                    Return CType(ProjMan.get_repo_entry(RepoType.audio_info, n), Integer)
+                    Return CType(ProjMan.get_repo_entry(RepoType.SLU_REPO, n), Integer)
                 Else
                     Return 2
                 End If
 
-            Case AudioType.AT_CMD_MUSIC
+            Case AudioType.CMD_MUSIC
                 If infomaster Then
-                    Return CType(ProjMan.get_repo_entry(RepoType.audio_info, n), Integer)
+                    Return CType(ProjMan.get_repo_entry(RepoType.SLU_REPO, n), Integer)
                 Else
-                    Return CType(ProjMan.get_repo_entry(RepoType.audio_info, n), Integer)
+                    Return CType(ProjMan.get_repo_entry(RepoType.SLU_REPO, n), Integer)
                 End If
 
             Case AudioType.pc_fb
@@ -2179,7 +2179,7 @@ Partial Public Class Compiler
     ''' </summary>
     Public Function convPE_TYPE(ByVal myTYPE As PackType) As Byte
         Select Case myTYPE
-            Case PackType.soundPack
+            Case PackType.SOUND_PACKET
                 Return 1
             Case Else
                 Return ERR
@@ -2203,7 +2203,7 @@ Partial Public Class Compiler
     Public Function select_group(ByVal destinazione As String) As tGRP
 
 
-        Dim gruppi = ProjMan.user_groups
+        Dim gruppi = ProjMan.get_user_groups()
         Dim gruppo_selezionato As New tGRP
 
         'recupera gruppo master selezionato

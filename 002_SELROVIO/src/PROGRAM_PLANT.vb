@@ -27,7 +27,7 @@ Public Class PROGRAM_PLANT
 
     Sub populate_list()
 
-        Dim impianti_list As List(Of plant.tPLANT) = ProjMan.plant_list()
+        Dim impianti_list As List(Of plant.tPLANT) = ProjMan.get_plant_list()
         Dim j As Integer = 0
 
 
@@ -70,14 +70,14 @@ Public Class PROGRAM_PLANT
     Private Sub CANC_BUT_Click(sender As Object, e As EventArgs) Handles CANC_BUT.Click
 
         ' Cancel leaves no plant to program and reports Abort to the caller.
-        ProjMan.impianto_da_programmare = ""
+        ProjMan.set_impianto_da_programmare("")
         Me.DialogResult = Windows.Forms.DialogResult.Abort
 
     End Sub
 
     Private Sub OK_BUT_Click(sender As Object, e As EventArgs) Handles OK_BUT.Click
 
-        ProjMan.impianto_da_programmare = impianto_selezionato
+        ProjMan.set_impianto_da_programmare(impianto_selezionato)
         Me.DialogResult = Windows.Forms.DialogResult.OK
 
 

@@ -1,5 +1,6 @@
 Imports SELROVIO_LIB
 Imports SELROVIO_LIB.Funzioni
+Imports USB_LIB.USB_CTL
 
 Module compilerLIB
 

@@ -1,4 +1,3 @@
-Imports SELROVIO_LIB.Funzioni.UsbManager
 Imports SELROVIO_LIB.Funzioni
 
 Public Class timeMAN
@@ -46,7 +45,7 @@ Public Class timeMAN
         buffSET(5) = Now.Month
         Array.Copy(convNUM(Now.Year), 0, buffSET, 6, 2)
 
-        send_to_usb(33, buffSET)
+        UsbManager.send_to_usb(33, buffSET)
 
     End Sub
 
