@@ -160,6 +160,8 @@ Public Module Funzioni
                 Return "CMD-" & GetMess(169)
             Case header.AudioType.CMD_MSG_ZAC_1
                 Return "CMD-" & GetMess(170)
+            Case header.AudioType.TONE
+                Return "Tone"
             Case Else
                 Return GetMess(211)
         End Select
@@ -197,6 +199,8 @@ Public Module Funzioni
                 Return header.AudioType.CMD_MSG_ZAC_1
             Case Funzioni.GetMess(416)
                 Return header.AudioType.WAVE_ETH
+            Case "Tone"
+                Return header.AudioType.TONE
             Case Else
                 Return header.AudioType.NONE
         End Select

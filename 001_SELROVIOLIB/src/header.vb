@@ -17,6 +17,7 @@ Public Module header
         PC_FB
         SYS
         SYS_CTRL
+        TONE
     End Enum
     Public Enum AudioCH As Integer
         MONO = 0
