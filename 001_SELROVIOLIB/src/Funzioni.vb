@@ -162,6 +162,8 @@ Public Module Funzioni
                 Return "CMD-" & GetMess(170)
             Case header.AudioType.TONE
                 Return "Tone"
+            Case header.AudioType.BEEP
+                Return "Beep"
             Case Else
                 Return GetMess(211)
         End Select
@@ -201,6 +203,8 @@ Public Module Funzioni
                 Return header.AudioType.WAVE_ETH
             Case "Tone"
                 Return header.AudioType.TONE
+            Case "Beep"
+                Return header.AudioType.BEEP
             Case Else
                 Return header.AudioType.NONE
         End Select

@@ -18,6 +18,7 @@ Public Module header
         SYS
         SYS_CTRL
         TONE
+        BEEP
     End Enum
     Public Enum AudioCH As Integer
         MONO = 0
