@@ -27,7 +27,7 @@ Public Class BESTLOOP_MAIN
 
         Me.Focus()
         Call ObjManager.set_main_form(Me)
-        Call ObjManager.set_main_caption(ProjMan.project_info.projname)
+        Call ObjManager.set_main_caption(ProjMan.get_project_info().projname)
 
         Me.WindowState = FormWindowState.Maximized
 
@@ -79,7 +79,7 @@ Public Class BESTLOOP_MAIN
     Private Sub BESTLOOP_MAIN_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Saves on close only when the project file is missing. Edits to an existing file are not
         ' saved here.
-        If Not Funzioni.projectFILE.Exists Then
+        If Not projectFILE.Exists Then
             Call save_project()
         End If
 
@@ -126,7 +126,7 @@ Public Class BESTLOOP_MAIN
         ' plants
         Dim iPlant As Integer
         With ProjMan
-            For iPlant = 0 To .plant_count - 1
+            For iPlant = 0 To .get_plant_count() - 1
                 Dim myPLANT As tPLANT = ProjMan.get_plant(iPlant)
 
                 ' create icon, control, save positions and control
@@ -138,6 +138,46 @@ Public Class BESTLOOP_MAIN
         ' salva posizioni
         Call ObjManager.save_current_positions()
         Call save_project()
+    End Sub
+    ''' <summary>
+    ''' Add > Plant: the chosen project file of the plant setup tool joins the project as a slave
+    ''' plant named after the file. Cancelling adds nothing.
+    ''' </summary>
+    Private Sub add_new_plant(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim OpDig As OpenFileDialog
+        OpDig = New OpenFileDialog
+        OpDig.DefaultExt = ".bpa"
+        OpDig.Filter = "BlueprintProject|*.bpa"
+        OpDig.CheckPathExists = True
+        OpDig.InitialDirectory = IO.Path.Combine(SELROVIO_LIB.header.DOC_PATH_BEST & "\EV1000\Projects")
+        If OpDig.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+
+        Dim plantFILE As String = OpDig.FileName
+        ' The new plant takes the id after the highest one in use.
+        Dim newID As Integer = 1
+        For Each p As tPLANT In ProjMan.get_plant_list()
+            If p.plant_id >= newID Then newID = p.plant_id + 1
+        Next
+        Dim newPLANT As New tPLANT(Path.GetFileNameWithoutExtension(plantFILE), plantFILE, newID, False)
+        With ProjMan
+            .load_plant_slu(plantFILE, newPLANT)
+            .load_plant_ecu(plantFILE, newPLANT)
+            .load_plant_kbds(plantFILE, newPLANT)
+            .load_plant_zones(plantFILE, newPLANT)
+            .load_plant_dabs(plantFILE, newPLANT)
+            .load_plant_sd(plantFILE, newPLANT)
+            .load_plant_loop_id(plantFILE, newPLANT)
+        End With
+        newPLANT.fillPE(plantFILE)
+        newPLANT.fillADDR(plantFILE)
+        newPLANT.fillSRC(plantFILE)
+        newPLANT.fillDAB(plantFILE)
+        newPLANT.fillSLU(plantFILE)
+
+        ' The plant must be in ProjMan before its panel is made, which stacks it under the last one.
+        ProjMan.add_plant(newPLANT)
+        Call ObjManager.create_plant_pan(newPLANT, True)
+        Call ObjManager.update_save_button()
     End Sub
     Public Sub show_icon(ByVal small As Boolean)
         ' area pannello
@@ -152,7 +192,7 @@ Public Class BESTLOOP_MAIN
         ' creazione icone
         Dim iPlant As Integer
         With ProjMan
-            For iPlant = 0 To .plant_count - 1
+            For iPlant = 0 To .get_plant_count() - 1
                 Dim myPLANT As tPLANT = ProjMan.get_plant(iPlant)
 
                 ' create icon, control, save positions and control
@@ -174,10 +214,10 @@ Public Class BESTLOOP_MAIN
         End If
     End Sub
     Private Sub choose_best(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim myINFO_CONFIG As New INFO_CONFIG(ProjMan.project_info, False, False)
+        Dim myINFO_CONFIG As New INFO_CONFIG(ProjMan.get_project_info(), False, False)
         Dim res As DialogResult = myINFO_CONFIG.ShowDialog()
         If res = Windows.Forms.DialogResult.OK Then
-            ProjMan.project_info = myINFO_CONFIG.getINFO
+            ProjMan.set_project_info(myINFO_CONFIG.getINFO)
             ObjManager.update_save_button()
         End If
     End Sub
@@ -226,7 +266,7 @@ Public Class BESTLOOP_MAIN
     End Sub
     Private Sub tbtnTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbtnTool.Click
         ' attiva disattiva compilazione se ci sono impianti
-        Dim mylist_tmp As List(Of tPLANT) = ProjMan.plant_list
+        Dim mylist_tmp As List(Of tPLANT) = ProjMan.get_plant_list()
         ' Compile is enabled or disabled each time the tool button is clicked, so it follows the
         ' current plant count. With no plants it stays off.
         If mylist_tmp.Count > 0 Then

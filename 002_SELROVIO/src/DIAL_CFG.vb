@@ -1,8 +1,8 @@
 Imports System.Windows.Forms
 Imports SELROVIO_LIB
 Public Class DIAL_CFG
-    Private meENTRY As sel.tDABENTRY
-    Public Sub New(ByVal cfgSEL As sel.tDABENTRY)
+    Private meENTRY As SelectorModule.tDABENTRY
+    Public Sub New(ByVal cfgSEL As SelectorModule.tDABENTRY)
         InitializeComponent()
         meENTRY = cfgSEL
         SEL_DATA.Text = GetMess(118)
@@ -15,7 +15,7 @@ Public Class DIAL_CFG
         update_destinations()
     End Sub
     '
-    Public Function getResult() As sel.tDABENTRY
+    Public Function getResult() As SelectorModule.tDABENTRY
         Return meENTRY
     End Function
     '
@@ -24,42 +24,42 @@ Public Class DIAL_CFG
         For i = 1 To 999
             ' The entry's own id is added even when it is not in valid_dab_id, so its current
             ' number stays selectable.
-            If ProjMan.valid_dab_id.Contains(i) Or i = meENTRY.id Then
+            If ProjMan.get_valid_dab_id().Contains(i) Or i = meENTRY.get_id() Then
                 SEL_ID_CMB.Items.Add(i)
             End If
         Next
-        SEL_ID_CMB.SelectedItem = meENTRY.id
+        SEL_ID_CMB.SelectedItem = meENTRY.get_id()
     End Sub
     '
     Public Sub update_destinations()
         DEST_CMB.Items.Clear()
-        For Each BusI As Types.BusItem In ProjMan.all_possible_destinations
+        For Each BusI As Types.BusItem In ProjMan.get_all_possible_destinations()
             DEST_CMB.Items.Add(BusI.description)
         Next
         ' Selection matches by description text; an unmatched destination leaves nothing selected,
         ' which save_state rejects.
-        DEST_CMB.SelectedItem = meENTRY.dest
+        DEST_CMB.SelectedItem = meENTRY.get_dest()
     End Sub
     '
     Public Sub save_state()
         ' The destination is checked first, so a missing id leaves dest changed on meENTRY but
         ' nothing stored in the project.
         If DEST_CMB.SelectedIndex >= 0 Then
-            meENTRY.dest = DEST_CMB.SelectedItem.ToString
+            meENTRY.set_dest(DEST_CMB.SelectedItem.ToString)
         Else
             MsgBox(GetMess(122), MsgBoxStyle.Critical)
             Exit Sub
         End If
         If SEL_ID_CMB.SelectedIndex >= 0 Then
-            meENTRY.id = CInt(SEL_ID_CMB.SelectedItem.ToString)
+            meENTRY.set_id(CInt(SEL_ID_CMB.SelectedItem.ToString))
         Else
             MsgBox(GetMess(117), MsgBoxStyle.Critical)
             Exit Sub
         End If
 
-        ProjMan.dab_entry = meENTRY
+        ProjMan.set_dab_entry(meENTRY)
         ' Reset only after storing, and before the lists are rebuilt from it.
-        meENTRY.init(ProjMan.valid_dab_id(0))
+        meENTRY.Initialize(ProjMan.get_valid_dab_id()(0))
         update_sel_id_cmb()
         update_destinations()
 

@@ -21,7 +21,7 @@ Public Class FormStart
         Dim MessageFile As String = Application.StartupPath + "\Messages.eng"
         Dim LType As LanguageType
         Call ReadCurrentLanguage(LType)
-        If LType = LanguageType.Italian Then
+        If LType = LanguageType.ITA Then
             MessageFile = Application.StartupPath + "\Messages.ita"
         End If
         ' GetMess below needs the texts, so stop here without them.
@@ -48,7 +48,7 @@ Public Class FormStart
 
     Public Sub ReadCurrentLanguage(ByRef LType As LanguageType)
         ' English is kept whenever the file is missing, unreadable or holds an unknown code.
-        LType = LanguageType.English
+        LType = LanguageType.ENG
         Try
             Dim reader As StreamReader
             reader = File.OpenText("Startup.cfg")
@@ -65,9 +65,9 @@ Public Class FormStart
             Line = Line.Trim
             Select Case Line
                 Case "ENG"
-                    LType = LanguageType.English
+                    LType = LanguageType.ENG
                 Case "ITA"
-                    LType = LanguageType.Italian
+                    LType = LanguageType.ITA
                 Case Else
                     'Errore
             End Select
@@ -106,7 +106,7 @@ Public Class FormStart
         Dim dlg = New INFO_CONFIG(Nothing, True, False)
         If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Funzioni.ProjMan.setup_project(dlg.getINFO)
-            Funzioni.ProjMan.project_info = dlg.getINFO
+            Funzioni.ProjMan.set_project_info(dlg.getINFO)
             myTempInfoProj = projectFILE
             Me.Visible = False
             ObjManager.start_bestloop(projectFILE, Me)

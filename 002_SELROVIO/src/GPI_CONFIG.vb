@@ -48,17 +48,31 @@ Public Class GPI_CONFIG
         ' The loop configuration offers a different set of first audio types.
         If Not loop_configuration Then
             AUDIO_0.Items.Clear()
-            AUDIO_0.Items.Add(convert_audio_names_type(audioType.wav))
-            AUDIO_0.Items.Add(convert_audio_names_type(audioType.opAudio))
-            AUDIO_0.Items.Add(convert_audio_names_type(audioType.beep))
-            AUDIO_0.Items.Add(convert_audio_names_type(audioType.msgnumx))
+            AUDIO_0.Items.Add(convert_audio_names_type(AudioType.WAVE_FILE))
+            AUDIO_0.Items.Add(convert_audio_names_type(AudioType.ETH))
+            AUDIO_0.Items.Add(convert_audio_names_type(AudioType.BEEP))
+            AUDIO_0.Items.Add(convert_audio_names_type(AudioType.MSG_ZAC_0))
         Else
             AUDIO_0.Items.Clear()
-            AUDIO_0.Items.Add(convert_audio_names_type(audioType.msgnumx))
-            AUDIO_0.Items.Add(convert_audio_names_type(audioType.mix))
-            AUDIO_0.Items.Add(convert_audio_names_type(audioType.voce))
-            AUDIO_0.Items.Add(convert_audio_names_type(audioType.tono))
+            AUDIO_0.Items.Add(convert_audio_names_type(AudioType.MSG_ZAC_0))
+            AUDIO_0.Items.Add(convert_audio_names_type(AudioType.WAVE_ETH))
+            AUDIO_0.Items.Add(convert_audio_names_type(AudioType.MIC))
+            AUDIO_0.Items.Add(convert_audio_names_type(AudioType.TONE))
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Shows the GPI's pack in the form. The audio of slot 0 is selected last, so the play mode
+    ''' it locks wins over the stored one.
+    ''' </summary>
+    Public Sub configure_soundpack()
+        PE_NAME.Text = meGPI.exPack.name
+        alarmCHECK.Checked = meGPI.exPack.isALARM
+        edit_priority_radio()
+        edit_destination_list()
+        edit_volume_equalizer(meGPI.exPack.payload)
+        edit_playmode(meGPI.exPack.payload.playmode, meGPI.DURATION)
+        setAudioPak(meGPI.exPack.payload.seq, 0)
     End Sub
 
     Public Sub setAudioPak(ByVal seq() As audioInfo, ByVal i As Integer)
@@ -80,7 +94,7 @@ Public Class GPI_CONFIG
 
     Public Sub edit_destination_list()
         DEF_DEST_LIST.Items.Clear()
-        Dim target_list = ProjMan.all_possible_destinations
+        Dim target_list = ProjMan.get_all_possible_destinations()
         For i = 0 To target_list.Count - 1
             DEF_DEST_LIST.Items.Add(target_list(i).description)
             ' If no destination key matches, nothing is selected and checkPACK marks the
@@ -218,9 +232,9 @@ Public Class GPI_CONFIG
                 If COMB.Name = "AUDIO_" & i.ToString Then
                     If COMB.SelectedIndex > -1 Then
                         tmpaudio.type = convert_audio_type_names(COMB.SelectedItem.ToString)
-                        ' Only msgnumx, wav and mix keep their file info. Any other type clears
-                        ' both the returned info and the stored info(i).
-                        If tmpaudio.type = audioType.msgnumx Or tmpaudio.type = audioType.wav Or tmpaudio.type = audioType.mix Then
+                        ' Only ZAC messages, wave files and Ethernet waves keep their file info. Any
+                        ' other type clears both the returned info and the stored info(i).
+                        If tmpaudio.type = AudioType.MSG_ZAC_0 Or tmpaudio.type = AudioType.WAVE_FILE Or tmpaudio.type = AudioType.WAVE_ETH Then
                             tmpaudio.info = info(i)
                         Else
                             tmpaudio.info = ""
@@ -246,22 +260,22 @@ Public Class GPI_CONFIG
     Public Function setAUDIO0PAN() As audioType
         setAUDIO0PAN = convert_audio_type_names(AUDIO_0.SelectedItem.ToString)
         Select Case setAUDIO0PAN
-            Case audioType.msgnumx
+            Case AudioType.MSG_ZAC_0
                 LOOP_PAN.Enabled = True
                 INFO_AUDIO_0.Enabled = True
-            Case audioType.beep
+            Case AudioType.BEEP
                 ' Beep forces a single play and locks the loop panel, so the play mode cannot be
                 ' changed.
                 PLAYTIME.Checked = True : PLAY_TIMES.Value = 1
                 LOOP_PAN.Enabled = False
                 INFO_AUDIO_0.Enabled = False
-            Case audioType.mix
+            Case AudioType.WAVE_ETH
                 LOOP_PAN.Enabled = True
                 INFO_AUDIO_0.Enabled = True
-            Case audioType.voce
+            Case AudioType.MIC
                 LOOP_PAN.Enabled = True
                 INFO_AUDIO_0.Enabled = False
-            Case audioType.tono
+            Case AudioType.TONE
                 LOOP_PAN.Enabled = True
                 INFO_AUDIO_0.Enabled = False
         End Select
@@ -299,7 +313,7 @@ Public Class GPI_CONFIG
     End Sub
 
     Public Function getWavINFO(ByVal thisFILE As String) As String
-        Dim wav_repo = ProjMan.get_repo(header.RepoType.wav)
+        Dim wav_repo = ProjMan.get_repo(header.RepoType.SLU_REPO)
         Dim wav_selector As New WAV_CONFIG(wav_repo, thisFILE)
         getWavINFO = ""
         If wav_selector.ShowDialog = DialogResult.OK Then getWavINFO = wav_selector.getWAV
@@ -320,7 +334,7 @@ Public Class GPI_CONFIG
         meGPI.exPack.name = ""
         meGPI.exPack.payload = Nothing
         meGPI.exPack.priority = 5
-        meGPI.exPack.type = header.PackType.msg
+        meGPI.exPack.type = header.PackType.NONE
         ' Abort lets the caller tell a deletion apart from OK or Cancel.
         Me.DialogResult = DialogResult.Abort
     End Sub
@@ -346,7 +360,7 @@ Public Class GPI_CONFIG
             ' The destination key is the text before the first "-" in the list entry, with spaces
             ' removed. For example, "12 - Hall" gives "12".
             meGPI.exPack.destination = DEF_DEST_LIST.SelectedItem.ToString.Split("-"c)(0).Replace(" ", "")
-            If (meGPI.exPack.payload.seq(0).type = audioType.wav Or meGPI.exPack.payload.seq(0).type = audioType.mix) And _
+            If (meGPI.exPack.payload.seq(0).type = AudioType.WAVE_FILE Or meGPI.exPack.payload.seq(0).type = AudioType.WAVE_ETH) And _
                     meGPI.exPack.payload.seq(0).info = "" Then
                 AUDIO_0.ForeColor = Color.Red
                 INFO_AUDIO_0.ForeColor = Color.Red
@@ -359,7 +373,7 @@ Public Class GPI_CONFIG
                     checkPACK = False
                 Else
                     AUDIO_0.ForeColor = Color.Black
-                    If (meGPI.exPack.payload.seq(1).type = audioType.wav Or meGPI.exPack.payload.seq(1).type = audioType.mix) And meGPI.exPack.payload.seq(1).info = "" Then
+                    If (meGPI.exPack.payload.seq(1).type = AudioType.WAVE_FILE Or meGPI.exPack.payload.seq(1).type = AudioType.WAVE_ETH) And meGPI.exPack.payload.seq(1).info = "" Then
                         AUDIO_1.ForeColor = Color.Red
                         INFO_AUDIO_1.ForeColor = Color.Red
                         checkPACK = False
@@ -367,7 +381,7 @@ Public Class GPI_CONFIG
                         AUDIO_1.ForeColor = Color.Black
                         INFO_AUDIO_1.ForeColor = Color.Black
 
-                        If (meGPI.exPack.payload.seq(2).type = audioType.wav Or meGPI.exPack.payload.seq(2).type = audioType.mix) And meGPI.exPack.payload.seq(2).info = "" Then
+                        If (meGPI.exPack.payload.seq(2).type = AudioType.WAVE_FILE Or meGPI.exPack.payload.seq(2).type = AudioType.WAVE_ETH) And meGPI.exPack.payload.seq(2).info = "" Then
                             AUDIO_2.ForeColor = Color.Red
                             INFO_AUDIO_2.ForeColor = Color.Red
                             checkPACK = False

@@ -64,9 +64,9 @@ Public Class GPI_PAN
 
 
         If EN_GPI.Checked Then
-            gpiCfg.ENABLE = GPIEN.EN
+            gpiCfg.ENABLE = GPIEN.ENABLED
         Else
-            gpiCfg.ENABLE = GPIEN.DISEN
+            gpiCfg.ENABLE = GPIEN.DISABLED
         End If
 
         ' The stored value is the item position, so the list order defines it; with nothing
@@ -128,7 +128,7 @@ Public Class GPI_PAN
             gpiCFG = myCFGGPI.getGPI
             ' A confirmed dialog always leaves the input enabled, whatever the dialog returned for
             ' ENABLE.
-            gpiCFG.ENABLE = GPIEN.EN
+            gpiCFG.ENABLE = GPIEN.ENABLED
             If gpiID = 0 Then
                 meGPI0 = gpiCFG
             Else
@@ -158,22 +158,22 @@ Public Class GPI_PAN
 
         'eventuale checkbox gpio
         CtrlNAME = String.Format("EN_GPI_{0}", gpiID)
-        DirectCast(PAN_GPI.Controls(CtrlNAME), CheckBox).Checked = GPI_CFG.ENABLE = GPIEN.EN
+        DirectCast(PAN_GPI.Controls(CtrlNAME), CheckBox).Checked = GPI_CFG.ENABLE = GPIEN.ENABLED
 
         CtrlNAME = String.Format("GPI_{0}_TRIG", gpiID)
-        PAN_GPI.Controls(CtrlNAME).Enabled = GPI_CFG.ENABLE = GPIEN.EN
+        PAN_GPI.Controls(CtrlNAME).Enabled = GPI_CFG.ENABLE = GPIEN.ENABLED
 
         ' TRIGGER and MODE are used as item indexes and must be 0 or 1, the two items each list
         ' holds; other values make SelectedIndex throw.
         DirectCast(PAN_GPI.Controls(CtrlNAME), ComboBox).SelectedIndex = CInt(GPI_CFG.TRIGGER)
 
         CtrlNAME = String.Format("GPI_{0}_MODE", gpiID)
-        PAN_GPI.Controls(CtrlNAME).Enabled = GPI_CFG.ENABLE = GPIEN.EN
+        PAN_GPI.Controls(CtrlNAME).Enabled = GPI_CFG.ENABLE = GPIEN.ENABLED
 
         DirectCast(PAN_GPI.Controls(CtrlNAME), ComboBox).SelectedIndex = CInt(GPI_CFG.MODE)
 
         CtrlNAME = String.Format("GPI_{0}_BRW", gpiID)
-        PAN_GPI.Controls(CtrlNAME).Enabled = GPI_CFG.ENABLE = GPIEN.EN
+        PAN_GPI.Controls(CtrlNAME).Enabled = GPI_CFG.ENABLE = GPIEN.ENABLED
 
     End Sub
 
@@ -201,7 +201,7 @@ Public Class GPI_PAN
                 GPI_1_BRW_Click(Nothing, Nothing)
             End If
         Else
-            GPI_CFG.ENABLE = GPIEN.DISEN
+            GPI_CFG.ENABLE = GPIEN.DISABLED
 
             If ID = 0 Then
                 meGPI0 = GPI_CFG

@@ -33,7 +33,7 @@ Public Class GRP_CFG
         zoneTREE.Nodes.Clear()
 
 
-        For j As Integer = 0 To (SELROVIO_LIB.Funzioni.ProjMan.plant_count - 1)
+        For j As Integer = 0 To (SELROVIO_LIB.Funzioni.ProjMan.get_plant_count() - 1)
             Dim zona As List(Of String) = SELROVIO_LIB.Funzioni.ProjMan.get_plant(j).zone.Item(SELROVIO_LIB.Funzioni.ProjMan.get_plant(j).plant_name)
             zona.Sort()
 

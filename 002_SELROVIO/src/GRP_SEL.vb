@@ -36,7 +36,7 @@ Partial Public Class GRP_SEL
 
         ' Groups are copied into a new list so sorting leaves the order of ProjMan.user_groups
         ' unchanged.
-        For Each USER_GRP As grp.tGRP In Funzioni.ProjMan.user_groups
+        For Each USER_GRP As grp.tGRP In Funzioni.ProjMan.get_user_groups()
             USER_GRP_LIST.Add(USER_GRP)
         Next
 
@@ -88,6 +88,27 @@ Partial Public Class GRP_SEL
             Funzioni.ProjMan.update_user_group_proj(updatedGRP)
         End If
         ' Rebuilt after every edit so a renamed group shows and stays sorted.
+        populate_list_view()
+    End Sub
+
+    Private Sub new_group(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim newGRP As New grp.tGRP
+        newGRP.fakebus = Funzioni.ProjMan.get_new_user_group_address()
+        ' GRP_CFG reads the members, so the list must exist even while empty.
+        newGRP.clear_members()
+
+        Dim editGRP As New GRP_CFG(newGRP)
+        If editGRP.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Funzioni.ProjMan.add_user_group(editGRP.returnGRP())
+            ObjManager.update_save_button()
+        End If
+        populate_list_view()
+    End Sub
+
+    Private Sub del_group(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' The button is enabled only while a group is selected, so meGRP holds it.
+        Funzioni.ProjMan.remove_user_group(meGRP)
+        ObjManager.update_save_button()
         populate_list_view()
     End Sub
 

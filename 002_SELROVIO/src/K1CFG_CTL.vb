@@ -1,16 +1,16 @@
 Imports SELROVIO_LIB
 
 Public Class K1CFG_CTL
-    Dim meKBD As kbd.tKBD
+    Dim meKBD As KeyboardModule.Keyboard
     Dim eq As Types.audioBUS
     Dim volVECT() As SByte = New SByte() {-32, -24, -16, -8, -7, _
                                                  -6, -5, -4, -3, -2, _
                                                  -1, 0, 2, 4} 'BUS VOL
     Dim toneVECT() As SByte = New SByte() {-8, -6, -4, -2, 0, 2, 4, 6, 8} 'BUS VOL
     Dim impianto As plant.tPLANT
-    Public Event result(ByVal dr As DialogResult, ByVal kbd As kbd.tKBD)
+    Public Event result(ByVal dr As DialogResult, ByVal kbd As KeyboardModule.Keyboard)
 
-    Public Sub New(ByVal cfgKBD As kbd.tKBD, ByVal imp As plant.tPLANT)
+    Public Sub New(ByVal cfgKBD As KeyboardModule.Keyboard, ByVal imp As plant.tPLANT)
 
         MyBase.New()
         'Load language for this child form
@@ -43,13 +43,13 @@ Public Class K1CFG_CTL
         EnableEqualizer()
 
         ' Bus values other than "0" or "1" leave both radios unchecked.
-        Me.KBD_BUS_0.Checked = (meKBD.bus = "0")
-        Me.KBD_BUS_1.Checked = (meKBD.bus = "1")
+        Me.KBD_BUS_0.Checked = (meKBD.get_bus() = "0")
+        Me.KBD_BUS_1.Checked = (meKBD.get_bus() = "1")
         Me.MIC_CHECK.Checked = meKBD.checkMIC
         Me.KBD_NAME.Text = meKBD.name
 
         populate_tree()
-        update_valid_addresses(meKBD.id)
+        update_valid_addresses(meKBD.get_id())
 
         update_buttons()
     End Sub
@@ -67,10 +67,10 @@ Public Class K1CFG_CTL
                 .Name = (j + 1).ToString
                 'ricordiamoci che devo mandare indicazioni al master con j+1 ma se utilizzo la struct devo usare j
                 Select Case meKBD.keys(j).type
-                    Case header.KeyType.NOKEY
+                    Case header.KeyType.NONE
                         .Text = Funzioni.GetMess(212)
-                    ' Radio keys show ALL instead of a destination name.
-                    Case header.KeyType.RADIO
+                    ' ALL keys show ALL instead of a destination name.
+                    Case header.KeyType.ALL_KEY
                         '--- è un collegamento ---
                         .Text = (j + 1).ToString + " - " + meKBD.keys(j).exPACK.name + " - ALL"
                         .Nodes.AddRange(get_tree(meKBD.keys(j).exPACK.payload))
@@ -86,7 +86,7 @@ Public Class K1CFG_CTL
         Dim audio(2) As TreeNode
         For f = 0 To 2
             Dim s As exec_pack.audioInfo = snd.seq(f)
-            If s.type = header.AudioType.NONE_type Then
+            If s.type = header.AudioType.NONE Then
                 ' When the first sound is NONE this shrinks to audio(-1), an empty array, so the
                 ' key node gets no children. Example: types A, B, NONE give f = 2 and two nodes.
                 ReDim Preserve audio(f - 1)
@@ -101,7 +101,7 @@ Public Class K1CFG_CTL
     Sub update_valid_addresses(ByVal identificativo As String)
         'l'ID prescelto va tolto dall'elenco per poi reinserirlo
         '(serve a togliere gli indirizzi utilizzati)
-        Dim lista As List(Of kbd.tKBD) = Me.impianto.tastiere
+        Dim lista As List(Of KeyboardModule.Keyboard) = Me.impianto.tastiere
         Dim idEsistente As Boolean
         KBD_BUS_ID.Items.Clear()
         ' Offers addresses 1 to 54, minus those used by other keyboards. The station's own id
@@ -110,7 +110,7 @@ Public Class K1CFG_CTL
         For i = 1 To 54
             idEsistente = False
             For j = 0 To lista.Count - 1
-                If CInt(lista(j).id) = i And CInt(lista(j).id) <> CInt(identificativo) Then
+                If CInt(lista(j).get_id()) = i And CInt(lista(j).get_id()) <> CInt(identificativo) Then
                     '...indirizzo già in uso quindi questo id non lo metto
                     idEsistente = True
                 End If
@@ -130,10 +130,10 @@ Public Class K1CFG_CTL
 
     Private Sub save_state(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KBD_OK_BUT.Click
         ' If neither radio is checked, bus keeps its loaded value.
-        If Me.KBD_BUS_0.Checked Then Me.meKBD.bus = "0"
-        If Me.KBD_BUS_1.Checked Then Me.meKBD.bus = "1"
+        If Me.KBD_BUS_0.Checked Then Me.meKBD.set_bus("0")
+        If Me.KBD_BUS_1.Checked Then Me.meKBD.set_bus("1")
 
-        Me.meKBD.id = Me.KBD_BUS_ID.SelectedItem.ToString
+        Me.meKBD.set_id(Me.KBD_BUS_ID.SelectedItem.ToString)
 
         ' Only sets the flag. An unchecked box leaves the stored value as it was.
         If Me.MIC_CHECK.Checked Then Me.meKBD.checkMIC = True
@@ -172,10 +172,10 @@ Public Class K1CFG_CTL
     End Sub
 
     Function keyCONFIG(ByVal i As Integer) As DialogResult
-        Dim tasto As kbd.tKey = Me.meKBD.keys(i)
+        Dim tasto As KeyboardModule.tKey = Me.meKBD.keys(i)
 
         'Controllo: se NODO è master
-        If tasto.type = header.KeyType.NOKEY Then
+        If tasto.type = header.KeyType.NONE Then
             ' An empty key can only be configured on a master plant.
             If Not impianto.ismaster Then
                 MessageBox.Show(Funzioni.GetMess(403), Funzioni.GetMess(402), _
@@ -183,9 +183,9 @@ Public Class K1CFG_CTL
                 Return Windows.Forms.DialogResult.Cancel
             Else
                 ' A new key starts as a single pack before the dialog opens.
-                tasto.exPACK.init_pack(header.PackType.SINGLE, False)
+                tasto.exPACK.init_pack(header.PackType.SOUND_PACKET, False)
                 'altrimenti per default il comportamento è come prima senza differenze
-                Dim KCFG As New KEY_CONFIG(tasto, True, impianto, "")
+                Dim KCFG As New KEY_CONFIG(tasto, True, impianto)
                 KCFG.ShowDialog()
                 Select Case KCFG.DialogResult
                     Case Windows.Forms.DialogResult.OK
@@ -202,7 +202,7 @@ Public Class K1CFG_CTL
             End If
         Else
             'Tutti gli audio e le radio che abbiano in coda qualsiasi cosa tranne l'equalizer
-            If tasto.type = header.KeyType.AUDIO Or tasto.type = header.KeyType.RADIO Or tasto.type = header.KeyType.MULTIDESTINATION Then
+            If tasto.type = header.KeyType.MESSAGE_KEY Or tasto.type = header.KeyType.ALL_KEY Or tasto.type = header.KeyType.ETH_KEY Then
                 Dim KCFG As New KEY_CONFIG(tasto, True, impianto)
                 KCFG.ShowDialog()
                 Select Case KCFG.DialogResult
@@ -230,6 +230,11 @@ Public Class K1CFG_CTL
         End If
     End Function
 
+    Sub update_buttons()
+        ' The key button shows the name of the pack its key sends, empty while it is not configured.
+        K_BUT_1.Text = meKBD.keys(0).exPACK.name
+    End Sub
+
     Private Sub show_dropdown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles K_BUT_1.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
             'ricavo il numero della KEY che sta alla fine del Name
@@ -240,9 +245,9 @@ Public Class K1CFG_CTL
 
     Private Sub kmnuDelKey_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles kmnuDelKey.Click
         Dim ndx As Integer = 0
-        Dim k0 As kbd.tKey = meKBD.keys(ndx)
+        Dim k0 As KeyboardModule.tKey = meKBD.keys(ndx)
         'Eliminazione di effetto
-        If k0.type = header.KeyType.CLICKEFFECT Then
+        If k0.type = header.KeyType.NONE Then
             MsgBox(Funzioni.GetMess(395), MsgBoxStyle.Exclamation)
         Else
             If MsgBox(Funzioni.GetMess(108), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical) = MsgBoxResult.Ok Then

@@ -1,5 +1,5 @@
 Public Class K6CFG_CTL
-    Dim meKBD As SELROVIO_LIB.kbd.tKBD 'istanza della tastiera da configurare
+    Dim meKBD As SELROVIO_LIB.KeyboardModule.Keyboard 'istanza della tastiera da configurare
     Dim impianto As SELROVIO_LIB.plant.tPLANT 'istanza dell'impianto di cui fa parte la tastiera configurata
     Dim tasto_premuto As Integer 'memorizza l'ultimo tasto premuto per configurazione
 
@@ -7,9 +7,9 @@ Public Class K6CFG_CTL
     ''' Raised with OK or Cancel and the same meKBD instance. Key edits are already written to meKBD
     ''' and the project by then, so Cancel does not undo them.
     ''' </summary>
-    Public Event result(ByVal dr As DialogResult, ByVal kbd As SELROVIO_LIB.kbd.tKBD)
+    Public Event result(ByVal dr As DialogResult, ByVal kbd As SELROVIO_LIB.KeyboardModule.Keyboard)
 
-    Public Sub New(ByVal cfgKBD As SELROVIO_LIB.kbd.tKBD, ByVal imp As SELROVIO_LIB.plant.tPLANT)
+    Public Sub New(ByVal cfgKBD As SELROVIO_LIB.KeyboardModule.Keyboard, ByVal imp As SELROVIO_LIB.plant.tPLANT)
         ' Chiamata richiesta da Progettazione Windows Form.
         Me.InitializeComponent()
 
@@ -36,8 +36,8 @@ Public Class K6CFG_CTL
         ' valid.
         Me.EnableEqualizer()
 
-        KBD_BUS_0.Checked = meKBD.bus = "0"
-        KBD_BUS_1.Checked = meKBD.bus = "1"
+        KBD_BUS_0.Checked = meKBD.get_bus() = "0"
+        KBD_BUS_1.Checked = meKBD.get_bus() = "1"
 
         Me.MIC_CHECK.Checked = meKBD.checkMIC
 
@@ -50,7 +50,7 @@ Public Class K6CFG_CTL
         update_buttons()
 
         'popolazione combobox indirizzi
-        update_valid_addresses(meKBD.id)
+        update_valid_addresses(meKBD.get_id())
     End Sub
 
     Public Sub populate_tree()
@@ -100,14 +100,14 @@ Public Class K6CFG_CTL
     ''' list has 5 but not 3. Every id must be numeric, or CInt throws.
     ''' </summary>
     Public Sub update_valid_addresses(ByVal identificativo As String)
-        Dim kbds As List(Of SELROVIO_LIB.kbd.tKBD) = impianto.tastiere
+        Dim kbds As List(Of SELROVIO_LIB.KeyboardModule.Keyboard) = impianto.tastiere
 
         Me.KBD_BUS_ID.Items.Clear()
         Dim exist As Boolean
         For i As Integer = 1 To 54
             exist = False
             For j As Integer = 0 To kbds.Count - 1
-                If CInt(kbds(j).id) = i And CInt(kbds(j).id) <> CInt(identificativo) Then
+                If CInt(kbds(j).get_id()) = i And CInt(kbds(j).get_id()) <> CInt(identificativo) Then
                     exist = True
                 End If
             Next
@@ -130,14 +130,14 @@ Public Class K6CFG_CTL
 
         ' If neither radio button is checked, the bus stays unchanged.
         If (Me.KBD_BUS_0.Checked) Then 'BUS_0
-            meKBD.bus = "0"
+            meKBD.set_bus("0")
         End If
         If (Me.KBD_BUS_1.Checked) Then 'BUS_1 
-            meKBD.bus = "1"
+            meKBD.set_bus("1")
         End If
 
         'bus id
-        meKBD.id = KBD_BUS_ID.SelectedItem.ToString()
+        meKBD.set_id(KBD_BUS_ID.SelectedItem.ToString())
 
         'mic control
         If Me.MIC_CHECK.Checked Then
@@ -187,13 +187,13 @@ Public Class K6CFG_CTL
     End Sub
 
     Public Function keyCONFIG(ByVal i As Integer) As System.Windows.Forms.DialogResult
-        Dim tmp_key As SELROVIO_LIB.kbd.tKey 'appoggio per configurazione tasto
+        Dim tmp_key As SELROVIO_LIB.KeyboardModule.tKey 'appoggio per configurazione tasto
         tmp_key = meKBD.keys(i)
         ' Type 0 keys can be set up only on a master plant. Otherwise the user gets a warning and
         ' Cancel is returned.
         If tmp_key.type = 0 Then 'chiamata master
             If impianto.ismaster Then
-                tmp_key.exPACK.init_pack(SELROVIO_LIB.header.PackType.exPack, False)
+                tmp_key.exPACK.init_pack(SELROVIO_LIB.header.PackType.SOUND_PACKET, False)
                 Dim cfg As New KEY_CONFIG(tmp_key, True, impianto)
                 cfg.ShowDialog() 'visualizza finestra di configurazione
                 Dim dresult As System.Windows.Forms.DialogResult = cfg.DialogResult
@@ -245,11 +245,19 @@ Public Class K6CFG_CTL
         End If
     End Function
 
+    Sub update_buttons()
+        ' Button K_BUT_n shows the name of the pack key n - 1 sends, empty while it is not
+        ' configured.
+        For i As Integer = 0 To 6
+            Me.Controls.Find("K_BUT_" & (i + 1).ToString(), True)(0).Text = meKBD.keys(i).exPACK.name
+        Next
+    End Sub
+
     'MANAGE DROP DOWN MENU
     Private Sub kmnuDelKey_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kmnuDelKey.Click
 
         Dim i = tasto_premuto
-        Dim keyTMP As SELROVIO_LIB.kbd.tKey = meKBD.keys(i)
+        Dim keyTMP As SELROVIO_LIB.KeyboardModule.tKey = meKBD.keys(i)
         ' Only type 7 keys can have their configuration removed from this menu.
         If Not keyTMP.type = 7 Then
             MsgBox(SELROVIO_LIB.Funzioni.GetMess(395), MsgBoxStyle.Exclamation) 'can not erase configuration

@@ -1,14 +1,14 @@
-Imports SELROVIO_LIB.kbd
+Imports SELROVIO_LIB.KeyboardModule
 Imports SELROVIO_LIB.Funzioni
 Imports SELROVIO_LIB.plant
 Public Class KBD1_PAN
-    Dim meKBD As tKBD
+    Dim meKBD As Keyboard
     Dim myCFGKBD As KBD1_CONFIG
 
     Dim position As Integer
     Dim plant_position As Integer
     Dim impianto As tPLANT
-    Public Sub New(ByVal kbdCFG As tKBD, ByVal p As Integer, ByVal p_p As Integer, ByVal imp As tPLANT)
+    Public Sub New(ByVal kbdCFG As Keyboard, ByVal p As Integer, ByVal p_p As Integer, ByVal imp As tPLANT)
 
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
@@ -21,7 +21,7 @@ Public Class KBD1_PAN
     End Sub
 
     Sub update_panel()
-        Me.BUS_FRONT_LAB.Text = "BUS " & meKBD.busid
+        Me.BUS_FRONT_LAB.Text = "BUS " & meKBD.get_busid()
         Me.NAME_FRONT_LAB.Text = meKBD.name
     End Sub
 

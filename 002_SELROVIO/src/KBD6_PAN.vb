@@ -1,13 +1,13 @@
-Imports SELROVIO_LIB.kbd
+Imports SELROVIO_LIB.KeyboardModule
 Imports SELROVIO_LIB.Funzioni
 Imports SELROVIO_LIB.plant
 Public Class KBD6_PAN
-    Dim meKBD As tKBD
+    Dim meKBD As Keyboard
     Dim myCFGKBD As KBD6_CONFIG
     Dim impianto As tPLANT
     Dim position As Integer
     Dim plant_position As Integer
-    Public Sub New(ByVal kbdCFG As tKBD, ByVal p As Integer, ByVal p_p As Integer, ByVal imp As tPLANT)
+    Public Sub New(ByVal kbdCFG As Keyboard, ByVal p As Integer, ByVal p_p As Integer, ByVal imp As tPLANT)
 
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
@@ -20,7 +20,7 @@ Public Class KBD6_PAN
     End Sub
 
     Sub update_panel()
-        Me.BUS_FRONT_LAB.Text = "BUS " & meKBD.busid
+        Me.BUS_FRONT_LAB.Text = "BUS " & meKBD.get_busid()
         Me.NAME_FRONT_LAB.Text = meKBD.name
     End Sub
 

@@ -1,12 +1,12 @@
-Imports SELROVIO_LIB.kbd
+Imports SELROVIO_LIB.KeyboardModule
 Imports SELROVIO_LIB.Funzioni
 Imports SELROVIO_LIB.plant
 
 Public Class KBDD_CONFIG
-    Dim mekbd As tKBD
+    Dim mekbd As Keyboard
     Dim kbd_Cfg As KDCFG_CTL
     Dim impianto As tPLANT
-    Public Sub New(ByVal cfgkbd As tKBD, ByVal imp As tPLANT)
+    Public Sub New(ByVal cfgkbd As Keyboard, ByVal imp As tPLANT)
         InitializeComponent()
         mekbd = cfgkbd
         impianto = imp
@@ -19,7 +19,7 @@ Public Class KBDD_CONFIG
         Me.Controls.Add(kbd_Cfg)
         Me.Text = "BMD-VA  " & mekbd.name
     End Sub
-    Public Function getKBD() As tKBD
+    Public Function getKBD() As Keyboard
         getKBD = mekbd
     End Function
 
@@ -27,7 +27,7 @@ Public Class KBDD_CONFIG
     ''' Setting DialogResult closes the modal dialog. Only OK replaces the stored keypad, so after
     ''' Cancel getKBD returns the keypad passed in.
     ''' </summary>
-    Private Sub kbd_CFG_result(ByVal dr As Windows.Forms.DialogResult, ByVal kbd As tKBD)
+    Private Sub kbd_CFG_result(ByVal dr As Windows.Forms.DialogResult, ByVal kbd As Keyboard)
         If dr = DialogResult.OK Then mekbd = kbd
         Me.DialogResult = dr
     End Sub

@@ -1,13 +1,13 @@
 Imports SELROVIO_LIB
 
 Public Class KBDVFF_PAN
-    Private meKBD As SELROVIO_LIB.kbd.tKBD
+    Private meKBD As SELROVIO_LIB.KeyboardModule.Keyboard
     Private myCFGKBD As KBD1_CONFIG
     Private position As Integer
     Private plant_position As Integer
     Private impianto As plant.tPLANT
 
-    Public Sub New(ByVal kbdCFG As kbd.tKBD, ByVal p As Integer, ByVal p_p As Integer, ByVal imp As plant.tPLANT)
+    Public Sub New(ByVal kbdCFG As KeyboardModule.Keyboard, ByVal p As Integer, ByVal p_p As Integer, ByVal imp As plant.tPLANT)
 
         ' This call is required by the designer.
         InitializeComponent()
@@ -21,7 +21,7 @@ Public Class KBDVFF_PAN
     End Sub
 
     Public Sub update_panel()
-        BUS_FRONT_LAB.Text = "BUS " & meKBD.busid
+        BUS_FRONT_LAB.Text = "BUS " & meKBD.get_busid()
         NAME_FRONT_LAB.Text = meKBD.name
     End Sub
     Public Function setCONFIG() As System.Windows.Forms.DialogResult

@@ -25,7 +25,7 @@ Public Class KBD_VIEW
         For i = 0 To impianto.tastiere.Count - 1
             ObjManager.create_kbd_pan(impianto.tastiere.Item(i), i, ProjMan.get_indice_impianto(impianto), impianto)
         Next
-        ObjManager.create_slu_pan(impianto.slu, impianto.ismaster)
+        ObjManager.create_slu_pan(impianto.get_slu(), impianto.ismaster)
         If impianto.lista_ecu.Count > 0 Then
             For i3 = 0 To impianto.lista_ecu.Count - 1
                 ObjManager.create_ecu_pan(impianto.lista_ecu.Item(i3))

@@ -6,9 +6,9 @@ Partial Public Class KDCFG_CTL
     ''' <summary>
     ''' Raised with OK from save_state and with Cancel from the cancel button, carrying meKBD.
     ''' </summary>
-    Public Event result(ByVal dr As DialogResult, kbd As kbd.tKBD)
+    Public Event result(ByVal dr As DialogResult, kbd As KeyboardModule.Keyboard)
 
-    Private meKBD As kbd.tKBD
+    Private meKBD As KeyboardModule.Keyboard
     Private impianto As plant.tPLANT
     Private tasto_premuto As Integer
 
@@ -19,7 +19,7 @@ Partial Public Class KDCFG_CTL
         InitializeComponent()
 
     End Sub
-    Public Sub New(cfgKBD As kbd.tKBD, imp As plant.tPLANT)
+    Public Sub New(cfgKBD As KeyboardModule.Keyboard, imp As plant.tPLANT)
         Me.New()
 
         ' set label
@@ -39,13 +39,13 @@ Partial Public Class KDCFG_CTL
         impianto = imp
         ' meKBD and impianto must be set before these calls, which read them.
         EnableEqualizer()
-        KBD_BUS_0.Checked = (meKBD.bus = "0")
-        KBD_BUS_1.Checked = (meKBD.bus = "1")
+        KBD_BUS_0.Checked = (meKBD.get_bus() = "0")
+        KBD_BUS_1.Checked = (meKBD.get_bus() = "1")
         MIC_CHECK.Checked = meKBD.checkMIC
         KBD_NAME.Text = meKBD.name
         populate_tree()
         update_buttons()
-        update_valid_addresses(meKBD.id)
+        update_valid_addresses(meKBD.get_id())
     End Sub
     Sub EnableEqualizer()
         ' The equalizer is editable only while at least one key is valid, so this is rechecked
@@ -64,12 +64,12 @@ Partial Public Class KDCFG_CTL
             With k
                 .Name = (n + 1).ToString
                 Select Case meKBD.keys(n).type
-                    Case KeyType.KEY_NULL
+                    Case KeyType.NONE
                         .Text = Funzioni.GetMess(212)
-                    Case KeyType.KEY_SOUND
+                    Case KeyType.ALL_KEY
                         .Text = (n + 1).ToString & " - " & meKBD.keys(n).exPACK.name & " - ALL"
                         .Nodes.AddRange(get_tree(meKBD.keys(n).exPACK.payload))
-                    Case KeyType.KEY_DIALER
+                    Case KeyType.DIALER_KEY
                         .Text = "DIALER - " & meKBD.keys(n).exPACK.name
                         .Nodes.AddRange(get_tree(meKBD.keys(n).exPACK.payload))
                     Case Else
@@ -88,7 +88,7 @@ Partial Public Class KDCFG_CTL
         Dim sss(2) As TreeNode
         For n = 0 To 2
             Dim x As exec_pack.audioInfo = snd.seq(n)
-            If x.type = AudioType.AUDIO_NULL Then
+            If x.type = AudioType.NONE Then
                 ' Trims to the sounds before the null one: a null at slot 2 leaves 2 nodes, a null
                 ' at slot 0 gives an empty array.
                 ReDim Preserve sss(n - 1)
@@ -102,7 +102,7 @@ Partial Public Class KDCFG_CTL
 
         'ّ rileva gli identificativi n uso
         ' ه popola la comboBox affinché l'utente possa scegliere un identificativo non in uso
-        Dim kkk As List(Of kbd.tKBD) = impianto.tastiere
+        Dim kkk As List(Of KeyboardModule.Keyboard) = impianto.tastiere
         KBD_BUS_ID.Items.Clear()
         Dim usato As Boolean
         ' Offers bus IDs 1 to 54 except those used by other keyboards; this keyboard's own ID
@@ -111,7 +111,7 @@ Partial Public Class KDCFG_CTL
             usato = False
             For index = 0 To kkk.Count - 1
                 ' CInt throws if any stored id is not numeric.
-                If CInt(kkk(index).id) = ID And CInt(kkk(index).id) <> CInt(identificativo) Then
+                If CInt(kkk(index).get_id()) = ID And CInt(kkk(index).get_id()) <> CInt(identificativo) Then
                     usato = True
                 End If
             Next
@@ -132,12 +132,12 @@ Partial Public Class KDCFG_CTL
         ' ه aggiorna impianto in memoria
         ' ُ aggiorna lo stato del project manager
         If KBD_BUS_0.Checked Then
-            meKBD.bus = "0"
+            meKBD.set_bus("0")
         End If
         If KBD_BUS_1.Checked Then
-            meKBD.bus = "1"
+            meKBD.set_bus("1")
         End If
-        meKBD.id = KBD_BUS_ID.SelectedItem.ToString
+        meKBD.set_id(KBD_BUS_ID.SelectedItem.ToString)
         If MIC_CHECK.Checked Then
             meKBD.checkMIC = True
         End If
@@ -168,6 +168,48 @@ Partial Public Class KDCFG_CTL
         update_buttons()
 
     End Sub
+    Function keyCONFIG(i As Integer) As DialogResult
+        Dim tasto As KeyboardModule.tKey = meKBD.keys(i)
+        ' As on the other keyboards, an empty key can be set up only on a master plant, and then
+        ' as a loop key; loop keys are edited as such, the others keep the plant's own setup.
+        If tasto.type = KeyType.NONE Then
+            If Not impianto.ismaster Then
+                MessageBox.Show(Funzioni.GetMess(403), Funzioni.GetMess(402), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Return DialogResult.Cancel
+            End If
+            tasto.exPACK.init_pack(PackType.SOUND_PACKET, False)
+        End If
+        Dim loop_key As Boolean = tasto.type = KeyType.NONE Or tasto.type = KeyType.ETH_KEY Or tasto.type = KeyType.CMD_KEY Or tasto.type = KeyType.ALARM_KEY
+        Dim KCFG As New KEY_CONFIG(tasto, loop_key, impianto)
+        KCFG.ShowDialog()
+        Dim ris As DialogResult = KCFG.DialogResult
+        If Not loop_key Then
+            ' The key is stored and saving enabled whatever the dialog returned.
+            ris = DialogResult.OK
+            ObjManager.update_save_button()
+            meKBD.set_key(i, KCFG.returnKEY)
+        ElseIf ris = DialogResult.OK Then
+            ' Saving is enabled only when the returned key differs.
+            If Not tasto.Equals(KCFG.returnKEY()) Then ObjManager.update_save_button()
+            meKBD.set_key(i, KCFG.returnKEY)
+        ElseIf ris = DialogResult.Abort Then
+            ' Abort is a deleted key: it is always stored.
+            ObjManager.update_save_button()
+            meKBD.set_key(i, KCFG.returnKEY)
+        End If
+        KCFG.Dispose()
+        Return ris
+    End Function
+
+    Sub update_buttons()
+        ' The message buttons and the dialer button show the name of the pack their key sends,
+        ' empty while it is not configured.
+        K_BUT_1.Text = meKBD.keys(0).exPACK.name
+        K_BUT_2.Text = meKBD.keys(1).exPACK.name
+        K_BUT_3.Text = meKBD.keys(2).exPACK.name
+        PCK_SEL_BUT.Text = meKBD.keys(4).exPACK.name
+    End Sub
+
     Private Sub show_dropdown(sender As Object, e As MouseEventArgs) Handles K_BUT_1.MouseDown, K_BUT_2.MouseDown, K_BUT_3.MouseDown
         If e.Button = MouseButtons.Right Then
             Dim dm As String = CType(sender, Button).Name
@@ -181,9 +223,9 @@ Partial Public Class KDCFG_CTL
 
     Private Sub kmnuDelKey_Click(sender As Object, e As EventArgs) Handles kmnuDelKey.Click
         Dim indice As Integer = tasto_premuto
-        Dim exK As kbd.tKey = meKBD.keys(indice)
+        Dim exK As KeyboardModule.tKey = meKBD.keys(indice)
         ' An unconfigured key has nothing to clear.
-        If exK.type = KeyType.KEY_NULL Then
+        If exK.type = KeyType.NONE Then
             MsgBox(Funzioni.GetMess(395), MsgBoxStyle.Exclamation)
             Exit Sub
         End If
@@ -203,7 +245,7 @@ Partial Public Class KDCFG_CTL
     End Sub
 
     Private Sub AB_SHOW_BUT_Click(sender As Object, e As EventArgs) Handles AB_SHOW_BUT.Click
-        Dim exP As kbd.tKey = meKBD.keys(4)
+        Dim exP As KeyboardModule.tKey = meKBD.keys(4)
         Dim dialSel As New DIAL_SEL(True, Me.impianto)
         dialSel.ShowDialog()
         dialSel.Dispose()

@@ -1,12 +1,12 @@
 Imports SELROVIO_LIB
 
 Public Class KEY_CONFIG
-    Dim meKEY As kbd.tKey
+    Dim meKEY As KeyboardModule.tKey
     Dim info(2) As String 'whould've been nice to have as root level attribute of tKey but made more sense like this
     Dim loop_configuration As Boolean
     Dim impianto As plant.tPLANT
 
-    Sub New(ByVal cfgK As kbd.tKey, ByVal loop_c As Boolean, ByVal imp As plant.tPLANT)
+    Sub New(ByVal cfgK As KeyboardModule.tKey, ByVal loop_c As Boolean, ByVal imp As plant.tPLANT)
         InitializeComponent()
 
         'parte immagine
@@ -49,7 +49,7 @@ Public Class KEY_CONFIG
     End Sub
     Public Function getWavINFO(ByVal thisFILE As String) As String
         Dim ris As String = ""
-        Dim thisREPO As sd.tREPO = Funzioni.ProjMan.get_repo(header.RepoType.WAV)
+        Dim thisREPO As SdCardModule.tREPO = Funzioni.ProjMan.get_repo(header.RepoType.SLU_REPO)
         Dim cfgSET As WAV_CONFIG = New WAV_CONFIG(thisREPO, thisFILE)
         If cfgSET.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ris = cfgSET.getWAV()
@@ -58,26 +58,26 @@ Public Class KEY_CONFIG
         Return ris
     End Function
     Public Sub fill_audio0()
-        If meKEY.type = header.KeyType.comm Then
+        If meKEY.type = header.KeyType.DIALER_KEY Then
             AUDIO_0.Items.Clear()
-            AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.NOMINAL))
-            AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.RADIO))
+            AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.WAVE_FILE))
+            AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.MIC))
         Else
             If Not loop_configuration Then
                 AUDIO_0.Items.Clear()
-                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.NOMINAL))
-                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.RADIO))
-                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.LOOP_PLAY))
-                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.ALARM))
+                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.WAVE_FILE))
+                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.MIC))
+                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.ETH))
+                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.MSG_ZAC_0))
             Else
                 AUDIO_0.Items.Clear()
-                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.LOOP_PLAY))
-                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.ALARM))
-                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.RECORDING))
+                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.ETH))
+                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.MSG_ZAC_0))
+                AUDIO_0.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.WAVE_ETH))
             End If
         End If
     End Sub
-    Public Function returnKEY() As kbd.tKey
+    Public Function returnKEY() As KeyboardModule.tKey
         Return meKEY
     End Function
     Public Sub setAudioPak(ByVal seq As exec_pack.audioInfo(), ByVal i As Integer)
@@ -107,18 +107,18 @@ Public Class KEY_CONFIG
     Public Sub edit_destination_list()
 
         DEF_DEST_LIST.Items.Clear()
-        If meKEY.type = header.KeyType.diagn Then
+        If meKEY.type = header.KeyType.ALL_KEY Then
             DEF_DEST_LIST.Items.Add("ALL")
             DEF_DEST_LIST.SelectedIndex = 0
             DEF_DEST_LIST.Enabled = False
 
-        ElseIf meKEY.type = header.KeyType.comm Then 'mi sa che non verrà mai eseguito da qui questo settaggio potrebbe essere fatto direttamente solo per tastierini servizio
+        ElseIf meKEY.type = header.KeyType.DIALER_KEY Then 'mi sa che non verrà mai eseguito da qui questo settaggio potrebbe essere fatto direttamente solo per tastierini servizio
             DEF_DEST_LIST.Items.Add("DIALER")
             DEF_DEST_LIST.SelectedIndex = 0
             DEF_DEST_LIST.Enabled = False
         Else
             If loop_configuration Then
-                Dim pD As List(Of Types.BusItem) = Funzioni.ProjMan.all_possible_destinations
+                Dim pD As List(Of Types.BusItem) = Funzioni.ProjMan.get_all_possible_destinations()
                 For rig As Integer = 0 To pD.Count - 1
                     DEF_DEST_LIST.Items.Add(pD(rig).description)
                     ' If no destination key matches, nothing is selected and checkPACK rejects the
@@ -151,6 +151,35 @@ Public Class KEY_CONFIG
         End If
     End Sub
 
+    ''' <summary>
+    ''' Shows the key's pack in the form. The audio of slot 0 is selected last, so the play mode
+    ''' it locks wins over the stored one.
+    ''' </summary>
+    Public Sub configure_soundpack()
+        PE_NAME.Text = meKEY.exPACK.name
+        alarmCHECK.Checked = meKEY.exPACK.isALARM
+        edit_priority_radio()
+        edit_destination_list()
+        edit_playmode(meKEY.exPACK.payload.playmode)
+        setAudioPak(meKEY.exPACK.payload.seq, 0)
+    End Sub
+
+    Public Sub set_image()
+        If meKEY.type = header.KeyType.DIALER_KEY Then
+            KEY_IMG.Image = My.Resources.btnDialer
+        Else
+            KEY_IMG.Image = My.Resources.BUT_DN
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A key set up here for the first time becomes a loop key; any other key keeps its type.
+    ''' </summary>
+    Public Function get_key_type() As header.KeyType
+        If meKEY.type = header.KeyType.NONE Then Return header.KeyType.ETH_KEY
+        Return meKEY.type
+    End Function
+
     '-------------PACKET PART----------------
     Private Sub save_state(ByVal sender As Object, ByVal e As System.EventArgs) Handles OK_BUT.Click
         If checkPACK() Then
@@ -179,52 +208,27 @@ Public Class KEY_CONFIG
         Dim selTYPE As header.AudioType = Funzioni.convert_audio_type_names(AUDIO_0.SelectedItem.ToString)
 
         Select Case selTYPE
-            Case header.AudioType.NOMINAL
+            Case header.AudioType.WAVE_FILE
                 LOOP_PAN.Enabled = True
                 INFO_AUDIO_0.Enabled = True
-            Case header.AudioType.ALARM
+            Case header.AudioType.MSG_ZAC_0
                 LOOP_PAN.Enabled = True
                 INFO_AUDIO_0.Enabled = True
-            Case header.AudioType.RADIO
-                ' Radio and loop-play lock playback to a single repeat; preset PA below locks it
-                ' to cyclic.
+            Case header.AudioType.MIC
+                ' Microphone and loop audio lock playback to a single repeat.
                 PLAYTIME.Checked = True
                 PLAY_TIMES.Value = 1
                 LOOP_PAN.Enabled = False
                 INFO_AUDIO_0.Enabled = False
-            Case header.AudioType.TEMPORIZED_LIST
-                LOOP_PAN.Enabled = True
-                INFO_AUDIO_0.Enabled = False
-                info(0) = 1
-            Case header.AudioType.CONFIRM
-                LOOP_PAN.Enabled = True
-                INFO_AUDIO_0.Enabled = False
-                info(0) = 0
-            Case header.AudioType.LOOP_PLAY
+            Case header.AudioType.ETH
                 PLAYTIME.Checked = True
                 PLAY_TIMES.Value = 1
                 LOOP_PAN.Enabled = False
                 INFO_AUDIO_0.Enabled = False
-                '--aggiunto 2021: explicitado quel che avveniva di fatto--
-            Case header.AudioType.PRESET_PA
-                PLAYLOOP_0.Checked = True
-                PLAY_TIMES.Value = 1
-                LOOP_PAN.Enabled = False
-                INFO_AUDIO_0.Enabled = False
-                '--------------------------------------------------------
-
                 '--aggiunti 15 Nov 2022--
-            Case header.AudioType.RECORDING
+            Case header.AudioType.WAVE_ETH
                 LOOP_PAN.Enabled = True
                 INFO_AUDIO_0.Enabled = True
-
-            Case header.AudioType.PRESET_RP
-                LOOP_PAN.Enabled = True
-                INFO_AUDIO_0.Enabled = False
-
-            Case header.AudioType.PRESET_HR
-                LOOP_PAN.Enabled = True
-                INFO_AUDIO_0.Enabled = False
         End Select
 
         Return selTYPE
@@ -233,14 +237,14 @@ Public Class KEY_CONFIG
     Public Sub setupAUDIO1(ByVal a0TYPE As header.AudioType)
         AUDIO_1.Items.Add(Funzioni.GetMess(211))
         Select Case a0TYPE
-            Case header.AudioType.NOMINAL
+            Case header.AudioType.WAVE_FILE
                 AUDIO_1.Items.Add(Funzioni.convert_audio_names_type(3))
                 AUDIO_1.Items.Add(Funzioni.convert_audio_names_type(4))
                 AUDIO_1.Enabled = True
-            Case header.AudioType.RADIO
+            Case header.AudioType.MIC
                 AUDIO_1.Items.Add(Funzioni.convert_audio_names_type(3))
                 AUDIO_1.Enabled = True
-            Case header.AudioType.CONFIRM, header.AudioType.TEMPORIZED_LIST, header.AudioType.PRESET_PA, header.AudioType.LOOP_PLAY, header.AudioType.ALARM
+            Case header.AudioType.ETH, header.AudioType.MSG_ZAC_0
                 AUDIO_1.Enabled = False
         End Select
         ' Always starts on the first entry; this selection fires AUDIO_1_SelectedIndexChanged and
@@ -257,7 +261,7 @@ Public Class KEY_CONFIG
         meKEY.exPACK.isALARM = alarmCHECK.Checked
         meKEY.exPACK.name = PE_NAME.Text
         meKEY.type = get_key_type()
-        If meKEY.type = header.KeyType.comm Then
+        If meKEY.type = header.KeyType.DIALER_KEY Then
             ' comm keys skip the list and always get this fixed destination.
             meKEY.exPACK.destination = "F:F:F"
 
@@ -274,7 +278,7 @@ Public Class KEY_CONFIG
                 meKEY.exPACK.destination = DEF_DEST_LIST.SelectedItem.ToString.Split("-")(0).Replace(" ", "")
             End If
         End If
-        If (meKEY.exPACK.payload.seq(0).type = header.AudioType.NOMINAL Or meKEY.exPACK.payload.seq(0).type = header.AudioType.RECORDING) And meKEY.exPACK.payload.seq(0).info = "" Then
+        If (meKEY.exPACK.payload.seq(0).type = header.AudioType.WAVE_FILE Or meKEY.exPACK.payload.seq(0).type = header.AudioType.WAVE_ETH) And meKEY.exPACK.payload.seq(0).info = "" Then
             AUDIO_0.ForeColor = Color.Red
             INFO_AUDIO_0.ForeColor = Color.Red
             goon = False
@@ -332,7 +336,7 @@ Public Class KEY_CONFIG
                         a.type = Funzioni.convert_audio_type_names(bob.SelectedItem.ToString)
                         ' Only these types carry a file; for the others the stored choice is
                         ' cleared too, so it cannot reappear if the type is changed back.
-                        If a.type = header.AudioType.ALARM Or a.type = header.AudioType.NOMINAL Or a.type = header.AudioType.RECORDING Then
+                        If a.type = header.AudioType.MSG_ZAC_0 Or a.type = header.AudioType.WAVE_FILE Or a.type = header.AudioType.WAVE_ETH Then
                             a.info = info(i)
                         Else
                             a.info = ""
@@ -373,13 +377,13 @@ Public Class KEY_CONFIG
         AUDIO_2.Items.Clear()
         AUDIO_2.Items.Add(Funzioni.GetMess(211))
         Select Case a1TYPE
-            Case header.AudioType.NOMINAL
+            Case header.AudioType.WAVE_FILE
                 AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(3))
-                ' Entry 4 is left out when the first slot is RADIO.
-                If Not (Funzioni.convert_audio_type_names(AUDIO_0.SelectedItem.ToString) = header.AudioType.RADIO) Then AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(4))
-            Case header.AudioType.RADIO
+                ' Entry 4 is left out when the first slot is the microphone.
+                If Not (Funzioni.convert_audio_type_names(AUDIO_0.SelectedItem.ToString) = header.AudioType.MIC) Then AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(4))
+            Case header.AudioType.MIC
                 AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(3))
-            Case header.AudioType.LOOP_PLAY, header.AudioType.PRESET_PA
+            Case header.AudioType.ETH
         End Select
         AUDIO_2.SelectedIndex = 0
     End Sub

@@ -56,7 +56,7 @@ Public Class objects
         CType(frmMain.Owner, FormStart).re_show()
     End Sub
 
-    Public Sub create_slu_pan(ByRef slu As slu.tSLU, ByVal ismaster As Boolean)
+    Public Sub create_slu_pan(ByRef slu As SluTypes.SluUnit, ByVal ismaster As Boolean)
         Dim mySLUview As SLU_PAN = New SLU_PAN(slu)
         mySLUview.Name = "MainSLU"
         ' Only the master plant's loop unit panel accepts input.
@@ -70,7 +70,7 @@ Public Class objects
         AreaKbd.Controls.Add(mySLUview)
     End Sub
 
-    Public Sub create_ecu_pan(ByRef ecu As ecu.tECU)
+    Public Sub create_ecu_pan(ByRef ecu As ecu.EcuInfo)
         Dim newECUview As ECU_PAN = New ECU_PAN(ecu)
         ' The bus must look like "prefix:number". The part after the first colon is parsed as an
         ' integer, so "1:07" gives "ECU_7". A missing colon or a non-numeric part throws.
@@ -95,7 +95,7 @@ Public Class objects
     End Sub
 
     Public Sub update_plant_pans()
-        Dim Impianti As List(Of plant.tPLANT) = ProjMan.plant_list
+        Dim Impianti As List(Of plant.tPLANT) = ProjMan.get_plant_list()
         Dim n As Integer
         ' Removing from the end keeps the lower indices valid while the collection shrinks.
         For n = Area.Controls.Count - 1 To 0 Step -1
@@ -109,7 +109,7 @@ Public Class objects
     ''' <summary>
     ''' The types are tested one by one, so a keyboard of any other type adds no panel.
     ''' </summary>
-    Public Sub create_kbd_pan(ByRef kbdCFG As kbd.tKBD, ByVal position_in_list As Integer, ByVal indice_impianto As Integer, ByVal impianto As plant.tPLANT)
+    Public Sub create_kbd_pan(ByRef kbdCFG As KeyboardModule.Keyboard, ByVal position_in_list As Integer, ByVal indice_impianto As Integer, ByVal impianto As plant.tPLANT)
         If kbdCFG.type = header.KbdType.KBD1 Then
             Dim newKBD1view As KBD1_PAN = New KBD1_PAN(kbdCFG, position_in_list, indice_impianto, impianto)
             newKBD1view.Enabled = True
@@ -122,19 +122,19 @@ Public Class objects
             newKBD6view.Location = New System.Drawing.Point(kbdCFG.xPOS, kbdCFG.yPOS)
             AreaKbd.Controls.Add(newKBD6view)
         End If
-        If kbdCFG.type = header.KbdType.KBDDOME Then
+        If kbdCFG.type = header.KbdType.KBDD Then
             Dim newKBDDview As KBDD_PAN = New KBDD_PAN(kbdCFG, position_in_list, indice_impianto, impianto)
             newKBDDview.Enabled = True
             newKBDDview.Location = New System.Drawing.Point(kbdCFG.xPOS, kbdCFG.yPOS)
             AreaKbd.Controls.Add(newKBDDview)
         End If
-        If kbdCFG.type = header.KbdType.KBDVFF Then
+        If kbdCFG.type = header.KbdType.KBVVF Then
             Dim newKBDVFFview As KBDVFF_PAN = New KBDVFF_PAN(kbdCFG, position_in_list, indice_impianto, impianto)
             newKBDVFFview.Enabled = True
             newKBDVFFview.Location = New System.Drawing.Point(kbdCFG.xPOS, kbdCFG.yPOS)
             AreaKbd.Controls.Add(newKBDVFFview)
         End If
-        If kbdCFG.type = header.KbdType.KBDVVFP Then
+        If kbdCFG.type = header.KbdType.KBVVFP Then
             Dim newKBDVVFPview As KBDVVFP_PAN = New KBDVVFP_PAN(kbdCFG, position_in_list, indice_impianto, impianto)
             newKBDVVFPview.Enabled = True
             newKBDVVFPview.Location = New System.Drawing.Point(kbdCFG.xPOS, kbdCFG.yPOS)
@@ -153,12 +153,12 @@ Public Class objects
     ''' </summary>
     Private Function stack_new_plant() As Point
         Dim lastPlantLocation As New System.Drawing.Point
-        Dim indice As Integer = ProjMan.plant_count - 1
+        Dim indice As Integer = ProjMan.get_plant_count() - 1
         Dim lista_plant As List(Of plant.tPLANT)
         Dim previous_name As String = "PLANT_" & indice.ToString()
-        If ProjMan.plant_count > 1 Then
-            lista_plant = ProjMan.plant_list
-            previous_name = "PLANT_" & CType((lista_plant.Item(ProjMan.plant_count - 2).plant_id), String)
+        If ProjMan.get_plant_count() > 1 Then
+            lista_plant = ProjMan.get_plant_list()
+            previous_name = "PLANT_" & CType((lista_plant.Item(ProjMan.get_plant_count() - 2).plant_id), String)
         End If
         If indice < 1 Then
             lastPlantLocation.X = 1
@@ -229,13 +229,13 @@ Public Class objects
     Public Sub populate_tree()
         LisTree.Nodes.Clear()
         Dim indice As Integer = 0
-        For indice = 0 To ProjMan.plant_count - 1
+        For indice = 0 To ProjMan.get_plant_count() - 1
             LisTree.Nodes.Add("PLANT_" & ProjMan.get_plant(indice).plant_name, ProjMan.get_plant(indice).plant_name)
             Dim kbd_node As New TreeNode(GetMess(393))
             kbd_node.Name = "TASTIERA_" & ProjMan.get_plant(indice).plant_name
 
             For n = 0 To ProjMan.get_plant(indice).tastiere.Count - 1
-                Dim kbdCFG As kbd.tKBD = ProjMan.get_plant(indice).tastiere.Item(n)
+                Dim kbdCFG As KeyboardModule.Keyboard = ProjMan.get_plant(indice).tastiere.Item(n)
                 Dim kbd_item As New TreeNode
                 With kbd_item
                     .Name = "K" & CType(kbdCFG.uniqueID, String) & "/" & ProjMan.get_plant(indice).plant_name
@@ -244,9 +244,9 @@ Public Class objects
                             .Text = GetMess(102) & " 1 - " & kbdCFG.name
                         Case header.KbdType.KBD6
                             .Text = GetMess(102) & " 6- " & kbdCFG.name
-                        Case header.KbdType.KBDDOME
+                        Case header.KbdType.KBDD
                             .Text = GetMess(102) & " Display - " & kbdCFG.name
-                        Case header.KbdType.KBDVFF
+                        Case header.KbdType.KBVVF
                             .Text = GetMess(102) & " VVF - " & kbdCFG.name
                     End Select
                 End With
@@ -276,7 +276,7 @@ Public Class objects
                 Dim kbdName As String = XCFG.Name.Split(CType("/", Char))(1)
                 Dim kbdIndex As String = XCFG.Name.Split(CType("/", Char))(0).Replace("K", "")
                 Dim plntCTL As plant.tPLANT = ProjMan.get_plant_from_name(kbdName)
-                Dim kbdCFG As kbd.tKBD = ProjMan.get_kbd(CLng(kbdIndex), plntCTL)
+                Dim kbdCFG As KeyboardModule.Keyboard = ProjMan.get_kbd(CLng(kbdIndex), plntCTL)
                 ' Only these three types get an editor; for any other type ObjectCtl stays empty.
                 Select Case kbdCFG.type
                     Case header.KbdType.KBD1
@@ -285,7 +285,7 @@ Public Class objects
                     Case header.KbdType.KBD6
                         Dim SelNodeCTL As K6CFG_CTL = New K6CFG_CTL(kbdCFG, plntCTL)
                         ObjectCtl.Controls.Add(SelNodeCTL)
-                    Case header.KbdType.KBDDOME
+                    Case header.KbdType.KBDD
                         Dim SelNodeCTL As KDCFG_CTL = New KDCFG_CTL(kbdCFG, plntCTL)
                         ObjectCtl.Controls.Add(SelNodeCTL)
                 End Select

@@ -20,7 +20,7 @@ Public Class PLANT_PAN
         myPlant = plantCFG
         colore_originale = Me.BackColor
         PLANT_NAME.Text = myPlant.plant_name
-        PLANT_LOOP_ID.Text = "Loop ID: " & CType(myPlant.slu_id, String)
+        PLANT_LOOP_ID.Text = "Loop ID: " & CType(myPlant.get_slu_id(), String)
         ' Widens the panel when a long plant name makes the label wider than the default size.
         Me.Width = Math.Max(Me.Width, PLANT_NAME.Width)
         PlantMod.Text = GetMess(106)
@@ -85,7 +85,7 @@ Public Class PLANT_PAN
     End Sub
 
     Public Function up_list_impianti(ByRef v As plant.tPLANT) As List(Of plant.tPLANT)
-        Dim Impianti As List(Of plant.tPLANT) = ProjMan.plant_list
+        Dim Impianti As List(Of plant.tPLANT) = ProjMan.get_plant_list()
         ' Walks backward so RemoveAt doesn't skip the entry after a removed one. Every entry with
         ' a matching name is removed, not only the first.
         For n = Impianti.Count - 1 To 0 Step -1
@@ -108,7 +108,7 @@ Public Class PLANT_PAN
     Private Sub SetAsMaster_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SetAsMaster.Click
         Dim master_presente As Boolean = False
         ' Provo a verificare se ci sono altri impianti con attributo MASTER=TRUE
-        Dim Impianti As List(Of plant.tPLANT) = ProjMan.plant_list
+        Dim Impianti As List(Of plant.tPLANT) = ProjMan.get_plant_list()
         For n = 0 To Impianti.Count - 1
             If Impianti.Item(n).ismaster Then
                 master_presente = True
@@ -131,6 +131,33 @@ Public Class PLANT_PAN
             Me.BackgroundImage = My.Resources.PLANT_MASTER
             ObjManager.update_save_button()
         End If
+    End Sub
+
+    Private Sub SetAsSlave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        myPlant.ismaster = False
+        ProjMan.aggiorna_lista(myPlant.plant_name, myPlant)
+        SetAsMaster.Enabled = True
+        SetAsSlave.Enabled = False
+        Me.BackgroundImage = My.Resources.PLANT_SLAVE
+        ObjManager.update_save_button()
+    End Sub
+
+    ''' <summary>
+    ''' Removes the plant and its panel from the project, after undoing in its files what the loop
+    ''' wrote there: the loop tables and loop id, and for the master its loop keys and dialer
+    ''' entries.
+    ''' </summary>
+    Private Sub rimuovi_impianto(ByVal sender As Object, ByVal e As System.EventArgs)
+        ProjMan.ResetLoopFilesSlave(myPlant)
+        ProjMan.reset_loop_id(myPlant.plant_path)
+        If myPlant.ismaster Then
+            ProjMan.reset_master_keyboards(myPlant.plant_path, myPlant)
+            ProjMan.delete_loop_dab_master(myPlant.plant_path)
+        End If
+        ProjMan.add_deleted_plant(myPlant)
+        ProjMan.remove_plant(myPlant)
+        ObjManager.remove_plant_pan(Me)
+        ObjManager.update_save_button()
     End Sub
 
     Private Sub PLANT_NAME_Click(sender As Object, e As EventArgs) Handles PLANT_NAME.Click

@@ -22,10 +22,10 @@ Public Class REPO_SYNC
     Public Sub sync()
         Dim extRepo As String = ""
         Dim dirInfo As IO.DirectoryInfo
-        If meRepoType = header.RepoType.CFG Then
+        If meRepoType = header.RepoType.SLU_REPO Then
             extRepo = ".slu"
             dirInfo = Funzioni.repoSLUInfo
-        ElseIf meRepoType = header.RepoType.TEST Then
+        ElseIf meRepoType = header.RepoType.ZAC_REPO Then
             extRepo = ".zac"
             dirInfo = Funzioni.repoSLUInfo
         Else

@@ -1,14 +1,14 @@
 Imports SELROVIO_LIB
 
 Public Class SLUCFG_CTL
-    Dim meSLU As New slu.tSLU
+    Dim meSLU As New SluTypes.SluUnit
     Dim aggiungi_zac As Boolean = False
     Dim aggiungi_mml As Boolean = False
 
     'vengono emessi risultati quando il pannello esce in DR.OK
-    Public Event result(ByVal dr As System.Windows.Forms.DialogResult, ByVal slu As SELROVIO_LIB.slu.tSLU)
+    Public Event result(ByVal dr As System.Windows.Forms.DialogResult, ByVal slu As SELROVIO_LIB.SluTypes.SluUnit)
 
-    Public Sub New(ByVal cfgSLU As slu.tSLU)
+    Public Sub New(ByVal cfgSLU As SluTypes.SluUnit)
         InitializeComponent()
 
         SLOT_2_BUT.Text = Funzioni.GetMess(24)
@@ -45,7 +45,7 @@ Public Class SLUCFG_CTL
         GPI_PANEL.Enabled = True
 
     End Sub
-    Public Function getSLU() As slu.tSLU
+    Public Function getSLU() As SluTypes.SluUnit
         Return meSLU
     End Function
 
@@ -105,6 +105,23 @@ Public Class SLUCFG_CTL
         CType(sender, Windows.Forms.Button).ContextMenuStrip.Show(MousePosition)
         CType(sender, Windows.Forms.Button).ContextMenuStrip = Nothing
     End Sub
+    ''' <summary>
+    ''' Shows in the pictures of slots 2 to 7 the card each slot holds.
+    ''' </summary>
+    Public Sub populate_slot()
+        For n As Integer = 2 To 7
+            Dim imGSTR As String = ""
+            If TypeOf meSLU.slot(n) Is zac.tZAC Then
+                If CType(meSLU.slot(n), zac.tZAC).tipo_zac = "AB" Then imGSTR = "ZAB" Else imGSTR = "Z"
+            ElseIf TypeOf meSLU.slot(n) Is SacModule.SacBusInfo Then
+                imGSTR = "S"
+            ElseIf TypeOf meSLU.slot(n) Is MmlModule.MmlBus Then
+                If CType(meSLU.slot(n), MmlModule.MmlBus).en_mvl Then imGSTR = "MV" Else imGSTR = "M"
+            End If
+            CType(Me.Controls.Find("SLOT_" & n.ToString, True)(0), PictureBox).Image = selSLOTIMG(imGSTR)
+        Next
+    End Sub
+
     ''' <summary>
     ''' Any code not listed shows the empty-slot image.
     ''' </summary>

@@ -2,10 +2,10 @@ Imports SELROVIO_LIB
 Imports SELROVIO_LIB.Funzioni
 
 Public Class WAV_CONFIG
-    Dim meRepo As sd.tREPO = Nothing
+    Dim meRepo As SdCardModule.tREPO = Nothing
     Public selaudioLen As Integer
 
-    Public Sub New(ByVal cfgRepo As sd.tREPO, Optional ByVal selected_wav As String = "")
+    Public Sub New(ByVal cfgRepo As SdCardModule.tREPO, Optional ByVal selected_wav As String = "")
 
         ' Chiamata richiesta dalla Progettazione Windows Form.
         InitializeComponent()
@@ -16,7 +16,7 @@ Public Class WAV_CONFIG
         ' With an empty repository the list stays empty, so OK stays disabled; voice repositories
         ' get their own message.
         If meRepo.list_of_mnemokeys.Count = 0 Then
-            If cfgRepo.type = header.RepoType.voice Then
+            If cfgRepo.type = header.RepoType.ZAC_REPO Then
                 MsgBox(GetMess(283), MsgBoxStyle.Exclamation)
             Else
                 MsgBox(GetMess(146), MsgBoxStyle.Exclamation) 'Nessun file presente

@@ -4,11 +4,11 @@ Imports SELROVIO_LIB.Funzioni
 Public Class ZAC_CONFIG
 
     Private meZac As zac.tZAC
-    Private meSAC As sac.tSAC
-    Private meMML As mml.tMML
+    Private meSAC As SacModule.SacBusInfo
+    Private meMML As MmlModule.MmlBus
     Private Zac_Cfg As ZACCFG_CTL
 
-    Public Sub New(ByVal cfgZAC As zac.tZAC, ByVal cfgSAC As sac.tSAC, ByVal cfgMML As mml.tMML)
+    Public Sub New(ByVal cfgZAC As zac.tZAC, ByVal cfgSAC As SacModule.SacBusInfo, ByVal cfgMML As MmlModule.MmlBus)
 
         ' Chiamata richiesta dalla Progettazione Windows Form.
         InitializeComponent()
@@ -40,11 +40,11 @@ Public Class ZAC_CONFIG
         Return meZac
     End Function
 
-    Public Function returnSac() As sac.tSAC
+    Public Function returnSac() As SacModule.SacBusInfo
         Return meSAC
     End Function
 
-    Public Function returnMml() As mml.tMML
+    Public Function returnMml() As MmlModule.MmlBus
         Return meMML
     End Function
 
@@ -52,7 +52,7 @@ Public Class ZAC_CONFIG
     ''' <summary>
     ''' Only OK adopts the edited settings. Any result still closes the form.
     ''' </summary>
-    Private Sub ZAC_CFG_result(ByVal dr As System.Windows.Forms.DialogResult, ByVal zac As zac.tZAC, ByVal sac As sac.tSAC, ByVal mml As mml.tMML)
+    Private Sub ZAC_CFG_result(ByVal dr As System.Windows.Forms.DialogResult, ByVal zac As zac.tZAC, ByVal sac As SacModule.SacBusInfo, ByVal mml As MmlModule.MmlBus)
         If dr = Windows.Forms.DialogResult.OK Then
             meZac = zac
             meSAC = sac

@@ -34,10 +34,10 @@ Public Class DIAL_SEL
         Dim i As tDABENTRY
         SEL_LST.Items.Clear()
 
-        For Each i In Funzioni.ProjMan.dab_entries
+        For Each i In Funzioni.ProjMan.get_dab_entries()
             ' Only ids are listed, and sel_sel looks entries up by that text, so used ids must be
             ' unique.
-            If i.isUsed Then SEL_LST.Items.Add(i.id)
+            If i.isUsed Then SEL_LST.Items.Add(i.get_id())
         Next
     End Sub
 
@@ -55,23 +55,23 @@ Public Class DIAL_SEL
         Dim dial_new As DIAL_CFG
         ent = New tDABENTRY()
         ' An empty valid_dab_id means no free id is left; the first free id seeds the new entry.
-        If Funzioni.ProjMan.valid_dab_id.Count = 0 Then
+        If Funzioni.ProjMan.get_valid_dab_id().Count = 0 Then
             MsgBox(Funzioni.GetMess(113), MsgBoxStyle.Critical) 'numero massimo dispositivi raggiunto
             Return
         End If
-        ent.init(Funzioni.ProjMan.valid_dab_id(0))
+        ent.Initialize(Funzioni.ProjMan.get_valid_dab_id()(0))
         dial_new = New DIAL_CFG(ent)
         If (dial_new.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
             ' The save button is flagged only when the dialog result differs from the starting
             ' entry.
             If Not ent.Equals(dial_new.getResult) Then Globals.ObjManager.update_save_button()
-            If ent.id = dial_new.getResult().id Then
+            If ent.get_id() = dial_new.getResult().get_id() Then
             Else
                 ' When the id was changed, the entry under the original id is cleared before the
                 ' result is stored.
                 Funzioni.ProjMan.clear_dab_entry(ent)
             End If
-            Funzioni.ProjMan.dab_entry = dial_new.getResult()
+            Funzioni.ProjMan.set_dab_entry(dial_new.getResult())
         End If
         dial_new.Dispose()
         ' Clearing the list drops the selection, so edit and delete stay off until something is
@@ -85,11 +85,11 @@ Public Class DIAL_SEL
         dial_new = New DIAL_CFG(meENTRY)
         If (dial_new.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
             If Not meENTRY.Equals(dial_new.getResult) Then Globals.ObjManager.update_save_button()
-            If meENTRY.id = dial_new.getResult().id Then
+            If meENTRY.get_id() = dial_new.getResult().get_id() Then
             Else
                 Funzioni.ProjMan.clear_dab_entry(meENTRY)
             End If
-            Funzioni.ProjMan.dab_entry = dial_new.getResult()
+            Funzioni.ProjMan.set_dab_entry(dial_new.getResult())
         End If
         populate_list()
     End Sub
@@ -107,8 +107,8 @@ Public Class DIAL_SEL
             SEL_ID.Text = ""
             DEST_TEXT.Text = ""
             meENTRY = Funzioni.ProjMan.get_dab_entry(SEL_LST.SelectedItem.ToString)
-            SEL_ID.Text = meENTRY.id
-            DEST_TEXT.Text = meENTRY.dest
+            SEL_ID.Text = meENTRY.get_id()
+            DEST_TEXT.Text = meENTRY.get_dest()
             ' Entries whose destination lacks "GL:" cannot be edited or deleted here.
             If Not DEST_TEXT.Text.Contains("GL:") Then
                 EDIT_BUT.Enabled = False
