@@ -30,9 +30,9 @@ Public Class K1CFG_CTL
         Dim bassNum As SByte
         Dim tredNum As SByte
         Dim midNum As SByte
-        ' Outputs come back as volume, bass, treble, mid, the order cfgEQ expects.
-        cfgKBD.GetEqualizerMeanValues(volNum, bassNum, tredNum, midNum)
-        EQ_VOL_PAN.cfgEQ(volNum, bassNum, tredNum, midNum, "")
+        ' Outputs come back as volume, bass, mid, treble, the order cfgEQ expects.
+        cfgKBD.GetEqualizerMeanValues(volNum, bassNum, midNum, tredNum)
+        EQ_VOL_PAN.cfgEQ(volNum, bassNum, midNum, tredNum, "")
 
         'Link the current kbd to the UI
         meKBD = cfgKBD
@@ -140,8 +140,7 @@ Public Class K1CFG_CTL
         ' An empty name keeps the previous name.
         If Me.KBD_NAME.Text <> "" Then Me.meKBD.name = Me.KBD_NAME.Text
 
-        ' Argument order is volume, bass, mid, treble. GetEqualizerMeanValues at load returns
-        ' treble before mid.
+        ' Argument order is volume, bass, mid, treble, the order GetEqualizerMeanValues returns.
         Me.meKBD.UpdateEqualizerValues(CInt(Me.EQ_VOL_PAN.NUM_VOL.Value), _
                                         CInt(Me.EQ_VOL_PAN.NUM_BASS.Value), _
                                         CInt(Me.EQ_VOL_PAN.NUM_MID.Value), _
