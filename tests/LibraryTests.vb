@@ -46,6 +46,7 @@ Public Class LibraryTests
         unit.gpi0.DURATION = 30
         unit.gpi0.exPack = SoundKey("GL:2").exPACK
         Dim kb As New KeyboardModule.Keyboard(header.KbdType.KBD6)
+        kb.uniqueID = 4242
         kb.set_key(4, SoundKey("GL:3"))
         unit.add_kbd(kb.uniqueID, kb)
 
