@@ -305,8 +305,8 @@ Public Class project
         Dim valore As String
         ' Entry i is written to the i-th child of the DAB node, so the XML children must be in the
         ' same order as the entry list. Only used entries whose destination contains "GL:" are
-        ' rewritten, and every other child keeps its text. A destination "GL:5" becomes
-        ' "DESTGL:5".
+        ' rewritten, and a child still giving a user group to an entry no longer used is emptied;
+        ' every other child keeps its text. A destination "GL:5" becomes "DESTGL:5".
         For i As Integer = 0 To ProjMan.get_dab_entries.Count - 1
             If ProjMan.get_dab_entries(i).isUsed Then
                 NEW_DEST = ProjMan.get_dab_entries(i).get_dest
@@ -314,6 +314,8 @@ Public Class project
                     valore = "DEST" & NEW_DEST
                     myrubrica.ChildNodes(i).InnerText = valore
                 End If
+            ElseIf myrubrica.ChildNodes(i).InnerText.Contains("GL:") Then
+                myrubrica.ChildNodes(i).InnerText = "DESTempty"
             End If
         Next
         Dim prjstream As New IO.MemoryStream
