@@ -51,6 +51,8 @@ Public Class DIAL_CFG
             Exit Sub
         End If
         If SEL_ID_CMB.SelectedIndex >= 0 Then
+            ' An edited entry given another number leaves its old number free.
+            If meENTRY.get_id() <> CInt(SEL_ID_CMB.SelectedItem.ToString) Then ProjMan.clear_dab_entry(meENTRY)
             meENTRY.set_id(CInt(SEL_ID_CMB.SelectedItem.ToString))
         Else
             MsgBox(GetMess(117), MsgBoxStyle.Critical)
