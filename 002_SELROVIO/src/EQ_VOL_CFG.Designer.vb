@@ -67,7 +67,6 @@ Partial Class EQ_VOL_CFG
         Me.NUM_VOL.Name = "NUM_VOL"
         Me.NUM_VOL.Size = New System.Drawing.Size(80, 22)
         Me.NUM_VOL.TabIndex = 2
-        Me.NUM_VOL.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'BASS_LAB
         '
@@ -88,7 +87,6 @@ Partial Class EQ_VOL_CFG
         Me.NUM_BASS.Name = "NUM_BASS"
         Me.NUM_BASS.Size = New System.Drawing.Size(80, 22)
         Me.NUM_BASS.TabIndex = 4
-        Me.NUM_BASS.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'MID_LAB
         '
@@ -109,7 +107,6 @@ Partial Class EQ_VOL_CFG
         Me.NUM_MID.Name = "NUM_MID"
         Me.NUM_MID.Size = New System.Drawing.Size(80, 22)
         Me.NUM_MID.TabIndex = 6
-        Me.NUM_MID.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'TREB_LAB
         '
@@ -130,7 +127,6 @@ Partial Class EQ_VOL_CFG
         Me.NUM_TREB.Name = "NUM_TREB"
         Me.NUM_TREB.Size = New System.Drawing.Size(80, 22)
         Me.NUM_TREB.TabIndex = 8
-        Me.NUM_TREB.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'EQ_VOL_CFG
         '
