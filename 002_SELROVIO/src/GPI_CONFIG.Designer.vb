@@ -500,7 +500,7 @@ Partial Class GPI_CONFIG
         Me.EQ_VOL_PAN.Location = New System.Drawing.Point(202, 377)
         Me.EQ_VOL_PAN.Margin = New System.Windows.Forms.Padding(5)
         Me.EQ_VOL_PAN.Name = "EQ_VOL_PAN"
-        Me.EQ_VOL_PAN.Size = New System.Drawing.Size(291, 204)
+        Me.EQ_VOL_PAN.Size = New System.Drawing.Size(291, 180)
         Me.EQ_VOL_PAN.TabIndex = 25
         '
         'GPI_CONFIG

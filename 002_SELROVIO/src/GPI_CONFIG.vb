@@ -222,7 +222,7 @@ Public Class GPI_CONFIG
     End Function
 
     Public Function getAudio() As audioInfo()
-        getAudio = New audioInfo(2) {}
+        Dim seq As audioInfo() = New audioInfo(2) {}
         For i = 0 To 2
             Dim tmpaudio As New audioInfo
             tmpaudio.initINFOTYPE()
@@ -243,8 +243,9 @@ Public Class GPI_CONFIG
                     End If
                 End If
             Next
-            getAudio(i) = tmpaudio
+            seq(i) = tmpaudio
         Next
+        Return seq
     End Function
 
     Private Sub AUDIO_0_SelectedIndexChanged(sender As Object, e As EventArgs) Handles AUDIO_0.SelectedIndexChanged

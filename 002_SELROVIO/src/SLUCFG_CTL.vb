@@ -30,12 +30,16 @@ Public Class SLUCFG_CTL
         GPI_PANEL.set_GPI(meSLU.gpi0, meSLU.gpi1)
 
         OK_BUT.Enabled = True
+        SLU_NAME.Enabled = True
+        SLOT_GRP.Enabled = True
         slotDEL.Enabled = True
         slotZACA.Enabled = True
         slotZACAB.Enabled = True
         slotMML.Enabled = True
         EN_SPARE.Checked = meSLU.hasBCK
         EN_SHARE.Checked = meSLU.hasSHR
+        EN_SPARE.Enabled = True
+        EN_SHARE.Enabled = True
         EN_SPARE.Text = Funzioni.GetMess(187)
         EN_SHARE.Text = Funzioni.GetMess(348)
         RB_Ups.Checked = False
@@ -67,7 +71,7 @@ Public Class SLUCFG_CTL
         ' An empty name still completes with OK. It stores a default name and shows a warning.
         If (SLU_NAME.Text = "") Then
             meSLU.name = "MAIN Unit"
-            MessageBox.Show(Funzioni.GetMess(416), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(Funzioni.GetMess(417), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
             meSLU.name = SLU_NAME.Text
         End If
@@ -141,6 +145,44 @@ Public Class SLUCFG_CTL
                 Return My.Resources.SLOT_VUOTO
         End Select
     End Function
+
+    ''' <summary>
+    ''' The slot menu items act on the slot update_dropdown wrote into the menu title.
+    ''' </summary>
+    Private Sub slotADD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles slotZACA.Click, slotZACAB.Click, slotMML.Click
+        Dim slotINT As Integer = mnuSLOT.Text.Split(":")(2)
+        If sender Is slotMML Then
+            meSLU.slot(slotINT) = New MmlModule.MmlBus With {.name = "MML 1:1:" & slotINT, .slotZac = slotINT - 1, .fakeBus = "1:1:" & slotINT}
+        Else
+            meSLU.slot(slotINT) = New zac.tZAC("1:1:" & slotINT, If(sender Is slotZACAB, "AB", "A"))
+        End If
+        populate_slot()
+    End Sub
+
+    ''' <summary>
+    ''' Modify edits the zone card of the slot, or the one on its left when the slot holds its SAC
+    ''' or MML, together with the card on its right.
+    ''' </summary>
+    Private Sub slotMOD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles slotMOD.Click
+        Dim slotINT As Integer = mnuSLOT.Text.Split(":")(2)
+        If Not TypeOf meSLU.slot(slotINT) Is zac.tZAC Then slotINT -= 1
+        Dim sac As New SacModule.SacBusInfo, mml As New MmlModule.MmlBus
+        meSLU.GetNextSAC(sac, slotINT)
+        meSLU.GetNextMML(mml, slotINT)
+        Dim cfg As New ZAC_CONFIG(meSLU.get_zac(slotINT), sac, mml)
+        If cfg.ShowDialog() = DialogResult.OK Then
+            meSLU.slot(slotINT) = cfg.returnZac
+            If TypeOf meSLU.slot(slotINT + 1) Is SacModule.SacBusInfo Then meSLU.slot(slotINT + 1) = cfg.returnSac
+            If TypeOf meSLU.slot(slotINT + 1) Is MmlModule.MmlBus Then meSLU.slot(slotINT + 1) = cfg.returnMml
+            populate_slot()
+        End If
+        cfg.Dispose()
+    End Sub
+
+    Private Sub slotDEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles slotDEL.Click
+        meSLU.slot.Remove(CInt(mnuSLOT.Text.Split(":")(2)))
+        populate_slot()
+    End Sub
 
     Private Sub CANC_BUT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CANC_BUT.Click
         ' Cancel does not call saveState, so edits made in the panel are not written to meSLU.
