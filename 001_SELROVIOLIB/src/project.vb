@@ -371,11 +371,11 @@ Public Class project
                                     Dim impianto_nome_from_group As String = star_b(t).Split("/")(0)
                                     If impianto_nome_from_group = list_plant(p).get_plant_name Then
                                         Dim valore As String = star_b(t).Split("/")(1)
-                                        ' A member with no "_" is skipped. With one "_", "X_7"
+                                        ' A member that is not a zone (no "ZAC_") is skipped. With one "_", "X_7"
                                         ' becomes "1:1:7". With two, "X_2_7" becomes "1:2:7". The
                                         ' result must equal the zone's name to count as found.
                                         Dim conta = quante_volte(valore, "_")
-                                        If conta = 0 Then Continue For
+                                        If Not valore.StartsWith("ZAC_") Then Continue For
                                         Dim conv_SLU As String
                                         If conta = 1 Then
                                             conv_SLU = "1:1:" & valore.Split("_")(1)
