@@ -49,6 +49,8 @@ Partial Public Class GRP_SEL
             newItem.Tag = user_GRP.fakebus
             Me.GRP_LSTW.Items.Add(newItem)
         Next
+        ' Clearing the items raises no SelectedIndexChanged, so the old selection is dropped here.
+        get_selected_group(Nothing, Nothing)
     End Sub
 
     Private Sub get_selected_group(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRP_LSTW.SelectedIndexChanged
