@@ -96,7 +96,11 @@ Public Class FormStart
                 Me.DialogResult = DialogResult.OK
             End If
         Else
+            ' Loaded as PWD_CFG loads a project opened from the dialog.
             myTempInfoProj = New FileInfo(filename)
+            ProjMan.pre_init()
+            ProjMan.setup_project(myTempInfoProj)
+            ProjMan.open_xml(myTempInfoProj.FullName)
             ObjManager.start_bestloop(myTempInfoProj, Me)
         End If
     End Sub

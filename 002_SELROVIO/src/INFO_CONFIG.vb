@@ -2,8 +2,8 @@ Imports SELROVIO_LIB
 Imports SELROVIO_LIB.Funzioni
 
 ''' <summary>
-''' Name and password of a loop project. The password is kept masked (encPWD), and "-" stands for
-''' none, as project.password and has_password expect.
+''' Name and password of a loop project. The password is kept masked (encPWD); none is kept empty,
+''' so that PWD_CFG opens the project with an empty password.
 ''' </summary>
 Public Class INFO_CONFIG
     Private meINFO As info.tINFO
@@ -51,11 +51,7 @@ Public Class INFO_CONFIG
             Exit Sub
         End If
         meINFO.projname = PROJ_NAME.Text
-        If PROJ_PWD.Text = "" Then
-            meINFO.pwd = "-"
-        Else
-            meINFO.pwd = encPWD(PROJ_PWD.Text)
-        End If
+        meINFO.pwd = encPWD(PROJ_PWD.Text)
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 

@@ -34,9 +34,10 @@ Public Class PWD_CFG
 
             i = New BESTLOOP_MAIN(info_progetto)
             i.Owner = FormStart
-            ' Hidden, not closed, while the editor runs modally.
+            ' Hidden while the editor runs modally, closed once it returns.
             Me.Visible = False
             i.ShowDialog()
+            Me.DialogResult = Windows.Forms.DialogResult.OK
 
         Else
 
