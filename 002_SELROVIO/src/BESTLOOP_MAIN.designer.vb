@@ -158,7 +158,6 @@ Partial Class BESTLOOP_MAIN
         Me.tbtnSave.Size = New System.Drawing.Size(52, 52)
         Me.tbtnSave.Text = "Save"
         Me.tbtnSave.ToolTipText = "Save plant"
-        Me.tbtnSave.Visible = False
         '
         'areaLST
         '

@@ -1,0 +1,76 @@
+Imports System.IO
+
+Public Class MainWindowTests
+
+    ''' <summary>A project holding the sample plants named, open in the main window.</summary>
+    Private Shared Function Main(ByRef blp As FileInfo, ParamArray names As String()) As BESTLOOP_MAIN
+        Dim dir = CopyPlants()
+        blp = NewProject(dir, "Loop", "")
+        For i = 0 To names.Length - 1
+            Funzioni.ProjMan.add_plant(LoadPlant(dir, names(i), i + 1))
+        Next
+        Return New BESTLOOP_MAIN(blp)
+    End Function
+
+    Private Shared Function Pan(main As BESTLOOP_MAIN, id As Integer) As PLANT_PAN
+        Return main.Controls.Find("PLANT_" & id, True).Cast(Of PLANT_PAN).SingleOrDefault
+    End Function
+
+    ''' <summary>A click on an item of the plant panel's right-click menu, by the path of names.</summary>
+    Private Shared Sub Menu(main As BESTLOOP_MAIN, id As Integer, ParamArray path As String())
+        Dim items = Pan(main, id).ContextMenuStrip.Items
+        For Each name In path.Take(path.Length - 1)
+            items = CType(items(name), Windows.Forms.ToolStripMenuItem).DropDownItems
+        Next
+        items(path.Last).PerformClick()
+    End Sub
+
+    Private Shared Function Masters() As Boolean()
+        Return Funzioni.ProjMan.get_plant_list.Select(Function(p) p.ismaster).ToArray
+    End Function
+
+    <Fact>
+    Public Sub AddedPlantComesWithKeyboardsAndTablesAndStacksUnderThePrevious()
+        Dim blp As FileInfo = Nothing
+        Dim main = MainWindowTests.Main(blp)
+        Dim dir = CopyPlants()
+        For Each name In {"PlantA", "PlantB"}
+            ' What add_new_plant does once the plant file is chosen.
+            Dim p = LoadPlant(dir, name, Funzioni.ProjMan.get_plant_count + 1)
+            Funzioni.ProjMan.add_plant(p)
+            ObjManager.create_plant_pan(p, True)
+        Next
+        Dim a = Funzioni.ProjMan.get_plant(0)
+        Assert.Equal({"Desk", "Dialer"}, a.tastiere.Select(Function(k) k.get_name))
+        Assert.All({a.get_file_pe, a.get_file_addr, a.get_file_src, a.get_file_dab, a.get_file_slu}, Sub(t) Assert.NotEmpty(t))
+        Assert.Equal(New Drawing.Point(1, 1), Pan(main, 1).Location)
+        Assert.Equal(New Drawing.Point(1, Pan(main, 1).Bottom), Pan(main, 2).Location)
+    End Sub
+
+    <Fact>
+    Public Sub ASecondPlantCannotBecomeMasterUntilTheFirstIsSlave()
+        Dim blp As FileInfo = Nothing
+        Dim main = MainWindowTests.Main(blp, "PlantA", "PlantB")
+        Menu(main, 1, "PlantSetAs", "SetAsMaster")
+        ' The warning, and B stays slave.
+        Assert.Equal(1, StartTests.ModalsClosed(Sub() Menu(main, 2, "PlantSetAs", "SetAsMaster")))
+        Assert.Equal({True, False}, Masters)
+        Menu(main, 1, "PlantSetAs", "SetAsSlave")
+        Menu(main, 2, "PlantSetAs", "SetAsMaster")
+        Assert.Equal({False, True}, Masters)
+    End Sub
+
+    <Fact>
+    Public Sub ARemovedPlantIsGoneAfterSaveAndReopen()
+        Dim blp As FileInfo = Nothing
+        Dim main = MainWindowTests.Main(blp, "PlantA", "PlantB")
+        Menu(main, 1, "PlantDel")
+        Assert.Null(Pan(main, 1))
+        main.save_project()
+        ' Opened again as the Open button's password dialog loads it.
+        Funzioni.ProjMan.pre_init()
+        Funzioni.ProjMan.setup_project(blp)
+        Funzioni.ProjMan.open_xml(blp.FullName)
+        Assert.Equal({"PlantB"}, Funzioni.ProjMan.get_plant_list.Select(Function(p) p.plant_name))
+    End Sub
+End Class
