@@ -32,7 +32,6 @@ Partial Class ECU_PAN
         Me.BUS_FRONT_LAB.AutoSize = True
         Me.BUS_FRONT_LAB.BackColor = System.Drawing.Color.Transparent
         Me.BUS_FRONT_LAB.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.BUS_FRONT_LAB.ForeColor = System.Drawing.Color.LightCyan
         Me.BUS_FRONT_LAB.Location = New System.Drawing.Point(3, 3)
         Me.BUS_FRONT_LAB.Name = "BUS_FRONT_LAB"
         Me.BUS_FRONT_LAB.Size = New System.Drawing.Size(36, 16)
@@ -45,7 +44,6 @@ Partial Class ECU_PAN
         Me.NAME_FRONT_LAB.AutoEllipsis = True
         Me.NAME_FRONT_LAB.BackColor = System.Drawing.Color.Transparent
         Me.NAME_FRONT_LAB.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.NAME_FRONT_LAB.ForeColor = System.Drawing.Color.LightCyan
         Me.NAME_FRONT_LAB.Location = New System.Drawing.Point(3, 22)
         Me.NAME_FRONT_LAB.Name = "NAME_FRONT_LAB"
         Me.NAME_FRONT_LAB.Size = New System.Drawing.Size(230, 18)
@@ -57,7 +55,6 @@ Partial Class ECU_PAN
         '
         Me.SLOTS_LAB.AutoEllipsis = True
         Me.SLOTS_LAB.BackColor = System.Drawing.Color.Transparent
-        Me.SLOTS_LAB.ForeColor = System.Drawing.Color.White
         Me.SLOTS_LAB.Location = New System.Drawing.Point(3, 46)
         Me.SLOTS_LAB.Name = "SLOTS_LAB"
         Me.SLOTS_LAB.Size = New System.Drawing.Size(230, 108)
@@ -68,7 +65,8 @@ Partial Class ECU_PAN
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.BackColor = System.Drawing.Color.SlateGray
+        Me.BackColor = System.Drawing.Color.Gainsboro
+        Me.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Controls.Add(Me.SLOTS_LAB)
         Me.Controls.Add(Me.NAME_FRONT_LAB)
         Me.Controls.Add(Me.BUS_FRONT_LAB)

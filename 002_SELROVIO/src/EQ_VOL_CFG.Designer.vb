@@ -130,8 +130,7 @@ Partial Class EQ_VOL_CFG
         '
         'EQ_VOL_CFG
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 16.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Inherit
         Me.Controls.Add(Me.NUM_TREB)
         Me.Controls.Add(Me.TREB_LAB)
         Me.Controls.Add(Me.NUM_MID)

@@ -12,19 +12,18 @@ Public Class EQ_VOL_CFG
         InitializeComponent()
 
         ' Aggiungere le eventuali istruzioni di inizializzazione dopo la chiamata a InitializeComponent().
-        EQ_LAB.Text = Funzioni.GetMess(302)
     End Sub
 
     ''' <summary>
     ''' Loads the four values in the order every caller passes them: volume, bass, mid, treble.
-    ''' An empty label keeps the default title.
+    ''' label is the title above them (the hosts that frame the panel in an "Equalizer" box pass "").
     ''' </summary>
     Public Sub cfgEQ(ByVal vol As Integer, ByVal bass As Integer, ByVal mid As Integer, ByVal treb As Integer, ByVal label As String)
         NUM_VOL.Value = vol
         NUM_BASS.Value = bass
         NUM_MID.Value = mid
         NUM_TREB.Value = treb
-        If label <> "" Then EQ_LAB.Text = label
+        EQ_LAB.Text = label
     End Sub
 
     ''' <summary>

@@ -37,7 +37,6 @@ Partial Class SLU_PAN
         Me.BUS_FRONT_LAB.AutoSize = True
         Me.BUS_FRONT_LAB.BackColor = System.Drawing.Color.Transparent
         Me.BUS_FRONT_LAB.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.BUS_FRONT_LAB.ForeColor = System.Drawing.Color.LightCyan
         Me.BUS_FRONT_LAB.Location = New System.Drawing.Point(3, 3)
         Me.BUS_FRONT_LAB.Name = "BUS_FRONT_LAB"
         Me.BUS_FRONT_LAB.Size = New System.Drawing.Size(36, 16)
@@ -50,7 +49,6 @@ Partial Class SLU_PAN
         Me.NAME_FRONT_LAB.AutoEllipsis = True
         Me.NAME_FRONT_LAB.BackColor = System.Drawing.Color.Transparent
         Me.NAME_FRONT_LAB.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.NAME_FRONT_LAB.ForeColor = System.Drawing.Color.LightCyan
         Me.NAME_FRONT_LAB.Location = New System.Drawing.Point(3, 22)
         Me.NAME_FRONT_LAB.Name = "NAME_FRONT_LAB"
         Me.NAME_FRONT_LAB.Size = New System.Drawing.Size(230, 18)
@@ -62,7 +60,6 @@ Partial Class SLU_PAN
         '
         Me.SLOT_2_LAB.AutoEllipsis = True
         Me.SLOT_2_LAB.BackColor = System.Drawing.Color.Transparent
-        Me.SLOT_2_LAB.ForeColor = System.Drawing.Color.White
         Me.SLOT_2_LAB.Location = New System.Drawing.Point(3, 46)
         Me.SLOT_2_LAB.Name = "SLOT_2_LAB"
         Me.SLOT_2_LAB.Size = New System.Drawing.Size(230, 18)
@@ -73,7 +70,6 @@ Partial Class SLU_PAN
         '
         Me.SLOT_3_LAB.AutoEllipsis = True
         Me.SLOT_3_LAB.BackColor = System.Drawing.Color.Transparent
-        Me.SLOT_3_LAB.ForeColor = System.Drawing.Color.White
         Me.SLOT_3_LAB.Location = New System.Drawing.Point(3, 64)
         Me.SLOT_3_LAB.Name = "SLOT_3_LAB"
         Me.SLOT_3_LAB.Size = New System.Drawing.Size(230, 18)
@@ -84,7 +80,6 @@ Partial Class SLU_PAN
         '
         Me.SLOT_4_LAB.AutoEllipsis = True
         Me.SLOT_4_LAB.BackColor = System.Drawing.Color.Transparent
-        Me.SLOT_4_LAB.ForeColor = System.Drawing.Color.White
         Me.SLOT_4_LAB.Location = New System.Drawing.Point(3, 82)
         Me.SLOT_4_LAB.Name = "SLOT_4_LAB"
         Me.SLOT_4_LAB.Size = New System.Drawing.Size(230, 18)
@@ -95,7 +90,6 @@ Partial Class SLU_PAN
         '
         Me.SLOT_5_LAB.AutoEllipsis = True
         Me.SLOT_5_LAB.BackColor = System.Drawing.Color.Transparent
-        Me.SLOT_5_LAB.ForeColor = System.Drawing.Color.White
         Me.SLOT_5_LAB.Location = New System.Drawing.Point(3, 100)
         Me.SLOT_5_LAB.Name = "SLOT_5_LAB"
         Me.SLOT_5_LAB.Size = New System.Drawing.Size(230, 18)
@@ -106,7 +100,6 @@ Partial Class SLU_PAN
         '
         Me.SLOT_6_LAB.AutoEllipsis = True
         Me.SLOT_6_LAB.BackColor = System.Drawing.Color.Transparent
-        Me.SLOT_6_LAB.ForeColor = System.Drawing.Color.White
         Me.SLOT_6_LAB.Location = New System.Drawing.Point(3, 118)
         Me.SLOT_6_LAB.Name = "SLOT_6_LAB"
         Me.SLOT_6_LAB.Size = New System.Drawing.Size(230, 18)
@@ -117,7 +110,6 @@ Partial Class SLU_PAN
         '
         Me.SLOT_7_LAB.AutoEllipsis = True
         Me.SLOT_7_LAB.BackColor = System.Drawing.Color.Transparent
-        Me.SLOT_7_LAB.ForeColor = System.Drawing.Color.White
         Me.SLOT_7_LAB.Location = New System.Drawing.Point(3, 136)
         Me.SLOT_7_LAB.Name = "SLOT_7_LAB"
         Me.SLOT_7_LAB.Size = New System.Drawing.Size(230, 18)
@@ -128,7 +120,8 @@ Partial Class SLU_PAN
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.BackColor = System.Drawing.Color.DarkSlateGray
+        Me.BackColor = System.Drawing.Color.Cornsilk
+        Me.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Controls.Add(Me.SLOT_7_LAB)
         Me.Controls.Add(Me.SLOT_6_LAB)
         Me.Controls.Add(Me.SLOT_5_LAB)

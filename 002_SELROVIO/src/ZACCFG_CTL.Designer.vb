@@ -144,14 +144,14 @@ Partial Class ZACCFG_CTL
         Me.MML_GRP.Margin = New System.Windows.Forms.Padding(4)
         Me.MML_GRP.Name = "MML_GRP"
         Me.MML_GRP.Padding = New System.Windows.Forms.Padding(4)
-        Me.MML_GRP.Size = New System.Drawing.Size(938, 250)
+        Me.MML_GRP.Size = New System.Drawing.Size(938, 260)
         Me.MML_GRP.TabIndex = 2
         Me.MML_GRP.TabStop = False
         Me.MML_GRP.Text = "MML"
         '
         'MML_EQ
         '
-        Me.MML_EQ.Location = New System.Drawing.Point(490, 24)
+        Me.MML_EQ.Location = New System.Drawing.Point(490, 22)
         Me.MML_EQ.Margin = New System.Windows.Forms.Padding(4)
         Me.MML_EQ.Name = "MML_EQ"
         Me.MML_EQ.Size = New System.Drawing.Size(283, 198)
@@ -188,7 +188,6 @@ Partial Class ZACCFG_CTL
         Me.NUM_OUT_VOL.Name = "NUM_OUT_VOL"
         Me.NUM_OUT_VOL.Size = New System.Drawing.Size(80, 22)
         Me.NUM_OUT_VOL.TabIndex = 3
-        Me.NUM_OUT_VOL.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'OUT_VOL_LAB
         '

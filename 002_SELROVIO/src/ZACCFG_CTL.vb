@@ -53,7 +53,7 @@ Public Class ZACCFG_CTL
         If hasMML Then
             MML_NAME.Text = meMML.name
             NUM_OUT_VOL.Value = meMML.out_vol
-            MML_EQ.cfgEQ(meMML.eq_vol, meMML.eq_bass, meMML.eq_mid, meMML.eq_treb, "")
+            MML_EQ.cfgEQ(meMML.eq_vol, meMML.eq_bass, meMML.eq_mid, meMML.eq_treb, GetMess(302))
             MML_INTEGRITY.Checked = meMML.integrita_ctrl
             MML_MVL.Checked = meMML.en_mvl
         End If
