@@ -100,6 +100,8 @@ Public Class PLANT_PAN
         Dim newKbdView As KBD_VIEW = New KBD_VIEW(myPlant)
         newKbdView.Owner = FormStart
         newKbdView.ShowDialog()
+        ' The loop unit edited in the view is stored in ProjMan's copy of the plant.
+        myPlant = ProjMan.get_plant_from_name(myPlant.plant_name)
     End Sub
 
     ''' <summary>
