@@ -172,23 +172,23 @@ Public Class COMPROGRAM_MAN
     End Function
 
     ''' <summary>
-    ''' The constructor calls this only when compileOnly is False, so the If always runs. Success is
-    ''' judged by the result text containing "OK".
+    ''' A failed compile or options request has disposed the form, so nothing is sent then. Success
+    ''' is judged by the result text containing "OK".
     ''' </summary>
     Private Sub programma_impianto()
 
         compile()
 
         Application.DoEvents()
-        If Not compileOnly Then
-            ask_options()
+        If Not IsDisposed Then ask_options()
+        If Not IsDisposed Then
             MsgBox("Project compiled - starting program", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
             Dim res As String = program()
             Application.DoEvents()
             If res.Contains("OK") Then
                 MsgBox(GetMess(296), MsgBoxStyle.Information)
             Else
-                MsgBox(GetMess(240), MsgBoxStyle.Critical)
+                MsgBox(GetMess(240) & vbCrLf & res, MsgBoxStyle.Critical)
             End If
             Dispose()
         End If

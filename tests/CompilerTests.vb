@@ -1,0 +1,84 @@
+Imports System.IO
+
+''' <summary>
+''' Tools > Compile on copies of the sample plants: PlantA master, its Desk key 1 sent to a group
+''' holding PlantB's zone 1:1:2.
+''' </summary>
+Public Class CompilerTests
+
+    Public Shared Function LoopProject(master As Boolean) As String
+        Dim folder = Samples.CopyPlants()
+        Samples.NewProject(folder, "Loop", "")
+        Dim a = Samples.LoadPlant(folder, "PlantA", 1)
+        a.set_ismaster(master)
+        Funzioni.ProjMan.add_plant(a)
+        Funzioni.ProjMan.add_plant(Samples.LoadPlant(folder, "PlantB", 2))
+        Dim g As New grp.tGRP With {.name = "Hall", .fakebus = Funzioni.ProjMan.get_new_user_group_address}
+        g.clear_members()
+        g.member = "PlantB/ZAC_2"
+        Funzioni.ProjMan.add_user_group(g)
+        Dim k As New KeyboardModule.tKey
+        k.setTYPE(header.KeyType.ETH_KEY)
+        k.exPACK.init_pack(header.PackType.SOUND_PACKET, False)
+        k.exPACK.name = "Evac"
+        k.exPACK.destination = g.fakebus
+        Dim snd As exec_pack.soundPak = k.exPACK.payload
+        snd.seq(0).type = header.AudioType.MSG_ZAC_0 : snd.seq(0).info = "evacuation.wav"
+        k.exPACK.payload = snd
+        Funzioni.ProjMan.update_key_proj(k, 0, 1001, a)
+        Globals.ObjManager.set_area_panel(New Windows.Forms.Panel)
+        Return folder
+    End Function
+
+    ''' <summary>Runs work, closing each message box it shows; returns the boxes' texts.</summary>
+    Public Shared Function Answering(work As Func(Of Object)) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim t As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).Where(Function(x) x.Modal).ToList
+                                   texts.Add(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f))
+                                   f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        work()
+        t.Dispose()
+        Return texts
+    End Function
+
+    Private Shared Function Compile() As List(Of String)
+        Return Answering(Function() New COMPROGRAM_MAN(True))
+    End Function
+
+    Private Shared Function Tables(folder As String) As Dictionary(Of String, Byte())
+        Return Directory.GetFiles(folder, "*", SearchOption.AllDirectories).ToDictionary(Function(f) f, Function(f) File.ReadAllBytes(f))
+    End Function
+
+    <Fact>
+    Public Sub MasterKeyToSlaveZoneWritesSlaveRowsAndAgainTheSame()
+        Dim folder = LoopProject(True)
+        Assert.Equal({Funzioni.GetMess(40)}, Compile())
+        Dim bin = Path.Combine(folder, "PlantB", "bin")
+        Dim pe = File.ReadAllBytes(Path.Combine(bin, "tabPE.bin"))
+        Dim addr = File.ReadAllBytes(Path.Combine(bin, "tabADDR.bin"))
+        Dim src = File.ReadAllBytes(Path.Combine(bin, "tabSRC.bin"))
+        ' The key's event (kbd 0:3, key 1, PE 1, ADDR 1, ext id 1), a slave zone message (type 5, id 2)
+        ' and zone 1:1:2 as bit 5 of the mask.
+        Assert.Equal({1, 6, 0, 3, 1, 0, 1, 0, 1, 0, 1, 0}, src.Skip(16).Take(12).Select(Function(b) CInt(b)))
+        Assert.Equal(Text.Encoding.ASCII.GetBytes("Evac      "), pe.Skip(34).Take(10))
+        Assert.Equal({5, 0, 2, 0}, pe.Skip(44).Take(4).Select(Function(b) CInt(b)))
+        Assert.Equal({4, 0}, addr.Skip(32).Take(2).Select(Function(b) CInt(b)))
+        Assert.Equal(Text.Encoding.ASCII.GetBytes("Hall      "), addr.Skip(48).Take(10))
+        Dim first = Tables(folder)
+        Compile()
+        Assert.Equal(first, Tables(folder))
+    End Sub
+
+    <Fact>
+    Public Sub NoMasterWarnsFailsAndWritesNothing()
+        Dim folder = LoopProject(False)
+        Dim before = Tables(folder)
+        Assert.Equal({Funzioni.GetMess(419), Funzioni.GetMess(287)}, Compile())
+        Assert.Equal(before, Tables(folder))
+    End Sub
+End Class
