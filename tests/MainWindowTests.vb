@@ -58,6 +58,8 @@ Public Class MainWindowTests
         Menu(main, 1, "PlantSetAs", "SetAsSlave")
         Menu(main, 2, "PlantSetAs", "SetAsMaster")
         Assert.Equal({False, True}, Masters)
+        ' The dialer table was read once, when the plant was added.
+        Assert.Equal(1000, Funzioni.ProjMan.get_plant(1).get_file_dab.Count)
     End Sub
 
     <Fact>

@@ -127,7 +127,6 @@ Public Class PLANT_PAN
             ProjMan.aggiorna_lista(myPlant.plant_name, myPlant)
             ProjMan.load_plant_dabs(myPlant.plant_path, myPlant)
             ProjMan.load_plant_sd(myPlant.plant_path, myPlant)
-            myPlant.fillDAB(myPlant.plant_path)
             SetAsMaster.Enabled = False
             SetAsSlave.Enabled = True
             Me.BackgroundImage = My.Resources.PLANT_MASTER
