@@ -63,6 +63,23 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub KeyboardEditedFromTheDetailsTreeIsStoredOnOkOnly()
+        Dim blp As FileInfo = Nothing
+        Dim main = MainWindowTests.Main(blp, "PlantA")
+        main.Show()
+        main.show_list()
+        Dim edit = Sub(name As String, button As String)
+                       ObjManager.show_selected_control(CType(main.Controls.Find("LIST_TREE", True).Single, Windows.Forms.TreeView).Nodes.Find("K1001/PlantA", True).Single)
+                       Dim ctl = main.Controls.Find("OBJ_CFG", True).Single.Controls.OfType(Of K6CFG_CTL).Single
+                       ctl.Controls.Find("KBD_NAME", True).Single.Text = name
+                       CType(ctl.Controls.Find(button, True).Single, Windows.Forms.Button).PerformClick()
+                   End Sub
+        edit("Front desk", "KBD_OK_BUT")
+        edit("Ignored", "KBD_CANC_BUT")
+        Assert.Equal("Front desk", Funzioni.ProjMan.get_plant(0).tastiere(0).get_name)
+    End Sub
+
+    <Fact>
     Public Sub ARemovedPlantIsGoneAfterSaveAndReopen()
         Dim blp As FileInfo = Nothing
         Dim main = MainWindowTests.Main(blp, "PlantA", "PlantB")

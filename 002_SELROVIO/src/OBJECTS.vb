@@ -281,16 +281,30 @@ Public Class objects
                 Select Case kbdCFG.type
                     Case header.KbdType.KBD1
                         Dim SelNodeCTL As K1CFG_CTL = New K1CFG_CTL(kbdCFG, plntCTL)
+                        AddHandler SelNodeCTL.result, Sub(dr As DialogResult, k As KeyboardModule.Keyboard) tree_editor_result(dr, k, plntCTL)
                         ObjectCtl.Controls.Add(SelNodeCTL)
                     Case header.KbdType.KBD6
                         Dim SelNodeCTL As K6CFG_CTL = New K6CFG_CTL(kbdCFG, plntCTL)
+                        AddHandler SelNodeCTL.result, Sub(dr As DialogResult, k As KeyboardModule.Keyboard) tree_editor_result(dr, k, plntCTL)
                         ObjectCtl.Controls.Add(SelNodeCTL)
                     Case header.KbdType.KBDD
                         Dim SelNodeCTL As KDCFG_CTL = New KDCFG_CTL(kbdCFG, plntCTL)
+                        AddHandler SelNodeCTL.result, Sub(dr As DialogResult, k As KeyboardModule.Keyboard) tree_editor_result(dr, k, plntCTL)
                         ObjectCtl.Controls.Add(SelNodeCTL)
                 End Select
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The details view's editor closes on OK or Cancel; only OK stores the keyboard in its plant,
+    ''' as the keyboard panels do.
+    ''' </summary>
+    Private Sub tree_editor_result(ByVal dr As DialogResult, ByVal kbd As KeyboardModule.Keyboard, ByVal impianto As plant.tPLANT)
+        ObjectCtl.Controls.Clear()
+        If dr <> DialogResult.OK Then Exit Sub
+        ProjMan.update_kbd_proj(kbd, impianto.tastiere.FindIndex(Function(k) k.uniqueID = kbd.uniqueID), CInt(ProjMan.get_indice_impianto(impianto)))
+        update_save_button()
     End Sub
 
 End Class
