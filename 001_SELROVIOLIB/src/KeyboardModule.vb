@@ -126,7 +126,7 @@ Public Module KeyboardModule
 
     Public Structure Keyboard
         Public keys As List(Of tKey)
-        Private HwID As String
+        Private ID As String
         Private bus_id As String
         Public name As String
         Public type As header.KbdType
@@ -269,7 +269,7 @@ Public Module KeyboardModule
         End Function
 
         Public Sub set_hwid(ByVal _hwid As String)
-            HwID = _hwid
+            ID = _hwid
         End Sub
 
         Public Sub set_name(ByVal _name As String)
@@ -388,7 +388,7 @@ Public Module KeyboardModule
         End Sub
 
         Public Sub load_from_other_kbd(ByVal k As Keyboard)
-            Me.HwID = k.HwID
+            Me.ID = k.ID
             Me.bus_id = k.bus_id
             Me.name = k.name
             Me.checkMIC = k.checkMIC
@@ -480,7 +480,7 @@ Public Module KeyboardModule
             writer.WriteEndElement()
 
             writer.WriteStartElement("HwID")
-            writer.WriteString(HwID)
+            writer.WriteString(ID)
             writer.WriteEndElement()
 
             writer.WriteEndElement()

@@ -19,6 +19,11 @@ Public Module header
         SYS_CTRL
         TONE
         BEEP
+        TEMPORIZED_LIST
+        CONFIRM
+        PRESET_PA
+        PRESET_RP
+        PRESET_HR
     End Enum
     Public Enum AudioCH As Integer
         MONO = 0

@@ -79,7 +79,7 @@ Public Class BESTLOOP_MAIN
     Private Sub BESTLOOP_MAIN_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Saves on close only when the project file is missing. Edits to an existing file are not
         ' saved here.
-        If Not projectFILE.Exists Then
+        If Not Funzioni.projectFILE.Exists Then
             Call save_project()
         End If
 

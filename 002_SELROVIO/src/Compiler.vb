@@ -5,7 +5,7 @@ Imports SELROVIO_LIB.Types
 Imports SELROVIO_LIB.prj
 Imports SELROVIO_LIB.plant
 Imports SELROVIO_LIB.zac
-Imports USB_LIB.USB_CTL.USB_IO
+Imports SELROVIO_LIB.USB_IO
 Imports System.Xml
 Imports System.IO
 Imports System.Text

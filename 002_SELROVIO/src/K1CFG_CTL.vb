@@ -30,9 +30,9 @@ Public Class K1CFG_CTL
         Dim bassNum As SByte
         Dim tredNum As SByte
         Dim midNum As SByte
-        ' Outputs come back as volume, bass, mid, treble, the order cfgEQ expects.
-        cfgKBD.GetEqualizerMeanValues(volNum, bassNum, midNum, tredNum)
-        EQ_VOL_PAN.cfgEQ(volNum, bassNum, midNum, tredNum, "")
+        ' Outputs come back as volume, bass, treble, mid, the order cfgEQ expects.
+        cfgKBD.GetEqualizerMeanValues(volNum, bassNum, tredNum, midNum)
+        EQ_VOL_PAN.cfgEQ(volNum, bassNum, tredNum, midNum, "")
 
         'Link the current kbd to the UI
         meKBD = cfgKBD

@@ -215,20 +215,45 @@ Public Class KEY_CONFIG
                 LOOP_PAN.Enabled = True
                 INFO_AUDIO_0.Enabled = True
             Case header.AudioType.MIC
-                ' Microphone and loop audio lock playback to a single repeat.
+                ' Radio and loop-play lock playback to a single repeat; preset PA below locks it
+                ' to cyclic.
                 PLAYTIME.Checked = True
                 PLAY_TIMES.Value = 1
                 LOOP_PAN.Enabled = False
                 INFO_AUDIO_0.Enabled = False
+            Case header.AudioType.TEMPORIZED_LIST
+                LOOP_PAN.Enabled = True
+                INFO_AUDIO_0.Enabled = False
+                info(0) = 1
+            Case header.AudioType.CONFIRM
+                LOOP_PAN.Enabled = True
+                INFO_AUDIO_0.Enabled = False
+                info(0) = 0
             Case header.AudioType.ETH
                 PLAYTIME.Checked = True
                 PLAY_TIMES.Value = 1
                 LOOP_PAN.Enabled = False
                 INFO_AUDIO_0.Enabled = False
+                '--aggiunto 2021: explicitado quel che avveniva di fatto--
+            Case header.AudioType.PRESET_PA
+                PLAYLOOP_0.Checked = True
+                PLAY_TIMES.Value = 1
+                LOOP_PAN.Enabled = False
+                INFO_AUDIO_0.Enabled = False
+                '--------------------------------------------------------
+
                 '--aggiunti 15 Nov 2022--
             Case header.AudioType.WAVE_ETH
                 LOOP_PAN.Enabled = True
                 INFO_AUDIO_0.Enabled = True
+
+            Case header.AudioType.PRESET_RP
+                LOOP_PAN.Enabled = True
+                INFO_AUDIO_0.Enabled = False
+
+            Case header.AudioType.PRESET_HR
+                LOOP_PAN.Enabled = True
+                INFO_AUDIO_0.Enabled = False
         End Select
 
         Return selTYPE
@@ -244,7 +269,7 @@ Public Class KEY_CONFIG
             Case header.AudioType.MIC
                 AUDIO_1.Items.Add(Funzioni.convert_audio_names_type(3))
                 AUDIO_1.Enabled = True
-            Case header.AudioType.ETH, header.AudioType.MSG_ZAC_0
+            Case header.AudioType.CONFIRM, header.AudioType.TEMPORIZED_LIST, header.AudioType.PRESET_PA, header.AudioType.ETH, header.AudioType.MSG_ZAC_0
                 AUDIO_1.Enabled = False
         End Select
         ' Always starts on the first entry; this selection fires AUDIO_1_SelectedIndexChanged and
@@ -383,7 +408,7 @@ Public Class KEY_CONFIG
                 If Not (Funzioni.convert_audio_type_names(AUDIO_0.SelectedItem.ToString) = header.AudioType.MIC) Then AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(4))
             Case header.AudioType.MIC
                 AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(3))
-            Case header.AudioType.ETH
+            Case header.AudioType.ETH, header.AudioType.PRESET_PA
         End Select
         AUDIO_2.SelectedIndex = 0
     End Sub

@@ -1,6 +1,5 @@
 Imports SELROVIO_LIB
 Imports SELROVIO_LIB.Funzioni
-Imports USB_LIB.USB_CTL
 
 Module compilerLIB
 
