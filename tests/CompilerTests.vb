@@ -6,7 +6,7 @@ Imports System.IO
 ''' </summary>
 Public Class CompilerTests
 
-    Public Shared Function LoopProject(master As Boolean) As String
+    Public Shared Function LoopProject(master As Boolean, ParamArray members As String()) As String
         Dim folder = Samples.CopyPlants()
         Samples.NewProject(folder, "Loop", "")
         Dim a = Samples.LoadPlant(folder, "PlantA", 1)
@@ -15,7 +15,9 @@ Public Class CompilerTests
         Funzioni.ProjMan.add_plant(Samples.LoadPlant(folder, "PlantB", 2))
         Dim g As New grp.tGRP With {.name = "Hall", .fakebus = Funzioni.ProjMan.get_new_user_group_address}
         g.clear_members()
-        g.member = "PlantB/ZAC_2"
+        For Each m In If(members.Length = 0, {"PlantB/ZAC_2"}, members)
+            g.member = m
+        Next
         Funzioni.ProjMan.add_user_group(g)
         Dim k As New KeyboardModule.tKey
         k.setTYPE(header.KeyType.ETH_KEY)
@@ -72,6 +74,15 @@ Public Class CompilerTests
         Dim first = Tables(folder)
         Compile()
         Assert.Equal(first, Tables(folder))
+    End Sub
+
+    <Fact>
+    Public Sub GroupHoldingAWholeUnitAddressesOnlyThatUnitsZones()
+        Dim folder = LoopProject(True, "PlantB/ECU_2", "PlantB/ZAC_2_1", "PlantB/ZAC_2_2")
+        Compile()
+        Dim addr = File.ReadAllBytes(Path.Combine(folder, "PlantB", "bin", "tabADDR.bin"))
+        ' Unit 2's zones only (second byte); zone 1:1:2 (4 in the first byte) is not in the group.
+        Assert.Equal({0, 48}, addr.Skip(32).Take(2).Select(Function(b) CInt(b)))
     End Sub
 
     <Fact>

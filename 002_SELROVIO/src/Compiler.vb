@@ -1323,7 +1323,7 @@ Partial Public Class Compiler
                 Dim impianto As String = membri_gruppo(z).Split("/"c)(0)
                 If impianto = lista_impianti_gruppo(index_plant_mas_dial) Then
                     Dim tmp_reg As String = membri_gruppo(z).Split("/"c)(1)
-                    Select Case tmp_reg.Split("_"c).Length - 1
+                    Select Case If(tmp_reg.StartsWith("ZAC_"), tmp_reg.Split("_"c).Length - 1, 0)
                         Case 2
                             lista_register.Add(tmp_reg.Split("_"c)(1) & "_" & tmp_reg.Split("_"c)(2))
                         Case 1
@@ -1460,7 +1460,7 @@ Partial Public Class Compiler
                 Dim impianto As String = membri_gruppo(z).Split("/"c)(0)
                 If impianto = lista_impianti_gruppo(Index_plant) Then
                     Dim tmp_reg As String = membri_gruppo(z).Split("/"c)(1)
-                    Select Case tmp_reg.Split("_"c).Length - 1
+                    Select Case If(tmp_reg.StartsWith("ZAC_"), tmp_reg.Split("_"c).Length - 1, 0)
                         Case 2
                             lista_register.Add(tmp_reg.Split("_"c)(1) & "_" & tmp_reg.Split("_"c)(2))
                         Case 1
@@ -1651,7 +1651,7 @@ Partial Public Class Compiler
                 If impianto = lista_impianti_gruppo(Index_plant) Then
                     Dim tmp_reg As String = membri_gruppo(z).Split("/"c)(1)
 
-                    Select Case tmp_reg.Split("_"c).Length - 1
+                    Select Case If(tmp_reg.StartsWith("ZAC_"), tmp_reg.Split("_"c).Length - 1, 0)
                         Case 2
                             lista_register.Add(tmp_reg.Split("_"c)(1) & "_" & tmp_reg.Split("_"c)(2))
                         Case 1
