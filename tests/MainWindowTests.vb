@@ -63,19 +63,44 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub KeyboardEditedFromTheDetailsTreeIsStoredOnOkOnly()
+    Public Sub KeyboardEditedFromTheDetailsTreeIsStoredOnOkOnlyAndCancelClosesOnlyTheEditor()
         Dim blp As FileInfo = Nothing
-        Dim main = MainWindowTests.Main(blp, "PlantA")
-        main.Show()
-        main.show_list()
-        Dim edit = Sub(name As String, button As String)
-                       ObjManager.show_selected_control(CType(main.Controls.Find("LIST_TREE", True).Single, Windows.Forms.TreeView).Nodes.Find("K1001/PlantA", True).Single)
-                       Dim ctl = main.Controls.Find("OBJ_CFG", True).Single.Controls.OfType(Of K6CFG_CTL).Single
-                       ctl.Controls.Find("KBD_NAME", True).Single.Text = name
-                       CType(ctl.Controls.Find(button, True).Single, Windows.Forms.Button).PerformClick()
-                   End Sub
-        edit("Front desk", "KBD_OK_BUT")
-        edit("Ignored", "KBD_CANC_BUT")
+        MainWindowTests.Main(blp, "PlantA").save_project()
+        ' Opened as Open does it: the password dialog shows the main window modally. Message boxes
+        ' (closing the main window shows the start window, which has no texts here) are closed.
+        Dim stillOpen As Boolean = False
+        Dim boxes As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler boxes.Tick, Sub()
+                                   For Each f In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).Where(Function(x) x.Modal AndAlso TypeOf x IsNot BESTLOOP_MAIN).ToList
+                                       f.Close()
+                                   Next
+                               End Sub
+        Dim t As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim main = Windows.Forms.Application.OpenForms.OfType(Of BESTLOOP_MAIN).SingleOrDefault
+                               If main Is Nothing Then Exit Sub
+                               t.Stop()
+                               main.show_list()
+                               Dim edit = Sub(name As String, button As String)
+                                              ObjManager.show_selected_control(CType(main.Controls.Find("LIST_TREE", True).Single, Windows.Forms.TreeView).Nodes.Find("K1001/PlantA", True).Single)
+                                              Dim ctl = main.Controls.Find("OBJ_CFG", True).Single.Controls.OfType(Of K6CFG_CTL).Single
+                                              ctl.Controls.Find("KBD_NAME", True).Single.Text = name
+                                              CType(ctl.Controls.Find(button, True).Single, Windows.Forms.Button).PerformClick()
+                                          End Sub
+                               edit("Front desk", "KBD_OK_BUT")
+                               edit("Ignored", "KBD_CANC_BUT")
+                               stillOpen = main.Visible AndAlso main.DialogResult = Windows.Forms.DialogResult.None
+                               main.Close()
+                           End Sub
+        t.Start()
+        boxes.Start()
+        Dim dlg As New PWD_CFG(blp)
+        dlg.Show()
+        CType(dlg.Controls.Find("OK", True)(0), Windows.Forms.Button).PerformClick()
+        t.Dispose()
+        boxes.Dispose()
+        dlg.Close()
+        Assert.True(stillOpen)
         Assert.Equal("Front desk", Funzioni.ProjMan.get_plant(0).tastiere(0).get_name)
     End Sub
 

@@ -278,17 +278,21 @@ Public Class objects
                 Dim plntCTL As plant.tPLANT = ProjMan.get_plant_from_name(kbdName)
                 Dim kbdCFG As KeyboardModule.Keyboard = ProjMan.get_kbd(CLng(kbdIndex), plntCTL)
                 ' Only these three types get an editor; for any other type ObjectCtl stays empty.
+                ' Here it sits in the main window, which its Cancel button must not close.
                 Select Case kbdCFG.type
                     Case header.KbdType.KBD1
                         Dim SelNodeCTL As K1CFG_CTL = New K1CFG_CTL(kbdCFG, plntCTL)
+                        SelNodeCTL.KBD_CANC_BUT.DialogResult = DialogResult.None
                         AddHandler SelNodeCTL.result, Sub(dr As DialogResult, k As KeyboardModule.Keyboard) tree_editor_result(dr, k, plntCTL)
                         ObjectCtl.Controls.Add(SelNodeCTL)
                     Case header.KbdType.KBD6
                         Dim SelNodeCTL As K6CFG_CTL = New K6CFG_CTL(kbdCFG, plntCTL)
+                        SelNodeCTL.KBD_CANC_BUT.DialogResult = DialogResult.None
                         AddHandler SelNodeCTL.result, Sub(dr As DialogResult, k As KeyboardModule.Keyboard) tree_editor_result(dr, k, plntCTL)
                         ObjectCtl.Controls.Add(SelNodeCTL)
                     Case header.KbdType.KBDD
                         Dim SelNodeCTL As KDCFG_CTL = New KDCFG_CTL(kbdCFG, plntCTL)
+                        SelNodeCTL.KBD_CANC_BUT.DialogResult = DialogResult.None
                         AddHandler SelNodeCTL.result, Sub(dr As DialogResult, k As KeyboardModule.Keyboard) tree_editor_result(dr, k, plntCTL)
                         ObjectCtl.Controls.Add(SelNodeCTL)
                 End Select
