@@ -17,15 +17,50 @@ Public Class LoopUnitTests
     End Function
 
     <Fact>
-    Public Sub EditorOkStoresUnitWithZacAndMmlIntoMaster()
-        Dim dlg As New SLU_CONFIG(MasterUnitWithMml())
-        Dim editor = CType(dlg.Controls("SLU_CFG"), SLUCFG_CTL)
-        editor.saveState()
-        Funzioni.ProjMan.update_slu_proj(dlg.getSLU)
-        Dim saved = Funzioni.ProjMan.get_plant_list()(0).get_slu()
-        Assert.IsType(Of zac.tZAC)(saved.slot(2))
-        Assert.Equal("Music", CType(saved.slot(3), MmlModule.MmlBus).name)
-        Assert.Equal("Main SLU", saved.name)
+    Public Sub EditorOkThenSaveWritesTheUnitIntoTheMasterFileAndReopens()
+        Dim d = CopyPlants()
+        Dim blp = NewProject(d, "Loop", "pw")
+        Dim p = LoadPlant(d, "PlantA", 1)
+        Funzioni.ProjMan.add_plant(p)
+        Funzioni.ProjMan.set_ismaster(True, p)
+        Dim main As New BESTLOOP_MAIN(blp)
+        Dim gpi = p.get_slu().gpi0
+        gpi.ENABLE = header.GPIEN.ENABLED
+        gpi.exPack.name = "Evac"
+        ' The unit's panel opens the editor: slot 3 removed, ZAC AB and MML in 4 and 5, a ZAC A in
+        ' 6 with an MML in 7 removed together, a name, spare, and GPI 1; then OK.
+        Dim t As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim dlg = Windows.Forms.Application.OpenForms.OfType(Of SLU_CONFIG).SingleOrDefault
+                               If dlg Is Nothing Then Exit Sub
+                               t.Stop()
+                               Dim editor = CType(dlg.Controls("SLU_CFG"), SLUCFG_CTL)
+                               Dim menu = Sub(slot As Integer, item As String)
+                                              editor.update_dropdown(slot)
+                                              CType(GetType(SLUCFG_CTL).GetProperty(item, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(editor), Windows.Forms.ToolStripItem).PerformClick()
+                                          End Sub
+                               menu(3, "slotDEL") : menu(4, "slotZACAB") : menu(5, "slotMML")
+                               menu(6, "slotZACA") : menu(7, "slotMML") : menu(6, "slotDEL")
+                               editor.Controls.Find("SLU_NAME", True).Single.Text = "Lobby unit"
+                               CType(editor.Controls.Find("EN_SPARE", True).Single, Windows.Forms.CheckBox).Checked = True
+                               CType(editor.Controls.Find("GPI_PANEL", True).Single, GPI_PAN).set_GPI(gpi, p.get_slu().gpi1)
+                               CType(editor.Controls.Find("OK_BUT", True).Single, Windows.Forms.Button).PerformClick()
+                           End Sub
+        t.Start()
+        Assert.Equal(Windows.Forms.DialogResult.OK, New SLU_PAN(p.get_slu()).setCONFIG())
+        t.Dispose()
+        ' The zones that the group dialog lists follow the cards at once.
+        Assert.Equal({"1:1:2-PlantA zone 2", "1:1:4-ZAC 1:1:4"}, CType(Funzioni.ProjMan.get_plant(0).get_zone()("PlantA"), List(Of String)).OrderBy(Function(z) z))
+        main.save_project()
+        Funzioni.ProjMan.pre_init()
+        Funzioni.ProjMan.setup_project(blp)
+        Funzioni.ProjMan.open_xml(blp.FullName)
+        Dim unit = Funzioni.ProjMan.get_plant(0).get_slu()
+        Assert.Equal({"Lobby unit", "True", "Evac"}, {unit.name, unit.hasBCK.ToString, unit.gpi0.exPack.name})
+        Assert.Equal(header.GPIEN.ENABLED, unit.gpi0.ENABLE)
+        Assert.Equal({2, 4, 5}, unit.slot.Keys.Cast(Of Integer).OrderBy(Function(k) k))
+        Assert.Equal("AB", CType(unit.slot(4), zac.tZAC).tipo_zac)
+        Assert.IsType(Of MmlModule.MmlBus)(unit.slot(5))
     End Sub
 
     <Fact>

@@ -110,6 +110,7 @@ Public Class project
                 Dim percorso As String = list_plant(i).get_plant_path
                 If Not IO.File.Exists(percorso) Then Exit Sub
                 Dim prj As XmlDocument = open_raw_project(percorso)
+                write_slu(prj, list_plant(i).get_slu())
                 'Carica le due sezioni di tastiere e pulsanti
                 Dim bpaudioproj As XmlNode = prj.Item("BPAUDIOPROJ")
                 Dim archi As XmlNode = bpaudioproj.Item("Architecture")
@@ -1195,6 +1196,32 @@ Public Class project
     End Sub
     Public Sub update_slu_proj(_sluconf As SluTypes.SluUnit)
         myAudio.set_slu(_sluconf)
+        ' The master's zones follow the unit's cards, read as Save will write them.
+        Dim i As Integer = get_plant_list().FindIndex(Function(x) x.ismaster)
+        If i < 0 Then Exit Sub
+        Dim prj As XmlDocument = open_raw_project(get_plant_list()(i).get_plant_path)
+        write_slu(prj, _sluconf)
+        myAudio.carica_zone(prj, get_plant_list()(i))
+    End Sub
+    ''' <summary>
+    ''' Puts the unit's own SLU node (SluUnit.save_xml) in place of the one in prj, a plant file.
+    ''' The file's Keyboards node, where save_master_settings writes the keys, and its loop id,
+    ''' which the compiler writes, are kept.
+    ''' </summary>
+    Public Sub write_slu(prj As XmlDocument, unit As SluTypes.SluUnit)
+        Dim archi As XmlNode = prj("BPAUDIOPROJ")("Architecture")
+        Dim text As New IO.StringWriter
+        Dim writer As New XmlTextWriter(text)
+        writer.WriteStartElement("SLU")
+        unit.save_xml(writer)
+        writer.WriteEndElement()
+        writer.Close()
+        Dim fresh As New XmlDocument
+        fresh.LoadXml(text.ToString)
+        Dim slu As XmlNode = prj.ImportNode(fresh.DocumentElement, True)
+        slu.ReplaceChild(archi("SLU")("Keyboards"), slu("Keyboards"))
+        If archi("SLU")("Info")("SLU_LOOP_ID") IsNot Nothing Then slu("Info").ReplaceChild(archi("SLU")("Info")("SLU_LOOP_ID"), slu("Info")("SLU_LOOP_ID"))
+        archi.ReplaceChild(slu, archi("SLU"))
     End Sub
     Public Sub update_positions(plantpos As List(Of Integer()))
         myAudio.update_positions(plantpos)

@@ -180,7 +180,10 @@ Public Class SLUCFG_CTL
     End Sub
 
     Private Sub slotDEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles slotDEL.Click
-        meSLU.slot.Remove(CInt(mnuSLOT.Text.Split(":")(2)))
+        Dim slotINT As Integer = mnuSLOT.Text.Split(":")(2)
+        ' The SAC or MML card on a zone card's right belongs to it and goes with it.
+        If TypeOf meSLU.slot(slotINT) Is zac.tZAC AndAlso Not TypeOf meSLU.slot(slotINT + 1) Is zac.tZAC Then meSLU.slot.Remove(slotINT + 1)
+        meSLU.slot.Remove(slotINT)
         populate_slot()
     End Sub
 
