@@ -15,27 +15,49 @@ Public Class GroupTests
         Return String.Join(" ", doc.SelectNodes("//Slots/*").Cast(Of XmlNode).Select(Function(s) s.Name & "=" & s("ZonaLoop")?.InnerText))
     End Function
 
-    ''' <summary>Two plants in a project; g's members are ticked in GRP_CFG and its OK taken.</summary>
-    Private Shared Function SaveGroup(g As grp.tGRP, ByRef dir As String) As FileInfo
+    ''' <summary>
+    ''' Two plants in a project; a group made with the groups window's New (members ticked in its
+    ''' dialog, then OK), then the project saved.
+    ''' </summary>
+    Private Shared Function SaveGroup(name As String, members As String(), ByRef dir As String) As FileInfo
         dir = CopyPlants()
         Dim blp = NewProject(dir, "G", "1234")
         Funzioni.ProjMan.add_plant(LoadPlant(dir, "PlantA", 1))
         Funzioni.ProjMan.add_plant(LoadPlant(dir, "PlantB", 2))
         ObjManager.set_save_button(New Windows.Forms.ToolStripButton)
-        g.fakebus = Funzioni.ProjMan.get_new_user_group_address()
-        Dim cfg As New GRP_CFG(g)
-        cfg.save_state()
-        Funzioni.ProjMan.add_user_group(cfg.returnGRP())
+        Dim t As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim cfg = Windows.Forms.Application.OpenForms.OfType(Of GRP_CFG).SingleOrDefault
+                               If cfg Is Nothing Then Exit Sub
+                               t.Stop()
+                               Dim tree = CType(cfg.Controls.Find("zoneTREE", True).Single, Windows.Forms.TreeView)
+                               For Each m In members
+                                   tree.Nodes.Find(m, True).Single.Checked = True
+                               Next
+                               cfg.Controls.Find("GRP_NAME", True).Single.Text = name
+                               CType(cfg.Controls.Find("OK_BUT", True).Single, Windows.Forms.Button).PerformClick()
+                           End Sub
+        t.Start()
+        Click(New GRP_SEL, "NEW_GRP_BUT")
+        t.Dispose()
         Funzioni.ProjMan.save_project(blp.FullName)
         Funzioni.ProjMan.save_loop_info_zone()
         Return blp
     End Function
 
+    ''' <summary>A click on a button of the groups window, shown; before it, the first group is selected.</summary>
+    Private Shared Sub Click(sel As GRP_SEL, button As String)
+        sel.Show()
+        Dim list = CType(sel.Controls.Find("GRP_LSTW", True).Single, Windows.Forms.ListView)
+        If list.Items.Count > 0 Then list.Items(0).Selected = True
+        CType(sel.Controls.Find(button, True).Single, Windows.Forms.Button).PerformClick()
+        sel.Close()
+    End Sub
+
     <Fact>
-    Public Sub GroupOfTwoPlantsZonesIsSavedMarksItsZonesAndGoesOnDelete()
+    Public Sub GroupOfTwoPlantsZonesIsSavedMarksItsZonesAndGoesOnRemove()
         Dim dir As String = Nothing
-        Dim g As New grp.tGRP With {.name = "Hall", .members = New List(Of String) From {"PlantA/ZAC_2", "PlantB/ZAC_2_1"}}
-        Dim blp = SaveGroup(g, dir)
+        Dim blp = SaveGroup("Hall", {"PlantA/ZAC_2", "PlantB/ZAC_2_1"}, dir)
         Dim back = Reopen(blp)
         Assert.Equal("GL:1", back.Single.fakebus)
         Assert.Equal("Hall", back.Single.name)
@@ -43,7 +65,7 @@ Public Class GroupTests
         Assert.Equal("BUS1_1_2=True BUS1_1_3=False", Loops(dir, "PlantA"))
         Assert.Equal("BUS1_1_2=False BUS1_1_4=False BUS1_2_1=True BUS1_2_2=False", Loops(dir, "PlantB"))
 
-        Funzioni.ProjMan.remove_user_group(back.Single)
+        Click(New GRP_SEL, "DEL_GRP_BUT")
         Funzioni.ProjMan.save_project(blp.FullName)
         Funzioni.ProjMan.save_loop_info_zone()
         Assert.Empty(Reopen(blp))
@@ -53,8 +75,7 @@ Public Class GroupTests
     <Fact>
     Public Sub WholeUnitTickedMarksOnlyThatUnitsZones()
         Dim dir As String = Nothing
-        Dim g As New grp.tGRP With {.name = "Unit2", .members = New List(Of String) From {"PlantB/ECU_2"}}
-        SaveGroup(g, dir)
+        SaveGroup("Unit2", {"PlantB/ECU_2"}, dir)
         Assert.Equal("BUS1_1_2=False BUS1_1_4=False BUS1_2_1=True BUS1_2_2=True", Loops(dir, "PlantB"))
     End Sub
 End Class

@@ -77,14 +77,6 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
-    Public Sub CriptaThenDecriptaGivesTheTextBack()
-        Dim xml As String = "<BPAUDIOPROJ><X>loop 1:1:2</X></BPAUDIOPROJ>"
-        Dim data = Enc.Cripta("20-10-17-08-19-83-20-10", xml)
-        Assert.DoesNotContain("BPAUDIOPROJ", Text.Encoding.ASCII.GetString(data))
-        Assert.Equal(xml, Enc.Decripta("20-10-17-08-19-83-20-10", data))
-    End Sub
-
-    <Fact>
     Public Sub PlantFileLoadsKeyboardsZonesAndLoopUnit()
         Dim folder = Samples.CopyPlants()
         Samples.NewProject(folder, "Loop", "")

@@ -30,16 +30,26 @@ Public Class MainWindowTests
     End Function
 
     <Fact>
-    Public Sub AddedPlantComesWithKeyboardsAndTablesAndStacksUnderThePrevious()
+    Public Sub AddPlantLoadsTheChosenFileWithKeyboardsAndTablesAndStacksItUnderThePrevious()
         Dim blp As FileInfo = Nothing
         Dim main = MainWindowTests.Main(blp)
         Dim dir = CopyPlants()
+        Dim add = CType(CType(main.Controls.Find("toolBarMain", True).Single, Windows.Forms.ToolStrip).Items("tbtnAdd"), Windows.Forms.ToolStripDropDownButton).DropDownItems("tmnuPLANT")
         For Each name In {"PlantA", "PlantB"}
-            ' What add_new_plant does once the plant file is chosen.
-            Dim p = LoadPlant(dir, name, Funzioni.ProjMan.get_plant_count + 1)
-            Funzioni.ProjMan.add_plant(p)
-            ObjManager.create_plant_pan(p, True)
+            ' The file dialog is answered as a user does: the file's name, then Open.
+            Dim t As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim dlg = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).FirstOrDefault(Function(f) f.Modal)
+                                   If dlg Is Nothing Then Exit Sub
+                                   t.Stop()
+                                   dlg.Controls.OfType(Of Windows.Forms.ComboBox).Last(Function(c) c.GetType Is GetType(Windows.Forms.ComboBox)).Text = Path.Combine(dir, name, name & ".bpa")
+                                   dlg.Controls.OfType(Of Windows.Forms.Button).Single(Function(b) b.Text = "Open").PerformClick()
+                               End Sub
+            t.Start()
+            add.PerformClick()
+            t.Dispose()
         Next
+        Assert.Equal({"PlantA", "PlantB"}, Funzioni.ProjMan.get_plant_list.Select(Function(p) p.plant_name))
         Dim a = Funzioni.ProjMan.get_plant(0)
         Assert.Equal({"Desk", "Dialer"}, a.tastiere.Select(Function(k) k.get_name))
         Assert.All({a.get_file_pe, a.get_file_addr, a.get_file_src, a.get_file_dab, a.get_file_slu}, Sub(t) Assert.NotEmpty(t))

@@ -67,4 +67,54 @@ Public Class StartTests
         Assert.Equal("Loop", Funzioni.ProjMan.get_project_info.projname)
         Assert.Equal("abc", Funzioni.ProjMan.password)
     End Sub
+
+    ''' <summary>
+    ''' The caption and the plant panels of the main window that act opens, which is then closed
+    ''' again (closing it shows the start window).
+    ''' </summary>
+    Friend Shared Function MainOpenedBy(act As Action) As String()
+        act()
+        Dim main = Windows.Forms.Application.OpenForms.OfType(Of BESTLOOP_MAIN).Single
+        Dim seen = {main.Text}.Concat(main.Controls.Find("areaBAM", True).Single.Controls.OfType(Of PLANT_PAN).Select(Function(c) c.Name).OrderBy(Function(n) n)).ToArray
+        ModalsClosed(AddressOf main.Close)
+        Return seen
+    End Function
+
+    <Fact>
+    Public Sub NewWritesTheProjectFileAndOpensItInTheMainWindow()
+        Dim name = "T" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Funzioni.ProjMan = New project
+        Dim t As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim dlg = Windows.Forms.Application.OpenForms.OfType(Of INFO_CONFIG).SingleOrDefault
+                               If dlg Is Nothing Then Exit Sub
+                               t.Stop()
+                               dlg.Controls.Find("PROJ_NAME", True)(0).Text = name
+                               dlg.Controls.Find("PROJ_PWD", True)(0).Text = "abc"
+                               CType(dlg.Controls.Find("OK", True)(0), Windows.Forms.Button).PerformClick()
+                           End Sub
+        t.Start()
+        Dim main = MainOpenedBy(AddressOf New FormStart().new_project)
+        t.Dispose()
+        Dim blp = Funzioni.projectFILE
+        Assert.EndsWith(name, main(0))
+        Assert.Equal(name & ".blp", blp.Name)
+        Funzioni.ProjMan = New project
+        Funzioni.ProjMan.setup_project(blp)
+        Funzioni.ProjMan.open_xml(blp.FullName)
+        Assert.Equal({name, "abc"}, {Funzioni.ProjMan.get_project_info.projname, Funzioni.ProjMan.password})
+        blp.Directory.Delete(True)
+    End Sub
+
+    <Fact>
+    Public Sub OpenWithAPathShowsThatProjectsPlants()
+        Dim dir = CopyPlants()
+        Dim blp = NewProject(dir, "Cmd", "")
+        Funzioni.ProjMan.add_plant(LoadPlant(dir, "PlantA", 1))
+        Funzioni.ProjMan.add_plant(LoadPlant(dir, "PlantB", 2))
+        Funzioni.ProjMan.save_project(blp.FullName)
+        Funzioni.ProjMan = New project
+        Dim main = MainOpenedBy(Sub() Call New FormStart().open_project(blp.FullName))
+        Assert.Equal({"PLANT_1", "PLANT_2"}, main.Skip(1))
+    End Sub
 End Class
