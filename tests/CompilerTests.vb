@@ -85,6 +85,37 @@ Public Class CompilerTests
         Assert.Equal({0, 48}, addr.Skip(32).Take(2).Select(Function(b) CInt(b)))
     End Sub
 
+    ''' <summary>Dialer book entry 5 of the master sent to the group Hall.</summary>
+    Private Shared Sub DialerEntryToHall()
+        Dim a = Funzioni.ProjMan.get_plant(0)
+        Funzioni.ProjMan.load_plant_dabs(a.plant_path, a)
+        Dim entry = Funzioni.ProjMan.get_dab_entry(5)
+        entry.set_dest("GL:1 - Hall")
+        Funzioni.ProjMan.set_dab_entry(entry)
+    End Sub
+
+    <Fact>
+    Public Sub DialerEntryToAGroupHoldingAWholeMasterUnitAddressesOnlyThatUnitsZones()
+        Dim folder = LoopProject(True, "PlantA/ECU_2", "PlantA/ZAC_2_1", "PlantA/ZAC_2_2")
+        DialerEntryToHall()
+        Compile()
+        Dim bin = Path.Combine(folder, "PlantA", "bin")
+        Dim row = BitConverter.ToUInt16(File.ReadAllBytes(Path.Combine(bin, "tabDAB.bin")), 5 * 4 + 2)
+        Dim addr = File.ReadAllBytes(Path.Combine(bin, "tabADDR.bin"))
+        ' Unit 2's zones only (second byte); zone 1:1:2 (4 in the first byte) is not in the group.
+        Assert.Equal({0, 48}, addr.Skip(row * 32).Take(2).Select(Function(b) CInt(b)))
+    End Sub
+
+    <Fact>
+    Public Sub DialerEntrySharingTheMasterKeysAddressRowCompilesAgainTheSame()
+        Dim folder = LoopProject(True, "PlantA/ZAC_2", "PlantB/ZAC_2_1")
+        DialerEntryToHall()
+        Assert.Equal({Funzioni.GetMess(40)}, Compile())
+        Dim first = Tables(folder)
+        Assert.Equal({Funzioni.GetMess(40)}, Compile())
+        Assert.Equal(first, Tables(folder))
+    End Sub
+
     <Fact>
     Public Sub NoMasterWarnsFailsAndWritesNothing()
         Dim folder = LoopProject(False)

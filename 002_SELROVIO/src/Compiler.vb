@@ -253,6 +253,7 @@ Partial Public Class Compiler
         Dim row_src, row_dab As Byte()
         Dim indici_da_cancellare_pe As New List(Of Short)
         Dim indici_da_cancellare_addr As New List(Of Short)
+        Dim indici_da_tenere_addr As New List(Of Short)
         Dim indici_da_cancellare_src As New List(Of Integer)
         Dim indici_da_cancellare_dab As New List(Of Integer)
 
@@ -266,6 +267,7 @@ Partial Public Class Compiler
             impianto_selezionato = lista_impianti(i)
             indici_da_cancellare_pe.Clear()
             indici_da_cancellare_addr.Clear()
+            indici_da_tenere_addr.Clear()
             indici_da_cancellare_src.Clear()
             indici_da_cancellare_dab.Clear()
 
@@ -313,6 +315,8 @@ Partial Public Class Compiler
                         indici_da_cancellare_addr.Add(seq_addr)
                     End If
                 Else
+                    ' A row that stays keeps the ADDR row it points at.
+                    indici_da_tenere_addr.Add(BitConverter.ToInt16(row_src, 8))
                 End If
             Next
 
@@ -340,8 +344,10 @@ Partial Public Class Compiler
                         indici_da_cancellare_addr.Add(seq_addr)
                     End If
                 Else
+                    indici_da_tenere_addr.Add(BitConverter.ToInt16(row_dab, 2))
                 End If
             Next
+            indici_da_cancellare_addr.RemoveAll(Function(a) indici_da_tenere_addr.Contains(a))
 
             If indici_da_cancellare_src.Count > 0 Or indici_da_cancellare_dab.Count > 0 Then
                 'ho bisogno di eliminare le entry del file
@@ -743,13 +749,13 @@ Partial Public Class Compiler
 
                         For k = 0 To dialer_selected_group_members.Count - 1
 
-                            ' Only members on the master plant give targets here. "plant/x_a_b"
-                            ' gives "a_b" and "plant/x_b" gives "1_b"; any other form is ignored.
+                            ' Only members on the master plant give targets here. "plant/ZAC_a_b"
+                            ' gives "a_b" and "plant/ZAC_b" gives "1_b"; any other form is ignored.
                             If dialer_selected_group_members(k).Split("/"c)(0) = lista_impianti(i).plant_name Then 'escludo master
                                 find = True
-                                If dialer_selected_group_members(k).Split("/"c)(1).Split("_"c).Length - 1 = 2 Then
+                                If If(dialer_selected_group_members(k).Split("/"c)(1).StartsWith("ZAC_"), dialer_selected_group_members(k).Split("/"c)(1).Split("_"c).Length - 1, 0) = 2 Then
                                     list_slave.Add(dialer_selected_group_members(k).Split("/"c)(1).Split("_"c)(1) & "_" & dialer_selected_group_members(k).Split("/"c)(1).Split("_"c)(2))
-                                ElseIf dialer_selected_group_members(k).Split("/"c)(1).Split("_"c).Length - 1 = 1 Then
+                                ElseIf If(dialer_selected_group_members(k).Split("/"c)(1).StartsWith("ZAC_"), dialer_selected_group_members(k).Split("/"c)(1).Split("_"c).Length - 1, 0) = 1 Then
                                     list_slave.Add(1 & "_" & dialer_selected_group_members(k).Split("/"c)(1).Split("_"c)(1))
                                 End If
                             End If
