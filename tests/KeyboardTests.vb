@@ -66,6 +66,23 @@ Public Class KeyboardTests
     End Sub
 
     <Fact>
+    Public Sub SacCardHardwareIdInTheMasterFileIsKeptWhenTheProjectIsReopenedAndSaved()
+        Dim blp As FileInfo = Nothing
+        Dim a = MasterA(blp)
+        ' A SAC card in the master's file as the plant setup tool writes it, with its hardware id.
+        a.plant_slu.slot.Add(4, New SacModule.SacBusInfo With {.name = "Sac", .slotZac = "2", .fakeBus = "1:1:4", .HwId = "SAC-HW4"})
+        Funzioni.ProjMan.save_project(blp.FullName)
+        Funzioni.ProjMan.save_master_settings()
+
+        Funzioni.ProjMan = New project
+        Funzioni.ProjMan.setup_project(blp)
+        Funzioni.ProjMan.open_xml(blp.FullName)
+        Call New BESTLOOP_MAIN(blp).save_project()
+        Dim slots = Funzioni.ProjMan.open_raw_project(a.plant_path)("BPAUDIOPROJ")("Architecture")("SLU")("Slots")
+        Assert.Equal("SAC-HW4", slots("BUS1_1_4")("HwID").InnerText)
+    End Sub
+
+    <Fact>
     Public Sub EqualizerIsTheRoundedMeanOfKeysWithAPackAndUpdatesOnlyThose()
         Dim kb As New KeyboardModule.Keyboard(header.KbdType.KBD6)
         Dim v = 9, b = 9, m = 9, t = 9

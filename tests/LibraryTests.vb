@@ -47,8 +47,13 @@ Public Class LibraryTests
         unit.gpi0.exPack = SoundKey("GL:2").exPACK
         Dim kb As New KeyboardModule.Keyboard(header.KbdType.KBD6)
         kb.uniqueID = 4242
+        kb.set_hwid("KB-7")
         kb.set_key(4, SoundKey("GL:3"))
         unit.add_kbd(kb.uniqueID, kb)
+        ' A keyboard of no listed type is written with the type text "ERR".
+        Dim bare As New KeyboardModule.Keyboard(header.KbdType.NONE)
+        bare.uniqueID = 4243
+        unit.add_kbd(bare.uniqueID, bare)
 
         Dim node = ToXml(unit)
         Dim back As New SluTypes.SluUnit(header.DEFAULT_SLU_ADDRESS)
@@ -66,14 +71,41 @@ Public Class LibraryTests
         Assert.Equal("evacuation.wav", snd.seq(0).info)
         Assert.Equal(header.AudioType.MSG_ZAC_0, snd.seq(1).type)
 
-        Dim kback As New KeyboardModule.Keyboard(CType(node("Keyboards").FirstChild, XmlElement))
+        Dim kback As New KeyboardModule.Keyboard(CType(node("Keyboards")("K4242"), XmlElement))
         Assert.Equal(kb.uniqueID, kback.uniqueID)
+        Assert.Equal(header.KbdType.NONE, New KeyboardModule.Keyboard(CType(node("Keyboards")("K4243"), XmlElement)).type)
+        back.add_kbd(kback.uniqueID, kback)
+        Assert.Equal("KB-7", ToXml(back)("Keyboards")("K4242")("HwID").InnerText)
         Dim key = kback.keys(4)
         Assert.Equal(header.KeyType.ETH_KEY, key.type)
         Assert.True(key.exPACK.isALARM)
         Assert.Equal(3, key.exPACK.priority)
         Assert.Equal(2, CType(key.exPACK.payload, exec_pack.soundPak).playmode)
         Assert.Equal(header.KeyType.NONE, kback.keys(0).type)
+    End Sub
+
+    <Fact>
+    Public Sub KeyboardPositionsGoToTheKeyboardsOfBusZeroByTheirId()
+        Dim unit As New SluTypes.SluUnit(header.DEFAULT_SLU_ADDRESS)
+        Dim ids = {3, 70, 110}
+        For Each i In ids
+            Dim kb As New KeyboardModule.Keyboard(header.KbdType.KBD1)
+            kb.uniqueID = 1000 + i
+            kb.set_id(i.ToString)
+            unit.add_kbd(kb.uniqueID, kb)
+        Next
+        unit.set_kbd_positions(Enumerable.Range(0, 111).Select(Function(i) New Integer() {i, 2 * i}).ToList)
+        Assert.Equal(ids, ids.Select(Function(i) unit.seek_kbd_by_id(1000 + i).xPOS))
+    End Sub
+
+    <Fact>
+    Public Sub UnitFileSaveLeavesNoPlainCopyAtTheDriveRoot()
+        Dim plain = "C:\TempSave.xml"
+        Dim before = Date.UtcNow
+        Dim target = Path.Combine(Samples.CopyPlants(), "Unit.bpa")
+        Call New SluTypes.SluUnit(header.DEFAULT_SLU_ADDRESS).save_xml_file(target)
+        Assert.True(File.Exists(target))
+        Assert.False(File.Exists(plain) AndAlso File.GetLastWriteTimeUtc(plain) >= before)
     End Sub
 
     <Fact>

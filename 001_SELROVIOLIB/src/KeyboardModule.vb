@@ -243,7 +243,7 @@ Public Module KeyboardModule
                 Case "KBATI1000"
                     Return header.KbdType.KBATI1000
                 Case Else
-                    Return "ERR"
+                    Return header.KbdType.NONE
             End Select
         End Function
 
@@ -438,7 +438,7 @@ Public Module KeyboardModule
             yPOS = CInt(myOpKD("Y_POS").InnerText)
             ' The element name written by save_xml, "K" followed by uniqueID, is the only place
             ' the id is stored.
-            uniqueID = CLng(myOpKD.Name.TrimStart("K").Replace("-", ""))
+            uniqueID = CLng(myOpKD.Name.TrimStart("K"))
             ' The XML keeps the bus and id separated by "_", and in memory they are separated by
             ' ".".
             bus_id = myOpKD("BUS_ID").InnerText.Replace("_", ".")
@@ -446,6 +446,7 @@ Public Module KeyboardModule
             name = myOpKD("Name").InnerText
             checkMIC = (myOpKD("CheckMIC").InnerText = "True")
             load_keys_xml(myOpKD("Keys"))
+            ID = myOpKD("HwID").InnerText
         End Sub
 
         Public Sub save_xml(ByRef writer As XmlTextWriter)

@@ -53,6 +53,7 @@ Public Module SacModule
             fakeBus = N.Name.Replace("_", ":").Substring(3)
             'autovol
             autovol = N("AutoVol").InnerText = "True"
+            HwId = N("HwID").InnerText
         End Sub
     End Structure
 

@@ -190,16 +190,13 @@ Public Module SluTypes
 
         Public Function kbd_bid_to_busid(ByVal bid As Integer) As String
 
-            ' Without this case, 122 / 128 = 0.95 would round to 1 and give "1.122"; 122 is pinned
-            ' to "0.122".
+            ' 122 is pinned to "0.122".
             If bid = 122 Then
                 Return String.Format("{0}.{1}", 0, 122)
             End If
 
-            ' CInt rounds bid / 128 to the nearest integer (halves to even) rather than
-            ' truncating. So 0 to 64 give "0.n" (64 / 128 = 0.5 rounds to 0), 65 to 127 give "1.n"
-            ' and 200 gives "2.72".
-            Return String.Format("{0}.{1}", CInt(bid / 128), bid Mod 128)
+            ' 0 to 127 give "0.n" and 200 gives "1.72".
+            Return String.Format("{0}.{1}", bid \ 128, bid Mod 128)
         End Function
 
 
@@ -368,7 +365,7 @@ Public Module SluTypes
             ' reading before it could miss bytes.
             mywrt.Close()
 
-            IO.File.WriteAllBytes("C:\TempSave.xml", mem_m.ToArray)
+            IO.File.WriteAllBytes(IO.Path.Combine(IO.Path.GetTempPath(), "TempSave.xml"), mem_m.ToArray)
             Dim out As String = System.Text.Encoding.ASCII.GetString(mem_m.ToArray)
 
             ' The whole XML text is encrypted, so the file holds no plain XML.

@@ -85,7 +85,6 @@ Public Module plant
                     ' VB array bounds are upper indices, so this allocates exactly lung bytes.
                     Dim VectorFile(lung - 1) As Byte
                     fread.Read(VectorFile, 0, lung)
-                    fread.Close()
 
                     'interpreta tabella
                     Dim num_elementi As Integer = lung \ 32
@@ -104,6 +103,7 @@ Public Module plant
                         file_pe.Add(buffer)
                     Next
                 End If
+                fread.Close()
             End If
         End Sub
         Public Function get_file_pe() As List(Of Byte())
@@ -128,7 +128,6 @@ Public Module plant
                 If lung > 0 Then
                     Dim VectorFile(lung - 1) As Byte
                     fread.Read(VectorFile, 0, lung)
-                    fread.Close()
 
                     'interpreta tabella
                     Dim num_elementi As Integer = lung \ 32
@@ -143,6 +142,7 @@ Public Module plant
                         file_addr.Add(buffer)
                     Next
                 End If
+                fread.Close()
             End If
         End Sub
         Public Function get_file_addr() As List(Of Byte())
@@ -168,7 +168,6 @@ Public Module plant
                 If lung > 0 Then
                     Dim VectorFile(lung - 1) As Byte
                     fread.Read(VectorFile, 0, lung)
-                    fread.Close()
 
                     'interpreta tabella
                     Dim num_elementi As Integer = lung \ 16
@@ -183,6 +182,7 @@ Public Module plant
                         file_src.Add(buffer)
                     Next
                 End If
+                fread.Close()
             End If
         End Sub
         ''' <summary>
@@ -202,7 +202,6 @@ Public Module plant
                 If lung > 0 Then
                     Dim VectorFile(lung - 1) As Byte
                     fread.Read(VectorFile, 0, lung)
-                    fread.Close()
 
                     'interpreta tabella
                     Dim num_elementi As Integer = lung \ 4
@@ -217,6 +216,7 @@ Public Module plant
                         file_dab.Add(buffer)
                     Next
                 End If
+                fread.Close()
             End If
         End Sub
         Public Function get_file_src() As List(Of Byte())
@@ -250,9 +250,9 @@ Public Module plant
                 If lung > 0 Then
                     Dim VectorFile(lung - 1) As Byte
                     fread.Read(VectorFile, 0, lung)
-                    fread.Close()
                     file_slu.Add(VectorFile)
                 End If
+                fread.Close()
             End If
         End Sub
         Public Function get_file_slu() As List(Of Byte())

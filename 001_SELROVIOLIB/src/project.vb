@@ -139,11 +139,11 @@ Public Class project
                             For kbds As Integer = 0 To mysludoc.Item("Keyboards").ChildNodes.Count - 1
                                 Dim mykbd As XmlNode
                                 mykbd = mysludoc.Item("Keyboards").ChildNodes(kbds)
-                                ' A keyboard node is matched by dropping its first character,
-                                ' removing the dashes and reading the rest as a number: a name
-                                ' like "K12-34" gives 1234, which must equal uniqueID. A name that
-                                ' is not numeric after this throws.
-                                If CLng(mykbd.Name.Substring(1).Replace("-", "")) = uniqueid Then
+                                ' A keyboard node is matched by dropping its first character and
+                                ' reading the rest as a number: a name like "K-1234" gives -1234,
+                                ' which must equal uniqueID. A name that is not numeric after this
+                                ' throws.
+                                If CLng(mykbd.Name.Substring(1)) = uniqueid Then
                                     'cerca il tasto
                                     Dim mykey As XmlNode
                                     mykey = mykbd.Item("Keys")
@@ -194,7 +194,7 @@ Public Class project
                             For kbds As Integer = 0 To mysludoc.Item("Keyboards").ChildNodes.Count - 1
                                 Dim mykbd As XmlNode
                                 mykbd = mysludoc.Item("Keyboards").ChildNodes(kbds)
-                                If CLng(mykbd.Name.Substring(1).Replace("-", "")) = uniqueid Then
+                                If CLng(mykbd.Name.Substring(1)) = uniqueid Then
                                     'cerca il tasto
                                     Dim mykey As XmlNode
                                     mykey = mykbd.Item("Keys")
@@ -231,7 +231,7 @@ Public Class project
                             For kbds As Integer = 0 To mysludoc.Item("Keyboards").ChildNodes.Count - 1
                                 Dim mykbd As XmlNode
                                 mykbd = mysludoc.Item("Keyboards").ChildNodes(kbds)
-                                If CLng(mykbd.Name.Substring(1).Replace("-", "")) = uniqueid Then
+                                If CLng(mykbd.Name.Substring(1)) = uniqueid Then
                                     'cerca il tasto
                                     Dim mykey As XmlNode
                                     mykey = mykbd.Item("Keys")
