@@ -25,6 +25,14 @@ Public Class MainWindowTests
         items(path.Last).PerformClick()
     End Sub
 
+    ''' <summary>The plant names of blp, opened again as the Open button's password dialog loads it.</summary>
+    Private Shared Function Reopened(blp As FileInfo) As String()
+        Funzioni.ProjMan.pre_init()
+        Funzioni.ProjMan.setup_project(blp)
+        Funzioni.ProjMan.open_xml(blp.FullName)
+        Return Funzioni.ProjMan.get_plant_list.Select(Function(p) p.plant_name).ToArray
+    End Function
+
     Private Shared Function Masters() As Boolean()
         Return Funzioni.ProjMan.get_plant_list.Select(Function(p) p.ismaster).ToArray
     End Function
@@ -121,10 +129,42 @@ Public Class MainWindowTests
         Menu(main, 1, "PlantDel")
         Assert.Null(Pan(main, 1))
         main.save_project()
-        ' Opened again as the Open button's password dialog loads it.
-        Funzioni.ProjMan.pre_init()
-        Funzioni.ProjMan.setup_project(blp)
-        Funzioni.ProjMan.open_xml(blp.FullName)
-        Assert.Equal({"PlantB"}, Funzioni.ProjMan.get_plant_list.Select(Function(p) p.plant_name))
+        Assert.Equal({"PlantB"}, Reopened(blp))
+    End Sub
+
+    <Fact>
+    Public Sub AnEditIsSavedWhenTheMainWindowCloses()
+        Dim blp As FileInfo = Nothing
+        MainWindowTests.Main(blp, "PlantA", "PlantB").save_project()
+        ' Opened as a path on the command line, so closing shows the start window.
+        Call New FormStart().open_project(blp.FullName)
+        Dim main = Windows.Forms.Application.OpenForms.OfType(Of BESTLOOP_MAIN).Single
+        Menu(main, 1, "PlantDel")
+        StartTests.ModalsClosed(AddressOf main.Close)
+        Assert.Equal({"PlantB"}, Reopened(blp))
+    End Sub
+
+    <Fact>
+    Public Sub DetailsTreeLabelsAVvfpKeyboard()
+        Dim blp As FileInfo = Nothing
+        Dim main = MainWindowTests.Main(blp, "PlantA")
+        Dim kbd As New KeyboardModule.Keyboard(header.KbdType.KBVVFP)
+        kbd.set_name("Gate")
+        Funzioni.ProjMan.get_plant(0).tastiere.Add(kbd)
+        CType(CType(main.Controls.Find("BarraMenu", True).Single, Windows.Forms.MenuStrip).Items("mnuView"), Windows.Forms.ToolStripMenuItem).DropDownItems("VIEW_LIST").PerformClick()
+        Dim node = CType(main.Controls.Find("LIST_TREE", True).Single, Windows.Forms.TreeView).Nodes.Find("K" & kbd.uniqueID & "/PlantA", True).Single
+        Assert.Equal(Funzioni.GetMess(102) & " VVFP - Gate", node.Text)
+    End Sub
+
+    <Fact>
+    Public Sub AFailedRepositoryCopySaysWhy()
+        Dim dir = CopyPlants()
+        Funzioni.repoSLUInfo = New DirectoryInfo(Path.Combine(dir, "SD") & Path.DirectorySeparatorChar)
+        ObjManager.set_save_button(New Windows.Forms.ToolStripButton)
+        Dim q As New Queue(Of Types.WaveRepoInfo)
+        q.Enqueue(New Types.WaveRepoInfo With {.id = "001", .path = Path.Combine(dir, "missing.wav")})
+        Dim sync As New REPO_SYNC(header.RepoType.SLU_REPO, q)
+        Assert.Equal(1, StartTests.ModalsClosed(AddressOf sync.sync))
+        sync.Close()
     End Sub
 End Class

@@ -8,9 +8,10 @@ Imports USB_LIB.USB_CTL
 Public Class ProgramTests
 
     ''' <summary>The stand-in's console lines while programming plant.</summary>
-    Private Shared Function Program(plant As String, ByRef texts As List(Of String)) As String()
+    Private Shared Function Program(plant As String, ByRef texts As List(Of String), Optional answers As Boolean = True) As String()
         Funzioni.ProjMan.set_impianto_da_programmare(plant)
-        Funzioni.UsbManager.connect()
+        ' A device never connected answers no request.
+        If answers Then Funzioni.UsbManager.connect() Else Funzioni.UsbManager = New USB_IO
         Dim out As New StringWriter, console0 = Console.Out
         Console.SetOut(out)
         texts = CompilerTests.Answering(Function() New COMPROGRAM_MAN(False))
@@ -39,7 +40,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub MissingTableOrFailedCompileSendsNothingAndSaysSo()
+    Public Sub MissingTableFailedCompileOrNoAnswerSendsNothingAndSaysSo()
         Dim folder = CompilerTests.LoopProject(True)
         File.Delete(Path.Combine(folder, "PlantB", "bin", "tabKBD.bin"))
         Dim texts As List(Of String) = Nothing
@@ -49,5 +50,9 @@ Public Class ProgramTests
         CompilerTests.LoopProject(False)
         Assert.DoesNotContain(Program("PlantB", texts), Function(l) l.Contains("ERASE") OrElse l.Contains("WRITE"))
         Assert.Equal(Funzioni.GetMess(287), texts.Last)
+
+        CompilerTests.LoopProject(True)
+        Assert.DoesNotContain(Program("PlantB", texts, False), Function(l) l.Contains("ERASE") OrElse l.Contains("WRITE"))
+        Assert.Equal(Funzioni.GetMess(42), texts.Last)
     End Sub
 End Class

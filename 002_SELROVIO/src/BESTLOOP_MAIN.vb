@@ -77,9 +77,8 @@ Public Class BESTLOOP_MAIN
         AddHandler tmnuPLANT.Click, AddressOf add_new_plant
     End Sub
     Private Sub BESTLOOP_MAIN_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Saves on close only when the project file is missing. Edits to an existing file are not
-        ' saved here.
-        If Not Funzioni.projectFILE.Exists Then
+        ' Saves on close when the project file is missing or holds unsaved edits (Save enabled).
+        If Not Funzioni.projectFILE.Exists OrElse Me.tbtnSave.Enabled Then
             Call save_project()
         End If
 
@@ -187,7 +186,11 @@ Public Class BESTLOOP_MAIN
         Me.areaBAM.HorizontalScroll.Visible = True
         Me.areaBAM.VerticalScroll.Visible = True
 
-        ' Clearing first keeps the icons from piling up when the view is switched again.
+        ' Clearing first keeps the icons from piling up when the view is switched again; the old
+        ' panels are disposed, not just removed.
+        For n As Integer = Me.areaBAM.Controls.Count - 1 To 0 Step -1
+            Me.areaBAM.Controls.Item(n).Dispose()
+        Next
         Me.areaBAM.Controls.Clear()
         ' creazione icone
         Dim iPlant As Integer
@@ -212,6 +215,7 @@ Public Class BESTLOOP_MAIN
         If res = Windows.Forms.DialogResult.OK Then
 
         End If
+        myGRP.Dispose()
     End Sub
     Private Sub choose_best(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim myINFO_CONFIG As New INFO_CONFIG(ProjMan.get_project_info(), False, False)

@@ -203,7 +203,7 @@ Public Class COMPROGRAM_MAN
             Dim bits As BitArray = New BitArray(8, False)
 
             For i As Integer = 0 To 7
-                Dim bitread As Boolean = CBool(opt >> (i) And 255)
+                Dim bitread As Boolean = CBool(opt >> (i) And 1)
 
                 If (bitread <> 0) Then
                     bits.[Set](i, True)

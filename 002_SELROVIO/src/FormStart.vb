@@ -54,6 +54,7 @@ Public Class FormStart
             reader = File.OpenText("Startup.cfg")
             Dim Line As String
             Line = reader.ReadLine()
+            reader.Close()
             'Vado nel contenuto
             Line = Mid(Line, InStr(Line, "=") + 1)
             'rimuovo gli spazi iniziali e finali
@@ -121,7 +122,7 @@ Public Class FormStart
         Messages.Clear()
         'Leggo il file
         Try
-            Dim reader As StreamReader = New StreamReader(MessageFile, System.Text.Encoding.Default)
+            Dim reader As StreamReader
             Dim Line As String
             reader = File.OpenText(MessageFile)
             Do While reader.Peek <> -1

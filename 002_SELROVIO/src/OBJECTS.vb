@@ -52,7 +52,7 @@ Public Class objects
     ''' </summary>
     Public Sub close_best_main(ByRef frmMain As Form)
         frmMain.Owner.Show()
-        frmMain.Visible = True
+        frmMain.Visible = False
         CType(frmMain.Owner, FormStart).re_show()
     End Sub
 
@@ -99,7 +99,7 @@ Public Class objects
         Dim n As Integer
         ' Removing from the end keeps the lower indices valid while the collection shrinks.
         For n = Area.Controls.Count - 1 To 0 Step -1
-            Area.Controls.Remove(Area.Controls.Item(n))
+            Area.Controls.Item(n).Dispose()
         Next
         For n = 0 To Impianti.Count - 1
             create_plant_pan(Impianti(n), False)
@@ -248,6 +248,8 @@ Public Class objects
                             .Text = GetMess(102) & " Display - " & kbdCFG.name
                         Case header.KbdType.KBVVF
                             .Text = GetMess(102) & " VVF - " & kbdCFG.name
+                        Case header.KbdType.KBVVFP
+                            .Text = GetMess(102) & " VVFP - " & kbdCFG.name
                     End Select
                 End With
                 kbd_node.Nodes.Add(kbd_item)

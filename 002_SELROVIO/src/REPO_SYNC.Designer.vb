@@ -32,7 +32,7 @@ Partial Class REPO_SYNC
         Me.SYNCBAR.Maximum = 9
         Me.SYNCBAR.Name = "SYNCBAR"
         Me.SYNCBAR.Size = New System.Drawing.Size(393, 28)
-        Me.SYNCBAR.Style = System.Windows.Forms.ProgressBarStyle.Marquee
+        Me.SYNCBAR.Style = System.Windows.Forms.ProgressBarStyle.Blocks
         Me.SYNCBAR.TabIndex = 2
         '
         'REPO_SYNC

@@ -36,7 +36,8 @@ Public Class REPO_SYNC
         Me.SYNCBAR.Value = 0
         Me.SYNCBAR.Maximum = meQueue.Count
         Me.Refresh()
-        ' A failure ends the copy silently; items not yet dequeued remain in the caller's queue.
+        ' A failure ends the copy with its message; items not yet dequeued remain in the caller's
+        ' queue.
         Try
             Dim elem As SELROVIO_LIB.Types.WaveRepoInfo
             Do While (meQueue.Count > 0)
@@ -48,7 +49,7 @@ Public Class REPO_SYNC
                 Me.SYNCBAR.Value += 1
             Loop
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
         ObjManager.update_save_button()

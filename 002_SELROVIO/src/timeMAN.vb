@@ -36,14 +36,15 @@ Public Class timeMAN
         ' Eight bytes: second, minute, hour, weekday (Sunday = 0), day, month, then the year in
         ' bytes 6-7.
         Dim buffSET(7) As Byte
+        Dim adesso As DateTime = Now
 
-        buffSET(0) = Now.Second
-        buffSET(1) = Now.Minute
-        buffSET(2) = Now.Hour
-        buffSET(3) = Now.DayOfWeek
-        buffSET(4) = Now.Day
-        buffSET(5) = Now.Month
-        Array.Copy(convNUM(Now.Year), 0, buffSET, 6, 2)
+        buffSET(0) = adesso.Second
+        buffSET(1) = adesso.Minute
+        buffSET(2) = adesso.Hour
+        buffSET(3) = adesso.DayOfWeek
+        buffSET(4) = adesso.Day
+        buffSET(5) = adesso.Month
+        Array.Copy(convNUM(adesso.Year), 0, buffSET, 6, 2)
 
         UsbManager.send_to_usb(33, buffSET)
 
