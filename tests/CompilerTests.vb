@@ -116,6 +116,80 @@ Public Class CompilerTests
         Assert.Equal(first, Tables(folder))
     End Sub
 
+    ''' <summary>Each event row as its first six bytes with the PE and ADDR rows it points at.</summary>
+    Private Shared Function Routes(src As Byte(), pe As Byte(), addr As Byte()) As String()
+        Return Enumerable.Range(0, src.Length \ 16).Select(Function(i) BitConverter.ToString(src.Skip(i * 16).Take(6).Concat(pe.Skip(BitConverter.ToInt16(src, i * 16 + 6) * 32).Take(32)).Concat(addr.Skip(BitConverter.ToInt16(src, i * 16 + 8) * 32).Take(32)).ToArray)).ToArray
+    End Function
+
+    ''' <summary>
+    ''' After a compile, PlantB's tables are changed as the plant setup tool changes them: an event
+    ''' added after the loop's rows with rows of its own, one added sharing the loop's ADDR row, or
+    ''' PlantB's own event removed. The project is opened again (Desk key 1 is none again) and the
+    ''' loop's rows go by Compile, by Compile with no master, or by removing PlantB. Each event of
+    ''' PlantB's own still points at the rows it had, and no loop row is left.
+    ''' </summary>
+    <Theory>
+    <InlineData("added", "compile")>
+    <InlineData("removed", "compile")>
+    <InlineData("added", "no master")>
+    <InlineData("sharing", "no master")>
+    <InlineData("added", "plant removed")>
+    <InlineData("sharing", "plant removed")>
+    <InlineData("removed", "plant removed")>
+    Public Sub LoopRowsGoneLeaveEachOwnEventPointingAtItsOwnRows(edit As String, way As String)
+        Dim folder = LoopProject(True)
+        Compile()
+        Dim bin = Path.Combine(folder, "PlantB", "bin")
+        Dim tab = Function(t As String) File.ReadAllBytes(Path.Combine(bin, "tab" & t & ".bin"))
+        ' PlantB's own event (PE 0, ADDR 0), then the loop's (PE 1, ADDR 1, ext id 1).
+        Dim src = tab("SRC"), pe = tab("PE"), addr = tab("ADDR")
+        Select Case edit
+            Case "added", "sharing"
+                src = src.Concat(New Byte() {1, 6, 0, 5, 2, 0, 2, 0, If(edit = "added", 2, 1), 0, 0, 0, 0, 0, 0, 0}).ToArray
+                pe = pe.Concat(Enumerable.Repeat(CByte(7), 32)).ToArray
+                If edit = "added" Then addr = addr.Concat(Enumerable.Repeat(CByte(9), 32)).ToArray
+            Case "removed"
+                src = src.Skip(16).Select(Function(b, i) If(i = 6 Or i = 8, CByte(0), b)).ToArray
+                pe = pe.Skip(32).ToArray
+                addr = addr.Skip(32).ToArray
+        End Select
+        File.WriteAllBytes(Path.Combine(bin, "tabSRC.bin"), src)
+        File.WriteAllBytes(Path.Combine(bin, "tabPE.bin"), pe)
+        File.WriteAllBytes(Path.Combine(bin, "tabADDR.bin"), addr)
+        Dim own = Routes(Enumerable.Range(0, src.Length \ 16).Where(Function(i) src(i * 16 + 10) = 0).SelectMany(Function(i) src.Skip(i * 16).Take(16)).ToArray, pe, addr)
+        Dim blp = Path.Combine(folder, "Loop.blp")
+        Funzioni.ProjMan.save_project(blp)
+        Funzioni.ProjMan.pre_init()
+        Funzioni.ProjMan.setup_project(New FileInfo(blp))
+        Funzioni.ProjMan.open_xml(blp)
+        Select Case way
+            Case "compile"
+                Compile()
+            Case "no master"
+                Funzioni.ProjMan.set_ismaster(False, Funzioni.ProjMan.get_plant(0))
+                Compile()
+            Case "plant removed"
+                Dim main As New BESTLOOP_MAIN(New FileInfo(blp))
+                main.Controls.Find("PLANT_2", True).Cast(Of PLANT_PAN).Single.ContextMenuStrip.Items("PlantDel").PerformClick()
+        End Select
+        Assert.Equal(own, Routes(tab("SRC"), tab("PE"), tab("ADDR")))
+    End Sub
+
+    <Fact>
+    Public Sub ZoneGpiWithTheSlotFileMissingSaysSoAndWritesNoSlotFile()
+        Dim folder = LoopProject(True)
+        Dim slots = Path.Combine(folder, "PlantA", "bin", "tabSLOTS.bin")
+        File.Delete(slots)
+        Dim unit = Funzioni.ProjMan.get_plant(0).get_slu()
+        Dim z As zac.tZAC = unit.slot(2)
+        z.gpi_0.ENABLE = header.GPIEN.ENABLED
+        Dim snd As exec_pack.soundPak = z.gpi_0.exPack.payload
+        snd.seq(0).type = header.AudioType.MSG_ZAC_0
+        unit.slot(2) = z
+        Assert.Equal({Funzioni.GetMess(238), Funzioni.GetMess(40)}, Compile())
+        Assert.False(File.Exists(slots))
+    End Sub
+
     <Fact>
     Public Sub NoMasterWarnsFailsAndWritesNothing()
         Dim folder = LoopProject(False)

@@ -675,6 +675,8 @@ Public Class project
                 Continue For
             End If
         Next
+        ' An address record that a record staying also uses is kept.
+        myaddrids.RemoveAll(Function(a) myPE.Exists(Function(r) BitConverter.ToInt16(r, 10) <= 0 And BitConverter.ToInt16(r, 8) = a))
         If myslusrc.Count > 0 Then
 
             ' The three index lists are sorted in descending order before RemoveAt. Removing from
@@ -740,6 +742,7 @@ Public Class project
                     If myaddrids(juv) <= mySLU.Count - 1 And myaddrids(juv) >= 0 Then mySLU.RemoveAt(CInt(myaddrids(juv)))
                 Next
             End If
+            renumber_rows(myPE, New List(Of Byte()), mypeids, myaddrids)
 
         End If
         impianto.set_file_pe(myADDR)
@@ -875,6 +878,8 @@ Public Class project
             Next
 
 
+            ' An address record that an event or DAB record staying also uses is kept.
+            myaddrids.RemoveAll(Function(a) myPE.Exists(Function(r) BitConverter.ToInt16(r, 10) <= 0 And BitConverter.ToInt16(r, 8) = a) Or myDAB.Exists(Function(r) BitConverter.ToInt16(r, 0) <= 0 And BitConverter.ToInt16(r, 2) = a))
             If myslusrc.Count > 0 Or mydabsrc.Count > 0 Then
                 If mypeids.Count > 1 Then
                     For am As Integer = 0 To mypeids.Count - 1
@@ -954,6 +959,7 @@ Public Class project
                 For juv As Integer = 0 To mydabsrc.Count - 1
                     myDAB(mydabsrc(juv)) = ArrayConcat(DABSLU, FFFF)
                 Next
+                renumber_rows(myPE, myDAB, mypeids, myaddrids)
 
             End If
             impianto.set_file_pe(myADDR)
@@ -1018,9 +1024,26 @@ Public Class project
 
     End Sub
     ''' <summary>
+    ''' Once the rows at the PE and ADDR indices listed are removed, each index in the event rows
+    ''' (PE in bytes 6-7, ADDR in 8-9) and in the DAB rows (ADDR in 2-3) moves down by the removed
+    ''' rows below it, so the rows that stay still point at their own rows. FF FF reads as -1 and
+    ''' stays.
+    ''' </summary>
+    Public Sub renumber_rows(src As List(Of Byte()), dab As List(Of Byte()), pe_ids As List(Of Short), addr_ids As List(Of Short))
+        For Each r In src
+            Dim pe = BitConverter.ToInt16(r, 6), addr = BitConverter.ToInt16(r, 8)
+            Array.Copy(BitConverter.GetBytes(CShort(pe - pe_ids.Where(Function(x) x < pe).Count)), 0, r, 6, 2)
+            Array.Copy(BitConverter.GetBytes(CShort(addr - addr_ids.Where(Function(x) x < addr).Count)), 0, r, 8, 2)
+        Next
+        For Each r In dab
+            Dim addr = BitConverter.ToInt16(r, 2)
+            Array.Copy(BitConverter.GetBytes(CShort(addr - addr_ids.Where(Function(x) x < addr).Count)), 0, r, 2, 2)
+        Next
+    End Sub
+    ''' <summary>
     ''' Concatenates each table's records in list order and writes them under nome_cartella\bin,
-    ''' which must already exist. A table whose list is empty is not written, and any file already
-    ''' there stays as it was.
+    ''' which must already exist. A table whose list is empty is not written, unless its file is
+    ''' already there: an emptied PE, address or source table empties its file.
     ''' </summary>
     Public Sub ModificaFilesSlave(nome_cartella As String, imp As plant.tPLANT)
         Dim myPE As List(Of Byte()) = imp.get_file_src
@@ -1039,7 +1062,7 @@ Public Class project
         nomefileaddr = nome_cartella & "\bin\tabADDR.bin"
         nomefilesrc = nome_cartella & "\bin\tabSRC.bin"
         nomefileslu = nome_cartella & "\bin\tabSLU.bin"
-        If myADDR.Count > 0 Then
+        If myADDR.Count > 0 Or IO.File.Exists(nomefilepe) Then
             For i As Integer = 0 To myADDR.Count - 1
                 tmp = myADDR(i)
                 myou = ArrayConcat(myou, tmp)
@@ -1048,7 +1071,7 @@ Public Class project
 
             IO.File.WriteAllBytes(nomefilepe, myou)
         End If
-        If mySLU.Count > 0 Then
+        If mySLU.Count > 0 Or IO.File.Exists(nomefileaddr) Then
             For i As Integer = 0 To mySLU.Count - 1
                 tmp = mySLU(i)
                 myou1 = ArrayConcat(myou1, tmp)
@@ -1057,7 +1080,7 @@ Public Class project
 
             IO.File.WriteAllBytes(nomefileaddr, myou1)
         End If
-        If myPE.Count > 0 Then
+        If myPE.Count > 0 Or IO.File.Exists(nomefilesrc) Then
             For i As Integer = 0 To myPE.Count - 1
                 tmp = myPE(i)
                 myou2 = ArrayConcat(myou2, tmp)
@@ -1110,21 +1133,21 @@ Public Class project
             nomefileslu = nomecartella & "\bin\tabSLU.bin"
 
 
-            If myADDR.Count > 0 Then
+            If myADDR.Count > 0 Or IO.File.Exists(nomefilepe) Then
                 For i As Integer = 0 To myADDR.Count - 1
                     tmp = myADDR(i)
                     myou = ArrayConcat(myou, tmp)
                 Next
                 IO.File.WriteAllBytes(nomefilepe, myou)
             End If
-            If mySLU.Count > 0 Then
+            If mySLU.Count > 0 Or IO.File.Exists(nomefileaddr) Then
                 For i As Integer = 0 To mySLU.Count - 1
                     tmp = mySLU(i)
                     myou1 = ArrayConcat(myou1, tmp)
                 Next
                 IO.File.WriteAllBytes(nomefileaddr, myou1)
             End If
-            If myPE.Count > 0 Then
+            If myPE.Count > 0 Or IO.File.Exists(nomefilesrc) Then
                 For i As Integer = 0 To myPE.Count - 1
                     tmp = myPE(i)
                     myou2 = ArrayConcat(myou2, tmp)

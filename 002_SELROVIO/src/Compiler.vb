@@ -437,6 +437,8 @@ Partial Public Class Compiler
                     dab_files(indici_da_cancellare_dab(j)) = ArrayConcat(buff_empty, buff_space)
                 Next
 
+                ProjMan.renumber_rows(src_files, dab_files, indici_da_cancellare_pe, indici_da_cancellare_addr)
+
             End If
 
             impianto_selezionato.file_pe = pe_files
@@ -463,7 +465,8 @@ Partial Public Class Compiler
 
     ''' <summary>
     ''' Slot rows are lenPE bytes long: byte 0 is the slot address and byte 12 the GPIC value. Only
-    ''' the first matching row changes. With no match the table is written back unchanged.
+    ''' the first matching row changes. With no match the table is written back unchanged; a missing
+    ''' file stays missing.
     ''' </summary>
     Public Sub modifygPIO_inHEXSLOT(ByVal fileSlot As String, ByVal slotAddr As Byte, ByVal gpic As Byte)
         loadHEXSLOT(fileSlot)
@@ -477,7 +480,7 @@ Partial Public Class Compiler
                 Exit For
             End If
         Next
-        File.WriteAllBytes(fileSlot, tableSLOT)
+        If System.IO.File.Exists(fileSlot) Then File.WriteAllBytes(fileSlot, tableSLOT)
     End Sub
 
     ''' <summary>
@@ -795,8 +798,8 @@ Partial Public Class Compiler
 
     ''' <summary>
     ''' In each plant, removes the first event for this keyboard key on bus 6, its PE row, and its
-    ''' ADDR row when no other event still uses it. The indices of the remaining rows are then
-    ''' renumbered.
+    ''' ADDR row when no other event or DAB row still uses it. The indices of the remaining rows
+    ''' are then renumbered.
     ''' </summary>
     Public Sub LoopBinaryNone(ByVal keyboard As KeyboardModule.Keyboard, ByVal posizione_tasto_in_keyboard As Integer)
 
@@ -864,7 +867,8 @@ Partial Public Class Compiler
 
                 Dim cancella_addr As Boolean = False
                 Dim seq_addr As Short = 0
-                Dim pe_counter As Integer = 0
+                ' DAB rows that use the ADDR row keep it as well.
+                Dim pe_counter As Integer = lista_impianti(i).file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = seq_org_addr).Count
 
                 ' Each event owns its PE row, since the write paths always append one, so the row
                 ' is removed without checking for other users.
@@ -904,7 +908,7 @@ Partial Public Class Compiler
                     End If
                 Else 'sono alla fine dei miei eventi di ricarico, cancello lo stesso gli addr
                     'cancello un addr
-                    If Not seq_org_addr < 0 Then
+                    If Not seq_org_addr < 0 And pe_counter = 0 Then
                         addr_files.RemoveAt(seq_org_addr)
                         cancella_addr = True
                         lista_impianti(i).set_file_addr(addr_files)
@@ -946,6 +950,9 @@ Partial Public Class Compiler
 
                     src_files(j) = row_src
                 Next
+                For Each row_dab As Byte() In lista_impianti(i).file_dab
+                    If cancella_addr And BitConverter.ToInt16(row_dab, 2) > seq_org_addr Then Array.Copy(BitConverter.GetBytes(CShort(BitConverter.ToInt16(row_dab, 2) - 1)), 0, row_dab, 2, 2)
+                Next
 
                 lista_impianti(i).set_file_src(src_files)
             End If
@@ -957,8 +964,8 @@ Partial Public Class Compiler
 
     ''' <summary>
     ''' Writes each plant's tables to dir\bin\tabPE/ADDR/SRC/DAB/SLU.bin, joining the rows in list
-    ''' order. An empty table is not written, so the file already on disk keeps its previous
-    ''' content.
+    ''' order. An empty table is not written, except that an emptied PE, ADDR or SRC table empties
+    ''' the file already on disk.
     ''' </summary>
     Public Sub ScriviStruttureInBinari()
         'provvede a mantenere sincronizzati i dati binari e xml
@@ -996,7 +1003,7 @@ Partial Public Class Compiler
             path_in_bin_DAB = path_root_plant & "\bin\tabDAB.bin"
             path_in_bin_SLU = path_root_plant & "\bin\tabSLU.bin"
 
-            If pe_files.Count > 0 Then
+            If pe_files.Count > 0 Or File.Exists(path_in_bin_PE) Then
                 For x = 0 To pe_files.Count - 1
                     row = pe_files(x)
                     tabPE_temp = ArrayConcat(tabPE_temp, row)
@@ -1006,7 +1013,7 @@ Partial Public Class Compiler
 
             'ADDR 
 
-            If addr_files.Count > 0 Then
+            If addr_files.Count > 0 Or File.Exists(path_in_bin_ADDR) Then
                 For x = 0 To addr_files.Count - 1
                     row = addr_files(x)
                     tabADDR_temp = ArrayConcat(tabADDR_temp, row)
@@ -1015,7 +1022,7 @@ Partial Public Class Compiler
             End If
 
             'SRC
-            If src_files.Count > 0 Then
+            If src_files.Count > 0 Or File.Exists(path_in_bin_SRC) Then
                 For x = 0 To src_files.Count - 1
                     row = src_files(x)
                     tabSRC_temp = ArrayConcat(tabSRC_temp, row)
@@ -1556,6 +1563,8 @@ Partial Public Class Compiler
             If bFound Then
                 packed = compilePE(gpi.exPack, impianto_selezionato.ismaster)
                 unPacked = compileADDR(lista_register, nome_gruppo)
+                ' An ADDR row that another event or DAB row also uses stays theirs; this event gets a new one.
+                If src_files.Where(Function(r) BitConverter.ToInt16(r, 8) = found_addr_id).Count + impianto_selezionato.file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = found_addr_id).Count > 1 Then found_addr_id = addr_files.Count : addr_files.Add(unPacked) : seq_addr_buff = BitConverter.GetBytes(CShort(found_addr_id))
                 Dim opz = setOPT_EV(gpi.exPack)
                 Dim newEv = compileEVENT(EP_TYPE_SOUNDPACK, bus, busSORG, gpi_ID, opz, seq_pe_buff, seq_addr_buff, seq_evt_buff)
                 pe_files(found_pe_id) = packed
@@ -1739,6 +1748,8 @@ Partial Public Class Compiler
             If bFound Then
                 packed = compilePE(Key.exPACK, impianto_selezionato.ismaster)
                 unPacked = compileADDR(lista_register, nome_gruppo)
+                ' An ADDR row that another event or DAB row also uses stays theirs; this event gets a new one.
+                If src_files.Where(Function(r) BitConverter.ToInt16(r, 8) = found_addr_id).Count + impianto_selezionato.file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = found_addr_id).Count > 1 Then found_addr_id = addr_files.Count : addr_files.Add(unPacked) : seq_addr_buff = BitConverter.GetBytes(CShort(found_addr_id))
                 Dim opz = setOPT_EV(Key.exPACK)
                 Dim newEv = compileEVENT(EP_TYPE_SOUNDPACK, bus, busSORG, posizione_tasto_in_keyboard + 1, opz, seq_pe_buff, seq_addr_buff, seq_evt_buff)
                 pe_files(found_pe_id) = packed
