@@ -951,7 +951,9 @@ Partial Public Class Compiler
                     src_files(j) = row_src
                 Next
                 For Each row_dab As Byte() In lista_impianti(i).file_dab
-                    If cancella_addr And BitConverter.ToInt16(row_dab, 2) > seq_org_addr Then Array.Copy(BitConverter.GetBytes(CShort(BitConverter.ToInt16(row_dab, 2) - 1)), 0, row_dab, 2, 2)
+                    If cancella_addr And BitConverter.ToInt16(row_dab, 2) > seq_org_addr Then
+                        Array.Copy(BitConverter.GetBytes(CShort(BitConverter.ToInt16(row_dab, 2) - 1)), 0, row_dab, 2, 2)
+                    End If
                 Next
 
                 lista_impianti(i).set_file_src(src_files)
@@ -1564,7 +1566,11 @@ Partial Public Class Compiler
                 packed = compilePE(gpi.exPack, impianto_selezionato.ismaster)
                 unPacked = compileADDR(lista_register, nome_gruppo)
                 ' An ADDR row that another event or DAB row also uses stays theirs; this event gets a new one.
-                If src_files.Where(Function(r) BitConverter.ToInt16(r, 8) = found_addr_id).Count + impianto_selezionato.file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = found_addr_id).Count > 1 Then found_addr_id = addr_files.Count : addr_files.Add(unPacked) : seq_addr_buff = BitConverter.GetBytes(CShort(found_addr_id))
+                If src_files.Where(Function(r) BitConverter.ToInt16(r, 8) = found_addr_id).Count + impianto_selezionato.file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = found_addr_id).Count > 1 Then
+                    found_addr_id = addr_files.Count
+                    addr_files.Add(unPacked)
+                    seq_addr_buff = BitConverter.GetBytes(CShort(found_addr_id))
+                End If
                 Dim opz = setOPT_EV(gpi.exPack)
                 Dim newEv = compileEVENT(EP_TYPE_SOUNDPACK, bus, busSORG, gpi_ID, opz, seq_pe_buff, seq_addr_buff, seq_evt_buff)
                 pe_files(found_pe_id) = packed
@@ -1749,7 +1755,11 @@ Partial Public Class Compiler
                 packed = compilePE(Key.exPACK, impianto_selezionato.ismaster)
                 unPacked = compileADDR(lista_register, nome_gruppo)
                 ' An ADDR row that another event or DAB row also uses stays theirs; this event gets a new one.
-                If src_files.Where(Function(r) BitConverter.ToInt16(r, 8) = found_addr_id).Count + impianto_selezionato.file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = found_addr_id).Count > 1 Then found_addr_id = addr_files.Count : addr_files.Add(unPacked) : seq_addr_buff = BitConverter.GetBytes(CShort(found_addr_id))
+                If src_files.Where(Function(r) BitConverter.ToInt16(r, 8) = found_addr_id).Count + impianto_selezionato.file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = found_addr_id).Count > 1 Then
+                    found_addr_id = addr_files.Count
+                    addr_files.Add(unPacked)
+                    seq_addr_buff = BitConverter.GetBytes(CShort(found_addr_id))
+                End If
                 Dim opz = setOPT_EV(Key.exPACK)
                 Dim newEv = compileEVENT(EP_TYPE_SOUNDPACK, bus, busSORG, posizione_tasto_in_keyboard + 1, opz, seq_pe_buff, seq_addr_buff, seq_evt_buff)
                 pe_files(found_pe_id) = packed
