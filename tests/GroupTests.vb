@@ -16,13 +16,15 @@ Public Class GroupTests
     End Function
 
     ''' <summary>
-    ''' Two plants in a project; a group made with the groups window's New (members ticked in its
-    ''' dialog, then OK), then the project saved.
+    ''' Two plants in a project; a group made with the groups window's New (members' boxes clicked
+    ''' in its dialog, then OK), then the project saved.
     ''' </summary>
-    Private Shared Function SaveGroup(name As String, members As String(), ByRef dir As String) As FileInfo
+    Private Shared Function SaveGroup(name As String, members As String(), ByRef dir As String, Optional master As Boolean = False) As FileInfo
         dir = CopyPlants()
         Dim blp = NewProject(dir, "G", "1234")
-        Funzioni.ProjMan.add_plant(LoadPlant(dir, "PlantA", 1))
+        Dim a = LoadPlant(dir, "PlantA", 1)
+        a.set_ismaster(master)
+        Funzioni.ProjMan.add_plant(a)
         Funzioni.ProjMan.add_plant(LoadPlant(dir, "PlantB", 2))
         ObjManager.set_save_button(New Windows.Forms.ToolStripButton)
         Dim t As New Windows.Forms.Timer With {.Interval = 100}
@@ -32,7 +34,8 @@ Public Class GroupTests
                                t.Stop()
                                Dim tree = CType(cfg.Controls.Find("zoneTREE", True).Single, Windows.Forms.TreeView)
                                For Each m In members
-                                   tree.Nodes.Find(m, True).Single.Checked = True
+                                   Dim node = tree.Nodes.Find(m, True).Single
+                                   node.Checked = Not node.Checked
                                Next
                                cfg.Controls.Find("GRP_NAME", True).Single.Text = name
                                CType(cfg.Controls.Find("OK_BUT", True).Single, Windows.Forms.Button).PerformClick()
@@ -77,5 +80,12 @@ Public Class GroupTests
         Dim dir As String = Nothing
         SaveGroup("Unit2", {"PlantB/ECU_2"}, dir)
         Assert.Equal("BUS1_1_2=False BUS1_1_4=False BUS1_2_1=True BUS1_2_2=True", Loops(dir, "PlantB"))
+    End Sub
+
+    <Fact>
+    Public Sub MastersLoopNodeCannotBeUnticked()
+        Dim dir As String = Nothing
+        Dim blp = SaveGroup("Hall", {"PlantA/ZAC_0", "PlantB/ZAC_2_1"}, dir, True)
+        Assert.Equal({"PlantA/ZAC_0", "PlantB/ZAC_2_1"}, Reopen(blp).Single.get_members)
     End Sub
 End Class

@@ -26,6 +26,24 @@ Public Class KeyboardTests
         Return k
     End Function
 
+    ''' <summary>act, while the first form of type T that it opens is driven by drive.</summary>
+    Private Shared Sub Answered(Of T As Windows.Forms.Form)(act As Action, drive As Action(Of T))
+        Dim tm As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Windows.Forms.Application.OpenForms.OfType(Of T).FirstOrDefault
+                                If f Is Nothing Then Exit Sub
+                                tm.Stop()
+                                drive(f)
+                            End Sub
+        tm.Start()
+        act()
+        tm.Dispose()
+    End Sub
+
+    Private Shared Function Find(Of T As Windows.Forms.Control)(form As Windows.Forms.Control, name As String) As T
+        Return CType(form.Controls.Find(name, True).Single, T)
+    End Function
+
     <Fact>
     Public Sub KeySetToAGroupWithASoundIsWrittenToTheMasterFileAndReadBack()
         Dim blp As FileInfo = Nothing
@@ -63,6 +81,26 @@ Public Class KeyboardTests
         Assert.Equal(header.AudioType.NONE, snd.seq(1).type)
         Assert.Equal(header.KeyType.NONE, back.keys(0).type)
         Assert.Equal(header.KeyType.DIALER_KEY, Funzioni.ProjMan.get_plant(0).tastiere(1).keys(4).type)
+    End Sub
+
+    <Fact>
+    Public Sub CancellingTheFileDialogKeepsTheSlotsFile()
+        Dim blp As FileInfo = Nothing
+        Dim a = MasterA(blp)
+        Call New FormStart().ReadMessageFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Messages.eng"))
+        Dim k = SoundKey(0, 0, 0, 0)
+        k.exPACK.name = "Evac" : k.exPACK.destination = "GL:1"
+        Dim snd As exec_pack.soundPak = k.exPACK.payload
+        snd.seq(0).type = header.AudioType.WAVE_ETH : snd.seq(0).info = "chime.wav"
+        k.exPACK.payload = snd
+        Dim cfg As New KEY_CONFIG(k, True, a)
+        cfg.Show()
+        Answered(Of WAV_CONFIG)(Sub() Find(Of Windows.Forms.Button)(cfg, "INFO_AUDIO_0").PerformClick(),
+                                Sub(wav) Find(Of Windows.Forms.Button)(wav, "CANC_BUT").PerformClick())
+        Assert.True(cfg.checkPACK())
+        cfg.Close()
+        snd = cfg.returnKEY.exPACK.payload
+        Assert.Equal("chime.wav", snd.seq(0).info)
     End Sub
 
     <Fact>
@@ -114,5 +152,24 @@ Public Class KeyboardTests
         Assert.Equal("DESTempty", dab()("ID9").InnerText)
         Assert.Contains(9, Funzioni.ProjMan.get_valid_dab_id)
         Assert.Equal("DEST101 - Reception", dab()("ID1").InnerText)
+    End Sub
+
+    <Fact>
+    Public Sub DialerBookEditWaitsForAnEntryAndStaysOffWithoutConfiguration()
+        Dim blp As FileInfo = Nothing
+        Dim a = MasterA(blp)
+        Dim entry = Funzioni.ProjMan.get_dab_entry(5)
+        entry.set_dest("GL:1 - Lobby")
+        Funzioni.ProjMan.set_dab_entry(entry)
+        For Each loopConfig In {True, False}
+            Dim sel As New DIAL_SEL(loopConfig, a)
+            sel.Show()
+            Dim edit = Find(Of Windows.Forms.Button)(sel, "EDIT_BUT")
+            ' Clicked before any entry is chosen, it opens nothing.
+            Assert.Equal(0, StartTests.ModalsClosed(Sub() edit.PerformClick()))
+            Find(Of Windows.Forms.ListBox)(sel, "SEL_LST").SelectedItem = 5
+            Assert.Equal({loopConfig, loopConfig}, {edit.Enabled, Find(Of Windows.Forms.Button)(sel, "DEL_BUT").Enabled})
+            sel.Close()
+        Next
     End Sub
 End Class

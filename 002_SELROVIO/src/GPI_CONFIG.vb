@@ -308,15 +308,15 @@ Public Class GPI_CONFIG
         ' The slot index is the third "_" part of the button name INFO_AUDIO_n, and it picks the
         ' entry in info.
         Dim index = CInt(mobj.Name.Split("_"c)(2))
-        ' getWavINFO returns "" unless the WAV dialog ends with OK, so cancelling clears the file
-        ' stored for this slot.
+        ' getWavINFO returns the file passed in unless the WAV dialog ends with OK, so cancelling
+        ' keeps the file stored for this slot.
         info(index) = getWavINFO(info(index))
     End Sub
 
     Public Function getWavINFO(ByVal thisFILE As String) As String
         Dim wav_repo = ProjMan.get_repo(header.RepoType.SLU_REPO)
         Dim wav_selector As New WAV_CONFIG(wav_repo, thisFILE)
-        getWavINFO = ""
+        getWavINFO = thisFILE
         If wav_selector.ShowDialog = DialogResult.OK Then getWavINFO = wav_selector.getWAV
         wav_selector.Dispose()
     End Function
@@ -387,7 +387,7 @@ Public Class GPI_CONFIG
                             INFO_AUDIO_2.ForeColor = Color.Red
                             checkPACK = False
                         Else
-                            AUDIO_0.ForeColor = Color.Black
+                            AUDIO_2.ForeColor = Color.Black
                             INFO_AUDIO_2.ForeColor = Color.Black
                             If AUDIO_0.SelectedIndex < 0 Then
                                 AUDIO_0.ForeColor = Color.Red

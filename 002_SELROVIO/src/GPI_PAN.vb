@@ -96,6 +96,8 @@ Public Class GPI_PAN
 
     Private Sub GPI_1_BRW_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GPI_1_BRW.Click
 
+        RaiseEvent save_sender()
+
         setCONFIG(1)
 
         update_panel(1)

@@ -177,7 +177,8 @@ Public Class GRP_CFG
     Private Sub zoneTREE_BeforeCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles zoneTREE.BeforeCheck
         Dim selectedNode As System.Windows.Forms.TreeNode = e.Node
 
-        ' Cancelling stops the change, and AfterCheck does not run for that node.
-        If String.Compare(selectedNode.Name, "HideLoopNode") = 0 Then e.Cancel = True
+        ' Cancelling stops the change, and AfterCheck does not run for that node. The master's loop
+        ' node (plant/ZAC_0) can be checked but never unchecked.
+        If selectedNode.Checked AndAlso selectedNode.Name.EndsWith("/ZAC_0") Then e.Cancel = True
     End Sub
 End Class

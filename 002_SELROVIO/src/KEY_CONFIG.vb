@@ -43,12 +43,11 @@ Public Class KEY_CONFIG
         ' The slot index is the third "_"-separated part of the button name, e.g. "INFO_AUDIO_2"
         ' gives 2, so renaming these buttons breaks the lookup.
         Dim bin_ind As Integer = bin.Name.Split("_")(2)
-        ' A cancelled WAV_CONFIG returns "", so cancelling clears the file already chosen for this
-        ' slot.
+        ' A cancelled WAV_CONFIG returns the file passed in, so cancelling keeps this slot's file.
         info(bin_ind) = getWavINFO(info(bin_ind))
     End Sub
     Public Function getWavINFO(ByVal thisFILE As String) As String
-        Dim ris As String = ""
+        Dim ris As String = thisFILE
         Dim thisREPO As SdCardModule.tREPO = Funzioni.ProjMan.get_repo(header.RepoType.SLU_REPO)
         Dim cfgSET As WAV_CONFIG = New WAV_CONFIG(thisREPO, thisFILE)
         If cfgSET.ShowDialog() = Windows.Forms.DialogResult.OK Then

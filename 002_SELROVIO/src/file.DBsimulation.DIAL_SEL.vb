@@ -45,8 +45,9 @@ Public Class DIAL_SEL
     Public Sub abilita_controlli()
 
         NEW_BUT.Enabled = loop_configuration
-        EDIT_BUT.Enabled = loop_configuration
-        DEL_BUT.Enabled = loop_configuration
+        ' Edit and delete wait for an entry to be picked (sel_sel).
+        EDIT_BUT.Enabled = False
+        DEL_BUT.Enabled = False
 
     End Sub
 
@@ -91,6 +92,7 @@ Public Class DIAL_SEL
             End If
             Funzioni.ProjMan.set_dab_entry(dial_new.getResult())
         End If
+        dial_new.Dispose()
         populate_list()
     End Sub
 
@@ -114,8 +116,8 @@ Public Class DIAL_SEL
                 EDIT_BUT.Enabled = False
                 DEL_BUT.Enabled = False
             Else
-                EDIT_BUT.Enabled = True
-                DEL_BUT.Enabled = True
+                EDIT_BUT.Enabled = loop_configuration
+                DEL_BUT.Enabled = loop_configuration
             End If
 
         Else
