@@ -675,8 +675,7 @@ Public Class project
                 Continue For
             End If
         Next
-        ' An address record that a record staying also uses is kept.
-        myaddrids.RemoveAll(Function(a) myPE.Exists(Function(r) BitConverter.ToInt16(r, 10) <= 0 And BitConverter.ToInt16(r, 8) = a))
+        keep_used_addr(myaddrids, myPE, New List(Of Byte()))
         If myslusrc.Count > 0 Then
 
             ' The three index lists are sorted in descending order before RemoveAt. Removing from
@@ -878,8 +877,7 @@ Public Class project
             Next
 
 
-            ' An address record that an event or DAB record staying also uses is kept.
-            myaddrids.RemoveAll(Function(a) myPE.Exists(Function(r) BitConverter.ToInt16(r, 10) <= 0 And BitConverter.ToInt16(r, 8) = a) Or myDAB.Exists(Function(r) BitConverter.ToInt16(r, 0) <= 0 And BitConverter.ToInt16(r, 2) = a))
+            keep_used_addr(myaddrids, myPE, myDAB)
             If myslusrc.Count > 0 Or mydabsrc.Count > 0 Then
                 If mypeids.Count > 1 Then
                     For am As Integer = 0 To mypeids.Count - 1
@@ -1022,6 +1020,14 @@ Public Class project
         Dim xml = System.Text.ASCIIEncoding.ASCII.GetString(prjstream.ToArray)
         IO.File.WriteAllBytes(path_impianto, Enc.Cripta("20-10-17-08-19-83-20-10", xml))
 
+    End Sub
+    ''' <summary>
+    ''' Takes out of addr_ids each ADDR index that a row staying (external id 0: SRC bytes 10-11,
+    ''' DAB bytes 0-1) still points at (SRC bytes 8-9, DAB bytes 2-3), so a shared address row is
+    ''' kept.
+    ''' </summary>
+    Public Sub keep_used_addr(addr_ids As List(Of Short), src As List(Of Byte()), dab As List(Of Byte()))
+        addr_ids.RemoveAll(Function(a) src.Exists(Function(r) BitConverter.ToInt16(r, 10) <= 0 And BitConverter.ToInt16(r, 8) = a) Or dab.Exists(Function(r) BitConverter.ToInt16(r, 0) <= 0 And BitConverter.ToInt16(r, 2) = a))
     End Sub
     ''' <summary>
     ''' Once the rows at the PE and ADDR indices listed are removed, each index in the event rows

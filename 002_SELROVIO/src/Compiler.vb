@@ -253,7 +253,6 @@ Partial Public Class Compiler
         Dim row_src, row_dab As Byte()
         Dim indici_da_cancellare_pe As New List(Of Short)
         Dim indici_da_cancellare_addr As New List(Of Short)
-        Dim indici_da_tenere_addr As New List(Of Short)
         Dim indici_da_cancellare_src As New List(Of Integer)
         Dim indici_da_cancellare_dab As New List(Of Integer)
 
@@ -267,7 +266,6 @@ Partial Public Class Compiler
             impianto_selezionato = lista_impianti(i)
             indici_da_cancellare_pe.Clear()
             indici_da_cancellare_addr.Clear()
-            indici_da_tenere_addr.Clear()
             indici_da_cancellare_src.Clear()
             indici_da_cancellare_dab.Clear()
 
@@ -315,8 +313,6 @@ Partial Public Class Compiler
                         indici_da_cancellare_addr.Add(seq_addr)
                     End If
                 Else
-                    ' A row that stays keeps the ADDR row it points at.
-                    indici_da_tenere_addr.Add(BitConverter.ToInt16(row_src, 8))
                 End If
             Next
 
@@ -344,10 +340,9 @@ Partial Public Class Compiler
                         indici_da_cancellare_addr.Add(seq_addr)
                     End If
                 Else
-                    indici_da_tenere_addr.Add(BitConverter.ToInt16(row_dab, 2))
                 End If
             Next
-            indici_da_cancellare_addr.RemoveAll(Function(a) indici_da_tenere_addr.Contains(a))
+            ProjMan.keep_used_addr(indici_da_cancellare_addr, src_files, dab_files)
 
             If indici_da_cancellare_src.Count > 0 Or indici_da_cancellare_dab.Count > 0 Then
                 'ho bisogno di eliminare le entry del file
@@ -480,7 +475,7 @@ Partial Public Class Compiler
                 Exit For
             End If
         Next
-        If System.IO.File.Exists(fileSlot) Then File.WriteAllBytes(fileSlot, tableSLOT)
+        If File.Exists(fileSlot) Then File.WriteAllBytes(fileSlot, tableSLOT)
     End Sub
 
     ''' <summary>
@@ -950,11 +945,7 @@ Partial Public Class Compiler
 
                     src_files(j) = row_src
                 Next
-                For Each row_dab As Byte() In lista_impianti(i).file_dab
-                    If cancella_addr And BitConverter.ToInt16(row_dab, 2) > seq_org_addr Then
-                        Array.Copy(BitConverter.GetBytes(CShort(BitConverter.ToInt16(row_dab, 2) - 1)), 0, row_dab, 2, 2)
-                    End If
-                Next
+                If cancella_addr Then ProjMan.renumber_rows(New List(Of Byte()), lista_impianti(i).file_dab, New List(Of Short), New List(Of Short) From {seq_org_addr})
 
                 lista_impianti(i).set_file_src(src_files)
             End If
@@ -1452,9 +1443,23 @@ Partial Public Class Compiler
     End Sub
 
     ''' <summary>
+    ''' When another event or DAB row also uses the ADDR row at addr_id, that row stays theirs:
+    ''' row is appended as a new ADDR row, and addr_id and addr_buff point at it.
+    ''' </summary>
+    Private Sub own_addr_row(src As List(Of Byte()), dab As List(Of Byte()), addr As List(Of Byte()), row As Byte(), ByRef addr_id As Integer, ByRef addr_buff As Byte())
+        Dim id = addr_id
+        If src.Where(Function(r) BitConverter.ToInt16(r, 8) = id).Count + dab.Where(Function(r) BitConverter.ToInt16(r, 2) = id).Count > 1 Then
+            addr_id = addr.Count
+            addr.Add(row)
+            addr_buff = BitConverter.GetBytes(CShort(addr_id))
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Writes the GPI route on every plant of the group, master included. An existing event with
-    ''' the same source, GPI number and bus 6 is rebuilt in place, keeping its PE, ADDR and external
-    ''' ids. Otherwise new rows are appended using the current progressivo_extid.
+    ''' the same source, GPI number and bus 6 is rebuilt in place, keeping its PE, ADDR (unless
+    ''' shared, see own_addr_row) and external ids. Otherwise new rows are appended using the
+    ''' current progressivo_extid.
     ''' </summary>
     Public Sub LoopBinaryWriteGPI(ByVal lista_impianti_gruppo As List(Of String), ByVal membri_gruppo As List(Of String), ByVal zac As tZAC, ByVal gpi_ID As Integer, ByVal gpi As gpiconf, ByVal nome_gruppo As String)
 
@@ -1565,12 +1570,7 @@ Partial Public Class Compiler
             If bFound Then
                 packed = compilePE(gpi.exPack, impianto_selezionato.ismaster)
                 unPacked = compileADDR(lista_register, nome_gruppo)
-                ' An ADDR row that another event or DAB row also uses stays theirs; this event gets a new one.
-                If src_files.Where(Function(r) BitConverter.ToInt16(r, 8) = found_addr_id).Count + impianto_selezionato.file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = found_addr_id).Count > 1 Then
-                    found_addr_id = addr_files.Count
-                    addr_files.Add(unPacked)
-                    seq_addr_buff = BitConverter.GetBytes(CShort(found_addr_id))
-                End If
+                own_addr_row(src_files, impianto_selezionato.file_dab, addr_files, unPacked, found_addr_id, seq_addr_buff)
                 Dim opz = setOPT_EV(gpi.exPack)
                 Dim newEv = compileEVENT(EP_TYPE_SOUNDPACK, bus, busSORG, gpi_ID, opz, seq_pe_buff, seq_addr_buff, seq_evt_buff)
                 pe_files(found_pe_id) = packed
@@ -1754,12 +1754,7 @@ Partial Public Class Compiler
             If bFound Then
                 packed = compilePE(Key.exPACK, impianto_selezionato.ismaster)
                 unPacked = compileADDR(lista_register, nome_gruppo)
-                ' An ADDR row that another event or DAB row also uses stays theirs; this event gets a new one.
-                If src_files.Where(Function(r) BitConverter.ToInt16(r, 8) = found_addr_id).Count + impianto_selezionato.file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = found_addr_id).Count > 1 Then
-                    found_addr_id = addr_files.Count
-                    addr_files.Add(unPacked)
-                    seq_addr_buff = BitConverter.GetBytes(CShort(found_addr_id))
-                End If
+                own_addr_row(src_files, impianto_selezionato.file_dab, addr_files, unPacked, found_addr_id, seq_addr_buff)
                 Dim opz = setOPT_EV(Key.exPACK)
                 Dim newEv = compileEVENT(EP_TYPE_SOUNDPACK, bus, busSORG, posizione_tasto_in_keyboard + 1, opz, seq_pe_buff, seq_addr_buff, seq_evt_buff)
                 pe_files(found_pe_id) = packed
