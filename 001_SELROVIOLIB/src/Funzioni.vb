@@ -1,6 +1,5 @@
 Imports SELROVIO_LIB.Funzioni
 Imports SELROVIO_LIB.header
-Imports SELROVIO_LIB.slu_191
 Imports USB_LIB.USB_CTL
 Imports System.Text
 Imports System.IO
