@@ -58,7 +58,7 @@ Public Class project
         If Not IO.File.Exists(filename) Then Return Nothing
         Dim myxml As Byte()
         Dim mystream As IO.MemoryStream
-        myxml = System.Text.ASCIIEncoding.ASCII.GetBytes(Enc.Decripta("20-10-17-08-19-83-20-10", System.IO.File.ReadAllBytes(filename)))
+        myxml = System.Text.ASCIIEncoding.ASCII.GetBytes(Enc.Decripta(header.CRIPTO_KEY, System.IO.File.ReadAllBytes(filename)))
         mystream = New IO.MemoryStream()
         mystream.Write(myxml, 0, myxml.Count)
         mystream.Position = 0
@@ -92,7 +92,7 @@ Public Class project
         ' closed MemoryStream.
         writer.Close()
         Dim xml = System.Text.ASCIIEncoding.ASCII.GetString(mymem.ToArray)
-        IO.File.WriteAllBytes(filename, Enc.Cripta("20-10-17-08-19-83-20-10", xml))
+        IO.File.WriteAllBytes(filename, Enc.Cripta(header.CRIPTO_KEY, xml))
     End Sub
 
     ''' <summary>
@@ -276,7 +276,7 @@ Public Class project
                 Dim writer As New Xml.XmlTextWriter(mymem, Text.ASCIIEncoding.ASCII)
                 prj.Save(writer)
                 Dim xml = System.Text.ASCIIEncoding.ASCII.GetString(mymem.ToArray)
-                IO.File.WriteAllBytes(percorso, Enc.Cripta("20-10-17-08-19-83-20-10", xml))
+                IO.File.WriteAllBytes(percorso, Enc.Cripta(header.CRIPTO_KEY, xml))
 
             End If
         Next
@@ -323,7 +323,7 @@ Public Class project
         Dim prjwriter As New Xml.XmlTextWriter(prjstream, Text.ASCIIEncoding.ASCII)
         prj.Save(prjwriter)
         Dim xml = System.Text.ASCIIEncoding.ASCII.GetString(prjstream.ToArray)
-        IO.File.WriteAllBytes(NOME_MASTER, Enc.Cripta("20-10-17-08-19-83-20-10", xml))
+        IO.File.WriteAllBytes(NOME_MASTER, Enc.Cripta(header.CRIPTO_KEY, xml))
     End Sub
 
     ''' <summary>
@@ -439,7 +439,7 @@ Public Class project
                                 Dim prjwriter As New Xml.XmlTextWriter(prjstream, Text.ASCIIEncoding.ASCII)
                                 prj.Save(prjwriter)
                                 Dim xml = System.Text.ASCIIEncoding.ASCII.GetString(prjstream.ToArray)
-                                IO.File.WriteAllBytes(impianto_path, Enc.Cripta("20-10-17-08-19-83-20-10", xml))
+                                IO.File.WriteAllBytes(impianto_path, Enc.Cripta(header.CRIPTO_KEY, xml))
 
 
                                 Exit For
@@ -489,7 +489,7 @@ Public Class project
                                         Dim prjwriter As New Xml.XmlTextWriter(prjstream, Text.ASCIIEncoding.ASCII)
                                         prj.Save(prjwriter)
                                         Dim xml = System.Text.ASCIIEncoding.ASCII.GetString(prjstream.ToArray)
-                                        IO.File.WriteAllBytes(impianto_path, Enc.Cripta("20-10-17-08-19-83-20-10", xml))
+                                        IO.File.WriteAllBytes(impianto_path, Enc.Cripta(header.CRIPTO_KEY, xml))
 
 
                                         Exit For
@@ -567,7 +567,7 @@ Public Class project
         Dim prjwriter As New Xml.XmlTextWriter(prjstream, Text.ASCIIEncoding.ASCII)
         prj.Save(prjwriter)
         Dim xml = System.Text.ASCIIEncoding.ASCII.GetString(prjstream.ToArray)
-        IO.File.WriteAllBytes(percorso_impianto, Enc.Cripta("20-10-17-08-19-83-20-10", xml))
+        IO.File.WriteAllBytes(percorso_impianto, Enc.Cripta(header.CRIPTO_KEY, xml))
     End Sub
     ''' <summary>
     ''' Sets SLU_LOOP_ID under Architecture/SLU/Info to 0 and rewrites the file. A file that does
@@ -599,7 +599,7 @@ Public Class project
         Dim prjwriter As New Xml.XmlTextWriter(prjstream, Text.ASCIIEncoding.ASCII)
         prj.Save(prjwriter)
         Dim xml = System.Text.ASCIIEncoding.ASCII.GetString(prjstream.ToArray)
-        IO.File.WriteAllBytes(percorso_impianto, Enc.Cripta("20-10-17-08-19-83-20-10", xml))
+        IO.File.WriteAllBytes(percorso_impianto, Enc.Cripta(header.CRIPTO_KEY, xml))
 
     End Sub
     ''' <summary>
@@ -1018,7 +1018,7 @@ Public Class project
         Dim prjwriter As New Xml.XmlTextWriter(prjstream, Text.ASCIIEncoding.ASCII)
         prj.Save(prjwriter)
         Dim xml = System.Text.ASCIIEncoding.ASCII.GetString(prjstream.ToArray)
-        IO.File.WriteAllBytes(path_impianto, Enc.Cripta("20-10-17-08-19-83-20-10", xml))
+        IO.File.WriteAllBytes(path_impianto, Enc.Cripta(header.CRIPTO_KEY, xml))
 
     End Sub
     ''' <summary>
@@ -1344,7 +1344,7 @@ Public Class project
         myAudio.reset_master_dab(prj)
         Dim prjstream As New IO.MemoryStream
         prj.Save(New Xml.XmlTextWriter(prjstream, Text.ASCIIEncoding.ASCII))
-        IO.File.WriteAllBytes(Filename, Enc.Cripta("20-10-17-08-19-83-20-10", System.Text.ASCIIEncoding.ASCII.GetString(prjstream.ToArray)))
+        IO.File.WriteAllBytes(Filename, Enc.Cripta(header.CRIPTO_KEY, System.Text.ASCIIEncoding.ASCII.GetString(prjstream.ToArray)))
     End Sub
     Public Sub load_plant_slu(Filename As String, ByRef impianto As plant.tPLANT)
         If Not IO.File.Exists(Filename) Then Exit Sub
