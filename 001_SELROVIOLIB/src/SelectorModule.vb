@@ -10,7 +10,7 @@ Public Module SelectorModule
         Private DAB As List(Of tDABENTRY)
         Sub Initialize()
             DAB = New List(Of tDABENTRY)
-            For i As Integer = 0 To 999
+            For i As Integer = 0 To header.MAXIMUM_DAB_ENTRIES
                 Dim dummy As New tDABENTRY
                 dummy.Initialize(i)
                 DAB.Add(dummy)

@@ -159,7 +159,7 @@ Public Module SluTypes
             ' Keyboard ids on a bus run 1 to 54. The id passed in stays valid so that a keyboard
             ' being edited keeps its own id. Example: bus 2 holds ids 3 and 5 and id = 5; the list
             ' then lacks only 3.
-            For i As Integer = 1 To 54
+            For i As Integer = 1 To header.MAXIMUM_KEYBOARD_BUS
                 valids.Add(i)
             Next
 
