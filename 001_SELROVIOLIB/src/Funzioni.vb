@@ -113,8 +113,7 @@ Public Module Funzioni
     Public Function get_destination_name(addr As String) As String
         If addr = "" Then Return addr
         If addr.StartsWith("G:") Then
-            Dim tmp As grp.tGRP = ProjMan.get_user_group(addr)
-            Return tmp.name
+            Return ProjMan.get_user_group(addr).name
         ElseIf addr = "F:F:F" Then
             Return GetMess(183)
         ElseIf addr.StartsWith("ALL_") Then
@@ -126,15 +125,13 @@ Public Module Funzioni
     Public Function get_destination_name_loop(addr As String, impianto As plant.tPLANT) As String
         If addr = "" Then Return addr
         If addr.StartsWith("GL:") Then
-            Dim tmp As grp.tGRP = ProjMan.get_user_group(addr)
-            Return tmp.name
+            Return ProjMan.get_user_group(addr).name
         ElseIf addr = "F:F:F" Then
             Return GetMess(183)
         ElseIf addr.StartsWith("ALL_") Then
             Return "ALL"
         Else
-            Dim tmp As String = ProjMan.get_zac(addr, impianto)
-            Return tmp
+            Return ProjMan.get_zac(addr, impianto)
         End If
     End Function
     Public Function convert_audio_names_type(audio As header.AudioType) As String

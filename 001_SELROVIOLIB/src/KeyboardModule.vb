@@ -143,7 +143,6 @@ Public Module KeyboardModule
         Public Function AtLeastOneKeysIsValid() As Boolean
             Dim k As Integer
             For k = 0 To keys.Count - 1
-                Dim soundPAyload As exec_pack.soundPak = keys(k).exPACK.payload
                 If Not keys(k).exPACK.type = header.PackType.NONE Then
                     Return True
                 End If
@@ -368,19 +367,14 @@ Public Module KeyboardModule
             ' keep a Nothing name.
             bus_id = "0.0"
             type = kTYPE
-            Dim nKey As Integer = 0
             Select Case kTYPE
                 Case header.KbdType.KBD1
-                    nKey = 1
                     name = "BM1T-VA_" & bus_id
                 Case header.KbdType.KBD6
-                    nKey = 7
                     name = "BM7T-VA_" & bus_id
                 Case header.KbdType.KBDD
-                    nKey = 5
                     name = "BMD-VA_" & bus_id
                 Case header.KbdType.KBVVF
-                    nKey = 1
                     name = "VVF-SA_" & bus_id
             End Select
 
@@ -403,7 +397,6 @@ Public Module KeyboardModule
         ''' an empty list.
         ''' </summary>
         Public Sub init_keys()
-            Dim nKey As Integer = 0
             keys = New List(Of tKey)
             Select Case type
                 Case header.KbdType.KBD1

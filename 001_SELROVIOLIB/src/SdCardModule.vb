@@ -182,8 +182,7 @@ Public Module SdCardModule
         End Function
 
         Function list_of_mnemokeys() As ICollection
-            Dim dummy As ICollection = fileTABLE.Keys
-            Return dummy
+            Return fileTABLE.Keys
         End Function
 
         ''' <summary>

@@ -347,7 +347,6 @@ Public Class project
 
         For p As Integer = 0 To list_plant.Count - 1
             Dim impianto_path As String
-            Dim impianto_zone As List(Of String)
             Dim TIPO_SLU As String
 
             impianto_path = list_plant(p).get_plant_path
@@ -515,8 +514,7 @@ Public Class project
     ''' </summary>
     Public Function quante_volte(stringa As String, carattere As String) As Integer
         Dim x = Split(stringa, carattere)
-        Dim qta As Integer = UBound(x)
-        Return qta
+        Return UBound(x)
     End Function
     ''' <summary>
     ''' Resets every ETH_KEY and CMD_KEY key on every keyboard in the file to Type NONE, keeping its
@@ -763,11 +761,8 @@ Public Class project
         mytmp(8) = mytmpid(2)
         mytmp(9) = mytmpid(3)
 
-        Dim tmpc() As Byte
-
-        tmpc = mytmp
         mySRC.RemoveAt(0)
-        mySRC.Add(tmpc)
+        mySRC.Add(mytmp)
         impianto.set_file_slu(mySRC)
         impianto.set_slu_id(0)
         ' Writes this plant's tables to its own bin folder. The master's project list is not
@@ -975,11 +970,8 @@ Public Class project
             mytmp(8) = mytmpid(2)
             mytmp(9) = mytmpid(3)
 
-            Dim tmpc() As Byte
-
-            tmpc = mytmp
             mySRC.RemoveAt(0)
-            mySRC.Add(tmpc)
+            mySRC.Add(mytmp)
             impianto.set_file_slu(mySRC)
             impianto.set_slu_id(0)
             ' The plant list is stored back after every plant, so it is up to date before the
