@@ -87,16 +87,16 @@ Public Module plant
                     fread.Read(VectorFile, 0, lung)
 
                     'interpreta tabella
-                    Dim num_elementi As Integer = lung \ 32
+                    Dim num_elementi As Integer = lung \ header.LEN_PE
                     Dim indice, fine As Integer
                     ' Trailing bytes that do not fill a whole record are dropped, e.g. a 100-byte
                     ' file gives 3 records (96 bytes) and 4 bytes are ignored.
                     For i As Integer = 0 To num_elementi - 1
-                        indice = i * 32
-                        fine = indice + 31
+                        indice = i * header.LEN_PE
+                        fine = indice + header.LEN_PE - 1
                         ' A new buffer per record is required; reusing one array would make every
                         ' list element point to the same bytes.
-                        Dim buffer(31) As Byte
+                        Dim buffer(header.LEN_PE - 1) As Byte
                         For j As Integer = indice To fine
                             buffer(j - indice) = VectorFile(j)
                         Next
@@ -130,12 +130,12 @@ Public Module plant
                     fread.Read(VectorFile, 0, lung)
 
                     'interpreta tabella
-                    Dim num_elementi As Integer = lung \ 32
+                    Dim num_elementi As Integer = lung \ header.LEN_ADDR
                     Dim indice, fine As Integer
                     For i As Integer = 0 To num_elementi - 1
-                        indice = i * 32
-                        fine = indice + 31
-                        Dim buffer(31) As Byte
+                        indice = i * header.LEN_ADDR
+                        fine = indice + header.LEN_ADDR - 1
+                        Dim buffer(header.LEN_ADDR - 1) As Byte
                         For j As Integer = indice To fine
                             buffer(j - indice) = VectorFile(j)
                         Next
@@ -170,12 +170,12 @@ Public Module plant
                     fread.Read(VectorFile, 0, lung)
 
                     'interpreta tabella
-                    Dim num_elementi As Integer = lung \ 16
+                    Dim num_elementi As Integer = lung \ header.LEN_SRC
                     Dim indice, fine As Integer
                     For i As Integer = 0 To num_elementi - 1
-                        indice = i * 16
-                        fine = indice + 15
-                        Dim buffer(15) As Byte
+                        indice = i * header.LEN_SRC
+                        fine = indice + header.LEN_SRC - 1
+                        Dim buffer(header.LEN_SRC - 1) As Byte
                         For j As Integer = indice To fine
                             buffer(j - indice) = VectorFile(j)
                         Next
@@ -204,12 +204,12 @@ Public Module plant
                     fread.Read(VectorFile, 0, lung)
 
                     'interpreta tabella
-                    Dim num_elementi As Integer = lung \ 4
+                    Dim num_elementi As Integer = lung \ header.LEN_DAB
                     Dim indice, fine As Integer
                     For i As Integer = 0 To num_elementi - 1
-                        indice = i * 4
-                        fine = indice + 3
-                        Dim buffer(3) As Byte
+                        indice = i * header.LEN_DAB
+                        fine = indice + header.LEN_DAB - 1
+                        Dim buffer(header.LEN_DAB - 1) As Byte
                         For j As Integer = indice To fine
                             buffer(j - indice) = VectorFile(j)
                         Next
