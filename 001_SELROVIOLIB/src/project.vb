@@ -24,8 +24,8 @@ Public Class project
     ''' Creates Documents\EV1000\LoopProjects if it is missing. Existing folders are left untouched.
     ''' </summary>
     Public Sub pre_init()
-        Dim _projpath = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\EV1000"
-        Dim _projdpath = IO.Path.Combine(_projpath, "LoopProjects")
+        Dim _projpath = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & header.PROJECT_PARENTFOLDER
+        Dim _projdpath = IO.Path.Combine(_projpath, header.PROJECT_FOLDER)
         If Not IO.Directory.Exists(_projpath) Then
             IO.Directory.CreateDirectory(_projpath)
         End If
@@ -39,8 +39,8 @@ Public Class project
     ''' file name.
     ''' </summary>
     Public Sub setup_project(pINFO As info.tINFO)
-        Dim _projpath = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\EV1000"
-        Dim projdpath = IO.Path.Combine(_projpath, "LoopProjects", pINFO.projname)
+        Dim _projpath = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & header.PROJECT_PARENTFOLDER
+        Dim projdpath = IO.Path.Combine(_projpath, header.PROJECT_FOLDER, pINFO.projname)
         If Not IO.Directory.Exists(projdpath) Then IO.Directory.CreateDirectory(projdpath)
         projectDIR = New IO.DirectoryInfo(projdpath)
         projectFILE = New IO.FileInfo(projdpath & "\" & pINFO.projname & ".blp")
