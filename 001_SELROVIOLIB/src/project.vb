@@ -616,10 +616,10 @@ Public Class project
     Public Sub ResetLoopFilesSlave(imp As plant.tPLANT)
         Dim impianto As plant.tPLANT
         impianto = imp
+        Dim mySRC As New List(Of Byte())
         Dim myPE As New List(Of Byte())
         Dim myADDR As New List(Of Byte())
         Dim mySLU As New List(Of Byte())
-        Dim mySRC As New List(Of Byte())
         Dim DEVICE_PE(1), DEVICE_ADDR(1), DEVICE_SRC(1) As Byte
         Dim SLU_PE As Int16 = 0
         Dim SLU_ADDR As Int16 = 0
@@ -628,19 +628,16 @@ Public Class project
         Dim mypeids, myaddrids As New List(Of Short)
         Dim mytmpcomparer As Short = 0
         Dim myslusrc As New List(Of Int32)
-        myPE = impianto.get_file_src
-        ' The local names do not follow the getters: myPE holds the source table, myADDR the PE
-        ' table, mySLU the address table and mySRC the SLU table. The setters below write each
-        ' list back to the table it was read from.
-        myADDR = impianto.get_file_pe
-        mySLU = impianto.get_file_addr
-        mySRC = impianto.get_file_slu
+        mySRC = impianto.get_file_src
+        myPE = impianto.get_file_pe
+        myADDR = impianto.get_file_addr
+        mySLU = impianto.get_file_slu
 
         ' Scans the source table. Bytes 10-11 of each record are read as an Int16 in machine byte
         ' order, which is little-endian on Windows: bytes 05 00 give 5. Only records with a
         ' positive value are collected for removal.
-        For i As Integer = 0 To myPE.Count - 1
-            tmpb = myPE(i)
+        For i As Integer = 0 To mySRC.Count - 1
+            tmpb = mySRC(i)
             DEVICE_PE(0) = tmpb(10)
             DEVICE_PE(1) = tmpb(11)
             SLU_PE = BitConverter.ToInt16(DEVICE_PE, 0)
@@ -673,7 +670,7 @@ Public Class project
                 Continue For
             End If
         Next
-        keep_used_addr(myaddrids, myPE, New List(Of Byte()))
+        keep_used_addr(myaddrids, mySRC, New List(Of Byte()))
         If myslusrc.Count > 0 Then
 
             ' The three index lists are sorted in descending order before RemoveAt. Removing from
@@ -722,37 +719,37 @@ Public Class project
                 Next
             End If
 
-            If myPE.Count > 0 Then
+            If mySRC.Count > 0 Then
                 For juv As Integer = 0 To myslusrc.Count - 1
                     ' Indexes that are negative or past the end of the current list are skipped
                     ' instead of removed.
-                    If myslusrc(juv) <= myPE.Count - 1 And myslusrc(juv) >= 0 Then myPE.RemoveAt(CInt(myslusrc(juv)))
+                    If myslusrc(juv) <= mySRC.Count - 1 And myslusrc(juv) >= 0 Then mySRC.RemoveAt(CInt(myslusrc(juv)))
+                Next
+            End If
+            If myPE.Count > 0 Then
+                For juv As Integer = 0 To mypeids.Count - 1
+                    If mypeids(juv) <= myPE.Count - 1 And mypeids(juv) >= 0 Then myPE.RemoveAt(CInt(mypeids(juv)))
                 Next
             End If
             If myADDR.Count > 0 Then
-                For juv As Integer = 0 To mypeids.Count - 1
-                    If mypeids(juv) <= myADDR.Count - 1 And mypeids(juv) >= 0 Then myADDR.RemoveAt(CInt(mypeids(juv)))
-                Next
-            End If
-            If mySLU.Count > 0 Then
                 For juv As Integer = 0 To myaddrids.Count - 1
-                    If myaddrids(juv) <= mySLU.Count - 1 And myaddrids(juv) >= 0 Then mySLU.RemoveAt(CInt(myaddrids(juv)))
+                    If myaddrids(juv) <= myADDR.Count - 1 And myaddrids(juv) >= 0 Then myADDR.RemoveAt(CInt(myaddrids(juv)))
                 Next
             End If
-            renumber_rows(myPE, New List(Of Byte()), mypeids, myaddrids)
+            renumber_rows(mySRC, New List(Of Byte()), mypeids, myaddrids)
 
         End If
-        impianto.set_file_pe(myADDR)
-        impianto.set_file_addr(mySLU)
-        impianto.set_file_src(myPE)
+        impianto.set_file_pe(myPE)
+        impianto.set_file_addr(myADDR)
+        impianto.set_file_src(mySRC)
 
         'aggiorna SLU ID impianto
         Dim mytmp() As Byte
         Dim mytmpid() As Byte
         ' Requires at least one SLU record of 10 or more bytes. mytmp is the same array as
-        ' mySRC(0), so bytes 6-9 change in place. The record is then moved from the front of the
+        ' mySLU(0), so bytes 6-9 change in place. The record is then moved from the front of the
         ' list to the end.
-        mytmp = mySRC(0)
+        mytmp = mySLU(0)
         ' Writes SLU id 0 as four big-endian bytes into bytes 6-9 of the record.
         mytmpid = create_id_slu(0)
 
@@ -761,9 +758,9 @@ Public Class project
         mytmp(8) = mytmpid(2)
         mytmp(9) = mytmpid(3)
 
-        mySRC.RemoveAt(0)
-        mySRC.Add(mytmp)
-        impianto.set_file_slu(mySRC)
+        mySLU.RemoveAt(0)
+        mySLU.Add(mytmp)
+        impianto.set_file_slu(mySLU)
         impianto.set_slu_id(0)
         ' Writes this plant's tables to its own bin folder. The master's project list is not
         ' changed.
@@ -780,11 +777,11 @@ Public Class project
         Dim Slist As List(Of plant.tPLANT)
         Slist = ProjMan.get_plant_list()
         Dim impianto As plant.tPLANT
+        Dim mySRC As New List(Of Byte())
         Dim myPE As New List(Of Byte())
         Dim myADDR As New List(Of Byte())
-        Dim mySLU As New List(Of Byte())
         Dim myDAB As New List(Of Byte())
-        Dim mySRC As New List(Of Byte())
+        Dim mySLU As New List(Of Byte())
         Dim DEVICE_PE(1), DEVICE_ADDR(1), DEVICE_SRC(1) As Byte
         Dim SLU_PE As Int16 = 0
         Dim SLU_ADDR As Int16 = 0
@@ -806,14 +803,14 @@ Public Class project
             SLU_PE = 0
             SLU_ADDR = 0
             SLU_SRC = 0
-            myPE = impianto.get_file_src
-            myADDR = impianto.get_file_pe
-            mySLU = impianto.get_file_addr
+            mySRC = impianto.get_file_src
+            myPE = impianto.get_file_pe
+            myADDR = impianto.get_file_addr
             myDAB = impianto.get_file_dab
-            mySRC = impianto.get_file_slu
+            mySLU = impianto.get_file_slu
 
-            For i As Integer = 0 To myPE.Count - 1
-                tmpb = myPE(i)
+            For i As Integer = 0 To mySRC.Count - 1
+                tmpb = mySRC(i)
                 DEVICE_PE(0) = tmpb(10)
                 DEVICE_PE(1) = tmpb(11)
                 SLU_PE = BitConverter.ToInt16(DEVICE_PE, 0)
@@ -872,7 +869,7 @@ Public Class project
             Next
 
 
-            keep_used_addr(myaddrids, myPE, myDAB)
+            keep_used_addr(myaddrids, mySRC, myDAB)
             If myslusrc.Count > 0 Or mydabsrc.Count > 0 Then
                 If mypeids.Count > 1 Then
                     For am As Integer = 0 To mypeids.Count - 1
@@ -931,19 +928,19 @@ Public Class project
                     Next
                 End If
 
-                If myPE.Count > 0 Then
+                If mySRC.Count > 0 Then
                     For juv As Integer = 0 To myslusrc.Count - 1
-                        If myslusrc(juv) <= myPE.Count - 1 And myslusrc(juv) >= 0 Then myPE.RemoveAt(CInt(myslusrc(juv)))
+                        If myslusrc(juv) <= mySRC.Count - 1 And myslusrc(juv) >= 0 Then mySRC.RemoveAt(CInt(myslusrc(juv)))
+                    Next
+                End If
+                If myPE.Count > 0 Then
+                    For juv As Integer = 0 To mypeids.Count - 1
+                        If mypeids(juv) <= myPE.Count - 1 And mypeids(juv) >= 0 Then myPE.RemoveAt(CInt(mypeids(juv)))
                     Next
                 End If
                 If myADDR.Count > 0 Then
-                    For juv As Integer = 0 To mypeids.Count - 1
-                        If mypeids(juv) <= myADDR.Count - 1 And mypeids(juv) >= 0 Then myADDR.RemoveAt(CInt(mypeids(juv)))
-                    Next
-                End If
-                If mySLU.Count > 0 Then
                     For juv As Integer = 0 To myaddrids.Count - 1
-                        If myaddrids(juv) <= mySLU.Count - 1 And myaddrids(juv) >= 0 Then mySLU.RemoveAt(CInt(myaddrids(juv)))
+                        If myaddrids(juv) <= myADDR.Count - 1 And myaddrids(juv) >= 0 Then myADDR.RemoveAt(CInt(myaddrids(juv)))
                     Next
                 End If
                 ' DAB records are overwritten in place, not removed, so their indexes stay valid
@@ -952,17 +949,17 @@ Public Class project
                 For juv As Integer = 0 To mydabsrc.Count - 1
                     myDAB(mydabsrc(juv)) = ArrayConcat(DABSLU, FFFF)
                 Next
-                renumber_rows(myPE, myDAB, mypeids, myaddrids)
+                renumber_rows(mySRC, myDAB, mypeids, myaddrids)
 
             End If
-            impianto.set_file_pe(myADDR)
-            impianto.set_file_addr(mySLU)
-            impianto.set_file_src(myPE)
+            impianto.set_file_pe(myPE)
+            impianto.set_file_addr(myADDR)
+            impianto.set_file_src(mySRC)
             impianto.set_file_dab(myDAB)
             'aggiorna SLU ID impianto
             Dim mytmp() As Byte
             Dim mytmpid() As Byte
-            mytmp = mySRC(0)
+            mytmp = mySLU(0)
             mytmpid = create_id_slu(0)
 
             mytmp(6) = mytmpid(0)
@@ -970,9 +967,9 @@ Public Class project
             mytmp(8) = mytmpid(2)
             mytmp(9) = mytmpid(3)
 
-            mySRC.RemoveAt(0)
-            mySRC.Add(mytmp)
-            impianto.set_file_slu(mySRC)
+            mySLU.RemoveAt(0)
+            mySLU.Add(mytmp)
+            impianto.set_file_slu(mySLU)
             impianto.set_slu_id(0)
             ' The plant list is stored back after every plant, so it is up to date before the
             ' binaries are written.
@@ -1044,10 +1041,10 @@ Public Class project
     ''' already there: an emptied PE, address or source table empties its file.
     ''' </summary>
     Public Sub ModificaFilesSlave(nome_cartella As String, imp As plant.tPLANT)
-        Dim myPE As List(Of Byte()) = imp.get_file_src
-        Dim myADDR As List(Of Byte()) = imp.get_file_pe
-        Dim mySLU As List(Of Byte()) = imp.get_file_addr
-        Dim mySRC As List(Of Byte()) = imp.get_file_slu
+        Dim mySRC As List(Of Byte()) = imp.get_file_src
+        Dim myPE As List(Of Byte()) = imp.get_file_pe
+        Dim myADDR As List(Of Byte()) = imp.get_file_addr
+        Dim mySLU As List(Of Byte()) = imp.get_file_slu
         Dim nomefilepe, nomefileaddr, nomefilesrc, nomefileslu As String
         Dim tmp() As Byte
         Dim myou As Byte() = New Byte() {}
@@ -1060,35 +1057,35 @@ Public Class project
         nomefileaddr = nome_cartella & "\bin\tabADDR.bin"
         nomefilesrc = nome_cartella & "\bin\tabSRC.bin"
         nomefileslu = nome_cartella & "\bin\tabSLU.bin"
-        If myADDR.Count > 0 Or IO.File.Exists(nomefilepe) Then
-            For i As Integer = 0 To myADDR.Count - 1
-                tmp = myADDR(i)
+        If myPE.Count > 0 Or IO.File.Exists(nomefilepe) Then
+            For i As Integer = 0 To myPE.Count - 1
+                tmp = myPE(i)
                 myou = ArrayConcat(myou, tmp)
             Next
 
 
             IO.File.WriteAllBytes(nomefilepe, myou)
         End If
-        If mySLU.Count > 0 Or IO.File.Exists(nomefileaddr) Then
-            For i As Integer = 0 To mySLU.Count - 1
-                tmp = mySLU(i)
+        If myADDR.Count > 0 Or IO.File.Exists(nomefileaddr) Then
+            For i As Integer = 0 To myADDR.Count - 1
+                tmp = myADDR(i)
                 myou1 = ArrayConcat(myou1, tmp)
             Next
 
 
             IO.File.WriteAllBytes(nomefileaddr, myou1)
         End If
-        If myPE.Count > 0 Or IO.File.Exists(nomefilesrc) Then
-            For i As Integer = 0 To myPE.Count - 1
-                tmp = myPE(i)
+        If mySRC.Count > 0 Or IO.File.Exists(nomefilesrc) Then
+            For i As Integer = 0 To mySRC.Count - 1
+                tmp = mySRC(i)
                 myou2 = ArrayConcat(myou2, tmp)
             Next
 
             IO.File.WriteAllBytes(nomefilesrc, myou2)
         End If
-        If mySRC.Count > 0 Then
-            For i As Integer = 0 To mySRC.Count - 1
-                tmp = mySRC(i)
+        If mySLU.Count > 0 Then
+            For i As Integer = 0 To mySLU.Count - 1
+                tmp = mySLU(i)
                 myou3 = ArrayConcat(myou3, tmp)
             Next
 
@@ -1105,10 +1102,10 @@ Public Class project
         Slist = ProjMan.get_plant_list()
 
         Dim impianto As plant.tPLANT
+        Dim mySRC As List(Of Byte())
         Dim myPE As List(Of Byte())
         Dim myADDR As List(Of Byte())
         Dim mySLU As List(Of Byte())
-        Dim mySRC As List(Of Byte())
         Dim tmp() As Byte
 
         Dim nomecartella, nomefilepe, nomefileaddr, nomefilesrc, nomefileslu As String
@@ -1120,10 +1117,10 @@ Public Class project
             Dim myou2() As Byte = {}
             Dim myou3() As Byte = {}
             impianto = Slist.Item(k)
-            myPE = impianto.get_file_src
-            myADDR = impianto.get_file_pe
-            mySLU = impianto.get_file_addr
-            mySRC = impianto.get_file_slu
+            mySRC = impianto.get_file_src
+            myPE = impianto.get_file_pe
+            myADDR = impianto.get_file_addr
+            mySLU = impianto.get_file_slu
             nomecartella = impianto.get_dir_name
             nomefilepe = nomecartella & "\bin\tabPE.bin"
             nomefileaddr = nomecartella & "\bin\tabADDR.bin"
@@ -1131,31 +1128,31 @@ Public Class project
             nomefileslu = nomecartella & "\bin\tabSLU.bin"
 
 
-            If myADDR.Count > 0 Or IO.File.Exists(nomefilepe) Then
-                For i As Integer = 0 To myADDR.Count - 1
-                    tmp = myADDR(i)
+            If myPE.Count > 0 Or IO.File.Exists(nomefilepe) Then
+                For i As Integer = 0 To myPE.Count - 1
+                    tmp = myPE(i)
                     myou = ArrayConcat(myou, tmp)
                 Next
                 IO.File.WriteAllBytes(nomefilepe, myou)
             End If
-            If mySLU.Count > 0 Or IO.File.Exists(nomefileaddr) Then
-                For i As Integer = 0 To mySLU.Count - 1
-                    tmp = mySLU(i)
+            If myADDR.Count > 0 Or IO.File.Exists(nomefileaddr) Then
+                For i As Integer = 0 To myADDR.Count - 1
+                    tmp = myADDR(i)
                     myou1 = ArrayConcat(myou1, tmp)
                 Next
                 IO.File.WriteAllBytes(nomefileaddr, myou1)
             End If
-            If myPE.Count > 0 Or IO.File.Exists(nomefilesrc) Then
-                For i As Integer = 0 To myPE.Count - 1
-                    tmp = myPE(i)
+            If mySRC.Count > 0 Or IO.File.Exists(nomefilesrc) Then
+                For i As Integer = 0 To mySRC.Count - 1
+                    tmp = mySRC(i)
                     myou2 = ArrayConcat(myou2, tmp)
                 Next
 
                 IO.File.WriteAllBytes(nomefilesrc, myou2)
             End If
-            If mySRC.Count > 0 Then
-                For i As Integer = 0 To mySRC.Count - 1
-                    tmp = mySRC(i)
+            If mySLU.Count > 0 Then
+                For i As Integer = 0 To mySLU.Count - 1
+                    tmp = mySLU(i)
                     myou3 = ArrayConcat(myou3, tmp)
                 Next
 
