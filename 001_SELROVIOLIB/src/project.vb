@@ -620,10 +620,10 @@ Public Class project
         Dim myPE As New List(Of Byte())
         Dim myADDR As New List(Of Byte())
         Dim mySLU As New List(Of Byte())
-        Dim DEVICE_PE(1), DEVICE_ADDR(1), DEVICE_SRC(1) As Byte
+        Dim DEVICE_EXT(1), DEVICE_PE(1), DEVICE_ADDR(1) As Byte
+        Dim SLU_EXT As Int16 = 0
         Dim SLU_PE As Int16 = 0
         Dim SLU_ADDR As Int16 = 0
-        Dim SLU_SRC As Int16 = 0
         Dim tmpb() As Byte
         Dim mypeids, myaddrids As New List(Of Short)
         Dim mytmpcomparer As Short = 0
@@ -638,12 +638,12 @@ Public Class project
         ' positive value are collected for removal.
         For i As Integer = 0 To mySRC.Count - 1
             tmpb = mySRC(i)
-            DEVICE_PE(0) = tmpb(10)
-            DEVICE_PE(1) = tmpb(11)
-            SLU_PE = BitConverter.ToInt16(DEVICE_PE, 0)
+            DEVICE_EXT(0) = tmpb(10)
+            DEVICE_EXT(1) = tmpb(11)
+            SLU_EXT = BitConverter.ToInt16(DEVICE_EXT, 0)
 
 
-            If SLU_PE > 0 Then
+            If SLU_EXT > 0 Then
 
 
 
@@ -651,20 +651,20 @@ Public Class project
                 ' Bytes 6-7 of a matching source record are kept as an index into the PE table.
                 ' Bytes 8-9 are kept as an index into the address table, unless both are 255,
                 ' which marks a record with no address entry.
-                DEVICE_ADDR(0) = tmpb(6)
-                DEVICE_ADDR(1) = tmpb(7)
-                SLU_ADDR = BitConverter.ToInt16(DEVICE_ADDR, 0)
-                mypeids.Add(SLU_ADDR)
+                DEVICE_PE(0) = tmpb(6)
+                DEVICE_PE(1) = tmpb(7)
+                SLU_PE = BitConverter.ToInt16(DEVICE_PE, 0)
+                mypeids.Add(SLU_PE)
 
                 If Convert.ToInt32(tmpb(8)) = 255 And Convert.ToInt32(tmpb(9)) = 255 Then
                     Continue For
                 End If
-                DEVICE_SRC(0) = tmpb(8)
-                DEVICE_SRC(1) = tmpb(9)
-                SLU_SRC = BitConverter.ToInt16(DEVICE_SRC, 0)
+                DEVICE_ADDR(0) = tmpb(8)
+                DEVICE_ADDR(1) = tmpb(9)
+                SLU_ADDR = BitConverter.ToInt16(DEVICE_ADDR, 0)
                 ' Address indexes are kept without duplicates, so each address record is removed
                 ' at most once.
-                If Not myaddrids.Contains(SLU_SRC) Then myaddrids.Add(SLU_SRC)
+                If Not myaddrids.Contains(SLU_ADDR) Then myaddrids.Add(SLU_ADDR)
 
             Else
                 Continue For
@@ -782,10 +782,10 @@ Public Class project
         Dim myADDR As New List(Of Byte())
         Dim myDAB As New List(Of Byte())
         Dim mySLU As New List(Of Byte())
-        Dim DEVICE_PE(1), DEVICE_ADDR(1), DEVICE_SRC(1) As Byte
+        Dim DEVICE_EXT(1), DEVICE_PE(1), DEVICE_ADDR(1) As Byte
+        Dim SLU_EXT As Int16 = 0
         Dim SLU_PE As Int16 = 0
         Dim SLU_ADDR As Int16 = 0
-        Dim SLU_SRC As Int16 = 0
         Dim tmpb() As Byte
         Dim tmpdab() As Byte
         Dim mypeids, myaddrids As New List(Of Short)
@@ -800,9 +800,9 @@ Public Class project
             myaddrids.Clear()
             myslusrc.Clear()
             mydabsrc.Clear()
+            SLU_EXT = 0
             SLU_PE = 0
             SLU_ADDR = 0
-            SLU_SRC = 0
             mySRC = impianto.get_file_src
             myPE = impianto.get_file_pe
             myADDR = impianto.get_file_addr
@@ -811,28 +811,28 @@ Public Class project
 
             For i As Integer = 0 To mySRC.Count - 1
                 tmpb = mySRC(i)
-                DEVICE_PE(0) = tmpb(10)
-                DEVICE_PE(1) = tmpb(11)
-                SLU_PE = BitConverter.ToInt16(DEVICE_PE, 0)
+                DEVICE_EXT(0) = tmpb(10)
+                DEVICE_EXT(1) = tmpb(11)
+                SLU_EXT = BitConverter.ToInt16(DEVICE_EXT, 0)
 
 
-                If SLU_PE > 0 Then
+                If SLU_EXT > 0 Then
 
 
 
                     myslusrc.Add(i)
-                    DEVICE_ADDR(0) = tmpb(6)
-                    DEVICE_ADDR(1) = tmpb(7)
-                    SLU_ADDR = BitConverter.ToInt16(DEVICE_ADDR, 0)
-                    mypeids.Add(SLU_ADDR)
+                    DEVICE_PE(0) = tmpb(6)
+                    DEVICE_PE(1) = tmpb(7)
+                    SLU_PE = BitConverter.ToInt16(DEVICE_PE, 0)
+                    mypeids.Add(SLU_PE)
 
                     If Convert.ToInt32(tmpb(8)) = 255 And Convert.ToInt32(tmpb(9)) = 255 Then
                         Continue For
                     End If
-                    DEVICE_SRC(0) = tmpb(8)
-                    DEVICE_SRC(1) = tmpb(9)
-                    SLU_SRC = BitConverter.ToInt16(DEVICE_SRC, 0)
-                    If Not myaddrids.Contains(SLU_SRC) Then myaddrids.Add(SLU_SRC)
+                    DEVICE_ADDR(0) = tmpb(8)
+                    DEVICE_ADDR(1) = tmpb(9)
+                    SLU_ADDR = BitConverter.ToInt16(DEVICE_ADDR, 0)
+                    If Not myaddrids.Contains(SLU_ADDR) Then myaddrids.Add(SLU_ADDR)
 
                 Else
                     Continue For
@@ -843,12 +843,12 @@ Public Class project
             ' source table.
             For x As Integer = 0 To myDAB.Count - 1
                 tmpdab = myDAB(x)
-                DEVICE_PE(0) = tmpdab(0)
-                DEVICE_PE(1) = tmpdab(1)
-                SLU_PE = BitConverter.ToInt16(DEVICE_PE, 0)
+                DEVICE_EXT(0) = tmpdab(0)
+                DEVICE_EXT(1) = tmpdab(1)
+                SLU_EXT = BitConverter.ToInt16(DEVICE_EXT, 0)
 
 
-                If SLU_PE > 0 Then
+                If SLU_EXT > 0 Then
 
 
 
@@ -857,10 +857,10 @@ Public Class project
                     If Convert.ToInt32(tmpdab(2)) = 255 And Convert.ToInt32(tmpdab(3)) = 255 Then
                         Continue For
                     End If
-                    DEVICE_SRC(0) = tmpdab(2)
-                    DEVICE_SRC(1) = tmpdab(3)
-                    SLU_SRC = BitConverter.ToInt16(DEVICE_SRC, 0)
-                    If Not myaddrids.Contains(SLU_SRC) Then myaddrids.Add(SLU_SRC)
+                    DEVICE_ADDR(0) = tmpdab(2)
+                    DEVICE_ADDR(1) = tmpdab(3)
+                    SLU_ADDR = BitConverter.ToInt16(DEVICE_ADDR, 0)
+                    If Not myaddrids.Contains(SLU_ADDR) Then myaddrids.Add(SLU_ADDR)
 
 
                 Else
