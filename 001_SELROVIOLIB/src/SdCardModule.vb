@@ -134,7 +134,7 @@ Public Module SdCardModule
         ''' "7" becomes "007"; longer ids stay as they are.
         ''' </summary>
         Sub AddEntry(ByVal mnemokey As String, ByVal id As String, Optional ByVal audiolen As Integer = 0)
-            id = id.ToString.PadLeft(3, "0"c)
+            id = id.PadLeft(3, "0"c)
             fileTABLE.Add(mnemokey, id)
             FileTABLE2.Add(mnemokey, audiolen)
         End Sub
@@ -148,7 +148,7 @@ Public Module SdCardModule
         ''' Removes only the first key found with this id.
         ''' </summary>
         Sub remove_by_id(ByVal id As String)
-            id = id.ToString.PadLeft(3, "0"c)
+            id = id.PadLeft(3, "0"c)
             Dim mnemokey As String = ""
 
             mnemokey = CType(seek_mnemokey_by_id(id), String)
@@ -170,7 +170,7 @@ Public Module SdCardModule
         ''' keys share an id, which one is returned depends on Hashtable enumeration order.
         ''' </summary>
         Function seek_mnemokey_by_id(ByVal id As String)
-            id = id.ToString.PadLeft(3, "0"c)
+            id = id.PadLeft(3, "0"c)
             Dim retstr As String = ""
             For Each x As String In fileTABLE.Keys
                 If fileTABLE(x) = id Then
@@ -195,7 +195,7 @@ Public Module SdCardModule
                 writer.WriteStartElement("Entry_" & idx.ToString)
 
                 writer.WriteStartElement("Key")
-                writer.WriteString(chiave.ToString)
+                writer.WriteString(chiave)
                 writer.WriteEndElement()
 
                 writer.WriteStartElement("Value")

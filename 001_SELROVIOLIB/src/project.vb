@@ -656,7 +656,7 @@ Public Class project
                 SLU_PE = BitConverter.ToInt16(DEVICE_PE, 0)
                 mypeids.Add(SLU_PE)
 
-                If Convert.ToInt32(tmpb(8)) = 255 And Convert.ToInt32(tmpb(9)) = 255 Then
+                If tmpb(8) = 255 And tmpb(9) = 255 Then
                     Continue For
                 End If
                 DEVICE_ADDR(0) = tmpb(8)
@@ -723,17 +723,17 @@ Public Class project
                 For juv As Integer = 0 To myslusrc.Count - 1
                     ' Indexes that are negative or past the end of the current list are skipped
                     ' instead of removed.
-                    If myslusrc(juv) <= mySRC.Count - 1 And myslusrc(juv) >= 0 Then mySRC.RemoveAt(CInt(myslusrc(juv)))
+                    If myslusrc(juv) <= mySRC.Count - 1 And myslusrc(juv) >= 0 Then mySRC.RemoveAt(myslusrc(juv))
                 Next
             End If
             If myPE.Count > 0 Then
                 For juv As Integer = 0 To mypeids.Count - 1
-                    If mypeids(juv) <= myPE.Count - 1 And mypeids(juv) >= 0 Then myPE.RemoveAt(CInt(mypeids(juv)))
+                    If mypeids(juv) <= myPE.Count - 1 And mypeids(juv) >= 0 Then myPE.RemoveAt(mypeids(juv))
                 Next
             End If
             If myADDR.Count > 0 Then
                 For juv As Integer = 0 To myaddrids.Count - 1
-                    If myaddrids(juv) <= myADDR.Count - 1 And myaddrids(juv) >= 0 Then myADDR.RemoveAt(CInt(myaddrids(juv)))
+                    If myaddrids(juv) <= myADDR.Count - 1 And myaddrids(juv) >= 0 Then myADDR.RemoveAt(myaddrids(juv))
                 Next
             End If
             renumber_rows(mySRC, New List(Of Byte()), mypeids, myaddrids)
@@ -826,7 +826,7 @@ Public Class project
                     SLU_PE = BitConverter.ToInt16(DEVICE_PE, 0)
                     mypeids.Add(SLU_PE)
 
-                    If Convert.ToInt32(tmpb(8)) = 255 And Convert.ToInt32(tmpb(9)) = 255 Then
+                    If tmpb(8) = 255 And tmpb(9) = 255 Then
                         Continue For
                     End If
                     DEVICE_ADDR(0) = tmpb(8)
@@ -854,7 +854,7 @@ Public Class project
 
                     mydabsrc.Add(x)
 
-                    If Convert.ToInt32(tmpdab(2)) = 255 And Convert.ToInt32(tmpdab(3)) = 255 Then
+                    If tmpdab(2) = 255 And tmpdab(3) = 255 Then
                         Continue For
                     End If
                     DEVICE_ADDR(0) = tmpdab(2)
@@ -930,17 +930,17 @@ Public Class project
 
                 If mySRC.Count > 0 Then
                     For juv As Integer = 0 To myslusrc.Count - 1
-                        If myslusrc(juv) <= mySRC.Count - 1 And myslusrc(juv) >= 0 Then mySRC.RemoveAt(CInt(myslusrc(juv)))
+                        If myslusrc(juv) <= mySRC.Count - 1 And myslusrc(juv) >= 0 Then mySRC.RemoveAt(myslusrc(juv))
                     Next
                 End If
                 If myPE.Count > 0 Then
                     For juv As Integer = 0 To mypeids.Count - 1
-                        If mypeids(juv) <= myPE.Count - 1 And mypeids(juv) >= 0 Then myPE.RemoveAt(CInt(mypeids(juv)))
+                        If mypeids(juv) <= myPE.Count - 1 And mypeids(juv) >= 0 Then myPE.RemoveAt(mypeids(juv))
                     Next
                 End If
                 If myADDR.Count > 0 Then
                     For juv As Integer = 0 To myaddrids.Count - 1
-                        If myaddrids(juv) <= myADDR.Count - 1 And myaddrids(juv) >= 0 Then myADDR.RemoveAt(CInt(myaddrids(juv)))
+                        If myaddrids(juv) <= myADDR.Count - 1 And myaddrids(juv) >= 0 Then myADDR.RemoveAt(myaddrids(juv))
                     Next
                 End If
                 ' DAB records are overwritten in place, not removed, so their indexes stay valid
