@@ -126,7 +126,7 @@ Public Module KeyboardModule
 
     Public Structure Keyboard
         Public keys As List(Of tKey)
-        Private ID As String
+        Private HwId As String
         Private bus_id As String
         Public name As String
         Public type As header.KbdType
@@ -268,7 +268,7 @@ Public Module KeyboardModule
         End Function
 
         Public Sub set_hwid(ByVal _hwid As String)
-            ID = _hwid
+            HwId = _hwid
         End Sub
 
         Public Sub set_name(ByVal _name As String)
@@ -382,7 +382,7 @@ Public Module KeyboardModule
         End Sub
 
         Public Sub load_from_other_kbd(ByVal k As Keyboard)
-            Me.ID = k.ID
+            Me.HwId = k.HwId
             Me.bus_id = k.bus_id
             Me.name = k.name
             Me.checkMIC = k.checkMIC
@@ -439,7 +439,7 @@ Public Module KeyboardModule
             name = myOpKD("Name").InnerText
             checkMIC = (myOpKD("CheckMIC").InnerText = "True")
             load_keys_xml(myOpKD("Keys"))
-            ID = myOpKD("HwID").InnerText
+            HwId = myOpKD("HwID").InnerText
         End Sub
 
         Public Sub save_xml(ByRef writer As XmlTextWriter)
@@ -474,7 +474,7 @@ Public Module KeyboardModule
             writer.WriteEndElement()
 
             writer.WriteStartElement("HwID")
-            writer.WriteString(ID)
+            writer.WriteString(HwId)
             writer.WriteEndElement()
 
             writer.WriteEndElement()
