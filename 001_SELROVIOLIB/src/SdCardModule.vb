@@ -72,7 +72,7 @@ Public Module SdCardModule
     End Structure
 
     ''' <summary>
-    ''' fileTABLE maps each mnemokey to a three-digit id, and FileTABLE2 maps the same key to its
+    ''' fileTABLE maps each mnemokey to a three-digit id, and audiolenTABLE maps the same key to its
     ''' audio length; entries are added and removed in both together.
     ''' </summary>
     Structure tREPO
@@ -82,7 +82,7 @@ Public Module SdCardModule
         ''' <remarks>lista file e directory da copiare nella scheda SD</remarks>
         Dim fileTABLE As Hashtable
 
-        Dim FileTABLE2 As Hashtable
+        Dim audiolenTABLE As Hashtable
 
         Dim type As RepoType
         Dim lenTotal As Integer
@@ -127,7 +127,7 @@ Public Module SdCardModule
         Sub Initialize(ByVal _type As RepoType)
             type = _type
             fileTABLE = New Hashtable
-            FileTABLE2 = New Hashtable
+            audiolenTABLE = New Hashtable
         End Sub
         ''' <summary>
         ''' Hashtable.Add throws on a mnemokey already present. Ids are padded to three digits, e.g.
@@ -136,12 +136,12 @@ Public Module SdCardModule
         Sub AddEntry(ByVal mnemokey As String, ByVal id As String, Optional ByVal audiolen As Integer = 0)
             id = id.PadLeft(3, "0"c)
             fileTABLE.Add(mnemokey, id)
-            FileTABLE2.Add(mnemokey, audiolen)
+            audiolenTABLE.Add(mnemokey, audiolen)
         End Sub
 
         Sub remove_by_name(ByVal mnemokey As String)
             fileTABLE.Remove(mnemokey)
-            FileTABLE2.Remove(mnemokey)
+            audiolenTABLE.Remove(mnemokey)
         End Sub
 
         ''' <summary>
@@ -203,7 +203,7 @@ Public Module SdCardModule
                 writer.WriteEndElement()
 
                 writer.WriteStartElement("AudioLen")
-                writer.WriteString(FileTABLE2(chiave).ToString)
+                writer.WriteString(audiolenTABLE(chiave).ToString)
                 writer.WriteEndElement()
 
                 writer.WriteEndElement()

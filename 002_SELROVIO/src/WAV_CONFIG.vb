@@ -76,7 +76,7 @@ Public Class WAV_CONFIG
         OK_BUT.Enabled = WAV_LIST.SelectedIndex >= 0
         selaudioLen = 0
         If WAV_LIST.SelectedIndex >= 0 Then
-            Dim tmplen = meRepo.FileTABLE2(WAV_LIST.Items(WAV_LIST.SelectedIndex))
+            Dim tmplen = meRepo.audiolenTABLE(WAV_LIST.Items(WAV_LIST.SelectedIndex))
 
             ' Integer.Parse throws on a non-numeric table entry.
             selaudioLen = Integer.Parse(tmplen)
