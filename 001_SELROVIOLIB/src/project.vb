@@ -341,8 +341,8 @@ Public Class project
         user_group_list = ProjMan.get_user_groups()
 
         Dim founded As Boolean = False
-        Dim star_b As List(Of String)
-        star_b = New List(Of String)
+        Dim group_members As List(Of String)
+        group_members = New List(Of String)
 
 
         For p As Integer = 0 To list_plant.Count - 1
@@ -363,14 +363,14 @@ Public Class project
                     founded = False
                     If user_group_list.Count > 0 Then
                         For g As Integer = 0 To user_group_list.Count - 1
-                            star_b = user_group_list(g).get_members
-                            If star_b.Count > 0 Then
-                                For t As Integer = 0 To star_b.Count - 1
+                            group_members = user_group_list(g).get_members
+                            If group_members.Count > 0 Then
+                                For t As Integer = 0 To group_members.Count - 1
                                     ' A group member is "plant/value". Only members of this plant
                                     ' are compared.
-                                    Dim impianto_nome_from_group As String = star_b(t).Split("/")(0)
+                                    Dim impianto_nome_from_group As String = group_members(t).Split("/")(0)
                                     If impianto_nome_from_group = list_plant(p).get_plant_name Then
-                                        Dim valore As String = star_b(t).Split("/")(1)
+                                        Dim valore As String = group_members(t).Split("/")(1)
                                         ' A member that is not a zone (no "ZAC_") is skipped. With one "_", "X_7"
                                         ' becomes "1:1:7". With two, "X_2_7" becomes "1:2:7". The
                                         ' result must equal the zone's name to count as found.
