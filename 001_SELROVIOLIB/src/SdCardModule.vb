@@ -211,11 +211,11 @@ Public Module SdCardModule
             writer.WriteEndElement()
         End Sub
         ''' <summary>
-        ''' XmlTextWriter.Close also closes tarDNstream, so the caller cannot write to the stream
+        ''' XmlTextWriter.Close also closes outStream, so the caller cannot write to the stream
         ''' afterwards.
         ''' </summary>
-        Sub export_xml(ByRef tarDNstream As Stream)
-            Dim writer As XmlTextWriter = New XmlTextWriter(tarDNstream, System.Text.Encoding.UTF8)
+        Sub export_xml(ByRef outStream As Stream)
+            Dim writer As XmlTextWriter = New XmlTextWriter(outStream, System.Text.Encoding.UTF8)
             writer.WriteStartDocument(True)
             writer.Formatting = Formatting.Indented
             writer.Indentation = 2
