@@ -303,7 +303,6 @@ Public Class project
         Dim bpaudioproj As XmlNode = prj.Item("BPAUDIOPROJ")
         Dim myrubrica As XmlNode = bpaudioproj.Item("DAB")
         Dim NEW_DEST As String
-        Dim valore As String
         ' Entry i is written to the i-th child of the DAB node, so the XML children must be in the
         ' same order as the entry list. Only used entries whose destination contains "GL:" are
         ' rewritten, and a child still giving a user group to an entry no longer used is emptied;
@@ -312,8 +311,7 @@ Public Class project
             If ProjMan.get_dab_entries(i).isUsed Then
                 NEW_DEST = ProjMan.get_dab_entries(i).get_dest
                 If NEW_DEST.Contains("GL:") Then
-                    valore = "DEST" & NEW_DEST
-                    myrubrica.ChildNodes(i).InnerText = valore
+                    myrubrica.ChildNodes(i).InnerText = "DEST" & NEW_DEST
                 End If
             ElseIf myrubrica.ChildNodes(i).InnerText.Contains("GL:") Then
                 myrubrica.ChildNodes(i).InnerText = "DESTempty"
@@ -613,9 +611,7 @@ Public Class project
             reset_loop_id(nome_impianto)
         Next
     End Sub
-    Public Sub ResetLoopFilesSlave(imp As plant.tPLANT)
-        Dim impianto As plant.tPLANT
-        impianto = imp
+    Public Sub ResetLoopFilesSlave(impianto As plant.tPLANT)
         Dim mySRC As New List(Of Byte())
         Dim myPE As New List(Of Byte())
         Dim myADDR As New List(Of Byte())
