@@ -7,10 +7,6 @@ Imports System.Security.Principal
 Imports SELROVIO_LIB.Funzioni
 Imports SELROVIO_LIB.info
 Imports SELROVIO_LIB.plant
-Imports SELROVIO_LIB.groups
-Imports SELROVIO_LIB.PROG_MESS
-Imports SELROVIO_LIB.PLANTS_DAB
-Imports SELROVIO_LIB.PROG_PAN
 #End Region
 
 Public Class BESTLOOP_MAIN

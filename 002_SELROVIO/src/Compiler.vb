@@ -2,17 +2,12 @@ Imports SELROVIO_LIB
 Imports SELROVIO_LIB.header
 Imports SELROVIO_LIB.Funzioni
 Imports SELROVIO_LIB.Types
-Imports SELROVIO_LIB.prj
 Imports SELROVIO_LIB.plant
 Imports SELROVIO_LIB.zac
-Imports SELROVIO_LIB.USB_IO
 Imports System.Xml
 Imports System.IO
 Imports System.Text
-Imports SELROVIO_LIB.FileTXT
-Imports SELROVIO_LIB.kbd
 Imports SELROVIO_LIB.grp
-Imports SELROVIO_LIB.slu
 Imports SELROVIO_LIB.exec_pack
 Imports System.Windows.Forms
 Partial Public Class Compiler
