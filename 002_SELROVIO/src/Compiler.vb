@@ -2197,7 +2197,7 @@ Partial Public Class Compiler
     Public Function convPE_TYPE(ByVal myTYPE As PackType) As Byte
         Select Case myTYPE
             Case PackType.SOUND_PACKET
-                Return 1
+                Return EP_TYPE_SOUNDPACK
             Case Else
                 Return ERR
         End Select

@@ -46,7 +46,7 @@ Public Class timeMAN
         buffSET(5) = adesso.Month
         Array.Copy(convNUM(adesso.Year), 0, buffSET, 6, 2)
 
-        UsbManager.send_to_usb(33, buffSET)
+        UsbManager.send_to_usb(USB_COMMAND_ID.USB_SET_TIME, buffSET)
 
     End Sub
 
