@@ -236,7 +236,6 @@ Partial Public Class Compiler
 
         Dim ext_id As Byte() = New Byte(1) {}
         Dim ps_id As Byte() = New Byte(1) {}
-        Dim pe_id As Byte() = New Byte(1) {}
         Dim addr_id As Byte() = New Byte(1) {}
 
         Dim seq_ext As Short = 0
@@ -299,9 +298,9 @@ Partial Public Class Compiler
                         Continue For
                     End If
 
-                    pe_id(0) = row_src(8)
-                    pe_id(1) = row_src(9)
-                    seq_addr = BitConverter.ToInt16(pe_id, 0)
+                    addr_id(0) = row_src(8)
+                    addr_id(1) = row_src(9)
+                    seq_addr = BitConverter.ToInt16(addr_id, 0)
                     ' ADDR rows can be shared by several events, so each index is listed only
                     ' once.
                     If Not indici_da_cancellare_addr.Contains(seq_addr) Then
@@ -328,9 +327,9 @@ Partial Public Class Compiler
                         Continue For
                     End If
 
-                    pe_id(0) = row_dab(2)
-                    pe_id(1) = row_dab(3)
-                    seq_addr = BitConverter.ToInt16(pe_id, 0)
+                    addr_id(0) = row_dab(2)
+                    addr_id(1) = row_dab(3)
+                    seq_addr = BitConverter.ToInt16(addr_id, 0)
                     If Not indici_da_cancellare_addr.Contains(seq_addr) Then
                         indici_da_cancellare_addr.Add(seq_addr)
                     End If
@@ -858,7 +857,7 @@ Partial Public Class Compiler
                 Dim cancella_addr As Boolean = False
                 Dim seq_addr As Short = 0
                 ' DAB rows that use the ADDR row keep it as well.
-                Dim pe_counter As Integer = lista_impianti(i).file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = seq_org_addr).Count
+                Dim addr_users As Integer = lista_impianti(i).file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = seq_org_addr).Count
 
                 ' Each event owns its PE row, since the write paths always append one, so the row
                 ' is removed without checking for other users.
@@ -879,11 +878,11 @@ Partial Public Class Compiler
                         ' removal.
                         If seq_addr = seq_org_addr Then
                             'stesso ADDR di prima -> CONTO e non CANCELLO
-                            pe_counter += 1
+                            addr_users += 1
                         End If
                     Next
 
-                    If pe_counter = 0 Then
+                    If addr_users = 0 Then
 
                         'cancello un addr
                         If Not seq_org_addr < 0 Then
@@ -898,7 +897,7 @@ Partial Public Class Compiler
                     End If
                 Else 'sono alla fine dei miei eventi di ricarico, cancello lo stesso gli addr
                     'cancello un addr
-                    If Not seq_org_addr < 0 And pe_counter = 0 Then
+                    If Not seq_org_addr < 0 And addr_users = 0 Then
                         addr_files.RemoveAt(seq_org_addr)
                         cancella_addr = True
                         lista_impianti(i).set_file_addr(addr_files)

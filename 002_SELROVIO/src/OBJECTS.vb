@@ -275,9 +275,9 @@ Public Class objects
             '
             If XCFG.Name.StartsWith("K") Then
                 ' Element 1 is the plant name and element 0 is "K" plus the keyboard id.
-                Dim kbdName As String = XCFG.Name.Split(CType("/", Char))(1)
+                Dim plantName As String = XCFG.Name.Split(CType("/", Char))(1)
                 Dim kbdIndex As String = XCFG.Name.Split(CType("/", Char))(0).Replace("K", "")
-                Dim plntCTL As plant.tPLANT = ProjMan.get_plant_from_name(kbdName)
+                Dim plntCTL As plant.tPLANT = ProjMan.get_plant_from_name(plantName)
                 Dim kbdCFG As KeyboardModule.Keyboard = ProjMan.get_kbd(CLng(kbdIndex), plntCTL)
                 ' Only these three types get an editor; for any other type ObjectCtl stays empty.
                 ' Here it sits in the main window, which its Cancel button must not close.
