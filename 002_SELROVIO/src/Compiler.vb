@@ -482,7 +482,6 @@ Partial Public Class Compiler
 
         Dim slu_master = master_plant.get_slu()
         Dim kbdList = master_plant.tastiere
-        Dim isMaster As Boolean = False
         Dim hasKBD As Boolean = False
         Dim hasGPI As Boolean = False
 
@@ -696,7 +695,6 @@ Partial Public Class Compiler
         Dim list_slave As New List(Of String)
 
         Dim find As Boolean = False
-        Dim found_origin_id As Boolean = False
 
         'cerco il master
         For i = 0 To lista_impianti.Count - 1
@@ -1115,7 +1113,6 @@ Partial Public Class Compiler
         Dim btemp As XmlDocument = ProjMan.open_raw_project(path_impianto)
 
 
-        Dim mem_stream_master As New System.IO.MemoryStream
         Dim current_file As New XmlDocument
         current_file.XmlResolver = Nothing
         Dim writer_master As New XmlTextWriter("C:/evtemp/gpi.xml", System.Text.Encoding.ASCII)
@@ -1353,8 +1350,6 @@ Partial Public Class Compiler
 
             'ripristino l'indirizzamento
 
-            Dim bFound As Boolean = False
-            Dim foundID As Integer = 0
             Dim seq As Short = 0
             Dim seq_pe As Byte() = New Byte(1) {}
 
@@ -1364,7 +1359,6 @@ Partial Public Class Compiler
             Dim seq_ext As Byte() = New Byte(1) {}
             Dim opzioni As Byte
 
-            Dim indexFind As Integer = 0
 
             'pe su slave
             Dim pe_slave As Byte()
@@ -1521,7 +1515,7 @@ Partial Public Class Compiler
             Dim seq_pe_buff As Byte() = New Byte(1) {}
             Dim seq_addr_buff As Byte() = New Byte(1) {}
             Dim seq_evt_buff As Byte() = New Byte(1) {}
-            Dim found_pe_id, found_addr_id, found_evt_id As Integer
+            Dim found_pe_id, found_addr_id As Integer
 
             For i = 0 To src_files.Count - 1
                 packed = src_files.Item(i)
@@ -1710,7 +1704,7 @@ Partial Public Class Compiler
             Dim seq_pe_buff As Byte() = New Byte(1) {}
             Dim seq_addr_buff As Byte() = New Byte(1) {}
             Dim seq_evt_buff As Byte() = New Byte(1) {}
-            Dim found_pe_id, found_addr_id, found_evt_id As Integer
+            Dim found_pe_id, found_addr_id As Integer
 
             For i = 0 To src_files.Count - 1
                 packed = src_files.Item(i)
@@ -1766,7 +1760,6 @@ Partial Public Class Compiler
                 pe_slave = compilePE(Key.exPACK, impianto_selezionato.ismaster)
 
                 'addr su slave
-                Dim addr_slave As Byte()
                 'scrivo lindice del punto i pe corrente dentro il binario del pe su slave
                 seq = pe_files.Count
                 Dim bFind As Boolean = False
@@ -1891,7 +1884,6 @@ Partial Public Class Compiler
         Dim vettore_bit(127) As Char
         Dim n_bus As Byte = 0
         Dim n_slot As Byte = 0
-        Dim sommatore_slot As Byte = 0
         Dim liberoindice As Byte
         Dim isDialer As Boolean = False
 
