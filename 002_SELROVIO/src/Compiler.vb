@@ -1992,7 +1992,7 @@ Partial Public Class Compiler
 
         Dim encoding As New Text.ASCIIEncoding
 
-        Return encoding.GetBytes(CStr(myNAME).PadRight(10, " "c), 0, 10)
+        Return encoding.GetBytes(myNAME.PadRight(10, " "c), 0, 10)
 
     End Function
 

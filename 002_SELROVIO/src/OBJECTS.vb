@@ -74,7 +74,7 @@ Public Class objects
         Dim newECUview As ECU_PAN = New ECU_PAN(ecu)
         ' The bus must look like "prefix:number". The part after the first colon is parsed as an
         ' integer, so "1:07" gives "ECU_7". A missing colon or a non-numeric part throws.
-        newECUview.Name = "ECU_" & CType(CType(ecu.bus.Split(CType(":", Char))(1), Integer), String)
+        newECUview.Name = "ECU_" & CType(CType(ecu.bus.Split(":"c)(1), Integer), String)
         newECUview.Enabled = False
         newECUview.Location = New System.Drawing.Point(ecu.xPOS, ecu.yPOS)
         newECUview.updatePAN()
@@ -275,8 +275,8 @@ Public Class objects
             '
             If XCFG.Name.StartsWith("K") Then
                 ' Element 1 is the plant name and element 0 is "K" plus the keyboard id.
-                Dim plantName As String = XCFG.Name.Split(CType("/", Char))(1)
-                Dim kbdIndex As String = XCFG.Name.Split(CType("/", Char))(0).Replace("K", "")
+                Dim plantName As String = XCFG.Name.Split("/"c)(1)
+                Dim kbdIndex As String = XCFG.Name.Split("/"c)(0).Replace("K", "")
                 Dim plntCTL As plant.tPLANT = ProjMan.get_plant_from_name(plantName)
                 Dim kbdCFG As KeyboardModule.Keyboard = ProjMan.get_kbd(CLng(kbdIndex), plntCTL)
                 ' Only these three types get an editor; for any other type ObjectCtl stays empty.
