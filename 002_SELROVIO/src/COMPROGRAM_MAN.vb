@@ -53,10 +53,8 @@ Public Class COMPROGRAM_MAN
 
         Next
         If check Then
-            Dim h As Boolean = HasKeyboard(master)
-            If h = True Then
-                Dim l As Boolean = CheckLoop(master)
-                If l Then
+            If HasKeyboard(master) Then
+                If CheckLoop(master) Then
                     Me.progrSTATBAR.Maximum = 4 + master.tastiere.Count
 
                 Else
@@ -94,8 +92,7 @@ Public Class COMPROGRAM_MAN
     End Function
     Public Function HasKeyboard(imp As plant.tPLANT) As Boolean
         Dim ok As Boolean = False
-        Dim lista As List(Of KeyboardModule.Keyboard) = imp.tastiere
-        If lista.Count > 0 Then
+        If imp.tastiere.Count > 0 Then
             ok = True
         End If
         Return ok
@@ -161,9 +158,7 @@ Public Class COMPROGRAM_MAN
 
         For Each el In checklist
             fileName = String.Format(filePath + "{0}{1}{2}", "\bin\", el, ".bin")
-            Dim curFileExists As Boolean = IO.File.Exists(fileName)
-
-            all = all And curFileExists
+            all = all And IO.File.Exists(fileName)
 
         Next
 
@@ -224,14 +219,12 @@ Public Class COMPROGRAM_MAN
     Private Function program() As String
 
         '###### VERIFICA CHE TUTTI I FILES ESISTANO
-        Dim ret As String
         ' This is also the send order. Every file is checked before anything is sent, so a missing
         ' file stops programming before the device is written.
         Dim fileslist As String() = {"tabSRC", "tabPE", "tabSLOTS", "tabSLU", "tabKBD", "tabADDR", "tabDAB"}
 
         If check_files(fileslist) = False Then
-            ret = GetMess(235)
-            Return ret
+            Return GetMess(235)
         End If
 
         '###### INVIO FILES TAB COMPILATE

@@ -170,8 +170,7 @@ Partial Public Class Compiler
 
     Public Function HasKeyboard() As Boolean
         Dim hasKBD As Boolean = False
-        Dim kbdList = master_plant.tastiere
-        If kbdList.Count > 0 Then
+        If master_plant.tastiere.Count > 0 Then
             hasKBD = True
         End If
         Return hasKBD
@@ -1825,11 +1824,7 @@ Partial Public Class Compiler
 
         'Lista degli indirizzi per ogni impianto
 
-        Dim pADDR(lenPE - 1) As Byte
-
-        pADDR = convADDR(stringADDR, nome_gruppo)
-
-        Return pADDR
+        Return convADDR(stringADDR, nome_gruppo)
 
     End Function
 
@@ -2122,7 +2117,6 @@ Partial Public Class Compiler
     ''' bytes would not fit and Array.Copy would throw.
     ''' </summary>
     Public Function convAUDIOINFO(ByVal myAI As audioInfo, ByVal infomaster As Boolean) As Byte()
-        Dim pai As Byte()
         Dim cai_pack(lenAUDIOINFO - 1) As Byte
 
         Dim [ctype] As Byte = convTYPE(myAI.type, infomaster)
@@ -2133,9 +2127,7 @@ Partial Public Class Compiler
         PackBytes(cai_pack, xRFUx(), idx)
         PackBytes(cai_pack, infoM, idx)
 
-        pai = cai_pack
-
-        Return pai
+        Return cai_pack
 
     End Function
 
@@ -2232,8 +2224,7 @@ Partial Public Class Compiler
     End Function
 
     Public Function membri_gruppo_selezionato(ByVal gruppo As tGRP) As List(Of String)
-        Dim members As List(Of String) = gruppo.members
-        Return members
+        Return gruppo.members
 
     End Function
 

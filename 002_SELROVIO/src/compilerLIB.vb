@@ -298,8 +298,7 @@ Module compilerLIB
             slusel = "F"
         End If
         ' The joined hex text must stay within 255 for the Byte conversion to succeed.
-        Dim zacBusId As Byte = Val("&H" + slusel + delvendel)
-        Return zacBusId
+        Return Val("&H" + slusel + delvendel)
     End Function
 
 End Module
