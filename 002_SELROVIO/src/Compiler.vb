@@ -1845,7 +1845,7 @@ Partial Public Class Compiler
         ' number, 5 options, 6-7 PE index, 8-9 ADDR index, 10-11 external id. Only 12 of the 16
         ' bytes are filled, so 12-15 stay zero. Each index array must be 2 bytes long to keep this
         ' layout.
-        Dim bEV(15) As Byte
+        Dim bEV(lenSRC - 1) As Byte
 
         Dim idx As Integer = 0
 
@@ -1873,8 +1873,8 @@ Partial Public Class Compiler
         'Verrà messo solo sullo slave il tasto e la destinazione che sarà comune, l'indirizzamento dipende dal nome del mix.
 
         'FILLS
-        Dim myADDR(15) As Byte
-        Dim pNAME(9) As Byte
+        Dim myADDR(lenADDR - 1) As Byte
+        Dim pNAME(lenNAME - 1) As Byte
         Dim pADDR(lenPE - 1) As Byte
         Dim vettore_bit(127) As Char
         Dim n_bus As Byte = 0
@@ -1987,7 +1987,7 @@ Partial Public Class Compiler
 
         Dim encoding As New Text.ASCIIEncoding
 
-        Return encoding.GetBytes(myNAME.PadRight(10, " "c), 0, 10)
+        Return encoding.GetBytes(myNAME.PadRight(lenNAME, " "c), 0, lenNAME)
 
     End Function
 

@@ -202,7 +202,7 @@ Module compilerLIB
     Public Function setDT_ID(ByVal bADDR As Byte()) As Byte()
         ' An all-zero 16-byte address is never stored and maps to {&HFF, &HFF}. bADDR must hold at
         ' least 16 bytes.
-        If isZero(bADDR, 0, 15) Then Return {&HFF, &HFF}
+        If isZero(bADDR, 0, lenADDR - 1) Then Return {&HFF, &HFF}
         Dim EX As Boolean
 
         Dim DT_ID As Byte()
@@ -237,7 +237,7 @@ Module compilerLIB
     ''' Same as setDT_ID but on the list passed in, so each list numbers its addresses on its own.
     ''' </summary>
     Public Function set_pos_indirizzo(bADDR() As Byte, ByRef lista_indirizzi As List(Of Byte())) As Byte()
-        If isZero(bADDR, 0, 15) Then Return {&HFF, &HFF}
+        If isZero(bADDR, 0, lenADDR - 1) Then Return {&HFF, &HFF}
         Dim EX As Boolean
 
         Dim DT_ID As Byte()
