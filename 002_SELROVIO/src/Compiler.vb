@@ -252,7 +252,7 @@ Partial Public Class Compiler
         Dim buff_empty As Byte() = New Byte(1) {}
         Dim buff_space As Byte() = New Byte(1) {255, 255}
 
-        Dim indice_ADDR As Short = 0
+        Dim swap As Short = 0
 
         For i = 0 To lista_impianti.Count - 1
             'recupero l'impianto
@@ -348,9 +348,9 @@ Partial Public Class Compiler
                     For j = 0 To indici_da_cancellare_pe.Count - 1
                         For z = j + 1 To indici_da_cancellare_pe.Count - 1
                             If indici_da_cancellare_pe(j) < indici_da_cancellare_pe(z) Then
-                                indice_ADDR = indici_da_cancellare_pe(j)
+                                swap = indici_da_cancellare_pe(j)
                                 indici_da_cancellare_pe(j) = indici_da_cancellare_pe(z)
-                                indici_da_cancellare_pe(z) = indice_ADDR
+                                indici_da_cancellare_pe(z) = swap
                             End If
                         Next
                     Next
@@ -360,9 +360,9 @@ Partial Public Class Compiler
                     For j = 0 To indici_da_cancellare_addr.Count - 1
                         For z = j + 1 To indici_da_cancellare_addr.Count - 1
                             If indici_da_cancellare_addr(j) < indici_da_cancellare_addr(z) Then
-                                indice_ADDR = indici_da_cancellare_addr(j)
+                                swap = indici_da_cancellare_addr(j)
                                 indici_da_cancellare_addr(j) = indici_da_cancellare_addr(z)
-                                indici_da_cancellare_addr(z) = indice_ADDR
+                                indici_da_cancellare_addr(z) = swap
                             End If
                         Next
                     Next
@@ -372,9 +372,9 @@ Partial Public Class Compiler
                     For j = 0 To indici_da_cancellare_src.Count - 1
                         For z = j + 1 To indici_da_cancellare_src.Count - 1
                             If indici_da_cancellare_src(j) < indici_da_cancellare_src(z) Then
-                                indice_ADDR = indici_da_cancellare_src(j)
+                                swap = indici_da_cancellare_src(j)
                                 indici_da_cancellare_src(j) = indici_da_cancellare_src(z)
-                                indici_da_cancellare_src(z) = indice_ADDR
+                                indici_da_cancellare_src(z) = swap
                             End If
                         Next
                     Next
@@ -384,9 +384,9 @@ Partial Public Class Compiler
                     For j = 0 To indici_da_cancellare_dab.Count - 1
                         For z = j + 1 To indici_da_cancellare_dab.Count - 1
                             If indici_da_cancellare_dab(j) < indici_da_cancellare_dab(z) Then
-                                indice_ADDR = indici_da_cancellare_dab(j)
+                                swap = indici_da_cancellare_dab(j)
                                 indici_da_cancellare_dab(j) = indici_da_cancellare_dab(z)
-                                indici_da_cancellare_dab(z) = indice_ADDR
+                                indici_da_cancellare_dab(z) = swap
                             End If
                         Next
                     Next
