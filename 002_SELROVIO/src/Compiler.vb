@@ -2,17 +2,12 @@ Imports SELROVIO_LIB
 Imports SELROVIO_LIB.header
 Imports SELROVIO_LIB.Funzioni
 Imports SELROVIO_LIB.Types
-Imports SELROVIO_LIB.prj
 Imports SELROVIO_LIB.plant
 Imports SELROVIO_LIB.zac
-Imports SELROVIO_LIB.USB_IO
 Imports System.Xml
 Imports System.IO
 Imports System.Text
-Imports SELROVIO_LIB.FileTXT
-Imports SELROVIO_LIB.kbd
 Imports SELROVIO_LIB.grp
-Imports SELROVIO_LIB.slu
 Imports SELROVIO_LIB.exec_pack
 Imports System.Windows.Forms
 Partial Public Class Compiler
@@ -175,8 +170,7 @@ Partial Public Class Compiler
 
     Public Function HasKeyboard() As Boolean
         Dim hasKBD As Boolean = False
-        Dim kbdList = master_plant.tastiere
-        If kbdList.Count > 0 Then
+        If master_plant.tastiere.Count > 0 Then
             hasKBD = True
         End If
         Return hasKBD
@@ -241,7 +235,6 @@ Partial Public Class Compiler
 
         Dim ext_id As Byte() = New Byte(1) {}
         Dim ps_id As Byte() = New Byte(1) {}
-        Dim pe_id As Byte() = New Byte(1) {}
         Dim addr_id As Byte() = New Byte(1) {}
 
         Dim seq_ext As Short = 0
@@ -259,7 +252,7 @@ Partial Public Class Compiler
         Dim buff_empty As Byte() = New Byte(1) {}
         Dim buff_space As Byte() = New Byte(1) {255, 255}
 
-        Dim indice_ADDR As Short = 0
+        Dim swap As Short = 0
 
         For i = 0 To lista_impianti.Count - 1
             'recupero l'impianto
@@ -304,9 +297,9 @@ Partial Public Class Compiler
                         Continue For
                     End If
 
-                    pe_id(0) = row_src(8)
-                    pe_id(1) = row_src(9)
-                    seq_addr = BitConverter.ToInt16(pe_id, 0)
+                    addr_id(0) = row_src(8)
+                    addr_id(1) = row_src(9)
+                    seq_addr = BitConverter.ToInt16(addr_id, 0)
                     ' ADDR rows can be shared by several events, so each index is listed only
                     ' once.
                     If Not indici_da_cancellare_addr.Contains(seq_addr) Then
@@ -333,9 +326,9 @@ Partial Public Class Compiler
                         Continue For
                     End If
 
-                    pe_id(0) = row_dab(2)
-                    pe_id(1) = row_dab(3)
-                    seq_addr = BitConverter.ToInt16(pe_id, 0)
+                    addr_id(0) = row_dab(2)
+                    addr_id(1) = row_dab(3)
+                    seq_addr = BitConverter.ToInt16(addr_id, 0)
                     If Not indici_da_cancellare_addr.Contains(seq_addr) Then
                         indici_da_cancellare_addr.Add(seq_addr)
                     End If
@@ -355,9 +348,9 @@ Partial Public Class Compiler
                     For j = 0 To indici_da_cancellare_pe.Count - 1
                         For z = j + 1 To indici_da_cancellare_pe.Count - 1
                             If indici_da_cancellare_pe(j) < indici_da_cancellare_pe(z) Then
-                                indice_ADDR = indici_da_cancellare_pe(j)
+                                swap = indici_da_cancellare_pe(j)
                                 indici_da_cancellare_pe(j) = indici_da_cancellare_pe(z)
-                                indici_da_cancellare_pe(z) = indice_ADDR
+                                indici_da_cancellare_pe(z) = swap
                             End If
                         Next
                     Next
@@ -367,9 +360,9 @@ Partial Public Class Compiler
                     For j = 0 To indici_da_cancellare_addr.Count - 1
                         For z = j + 1 To indici_da_cancellare_addr.Count - 1
                             If indici_da_cancellare_addr(j) < indici_da_cancellare_addr(z) Then
-                                indice_ADDR = indici_da_cancellare_addr(j)
+                                swap = indici_da_cancellare_addr(j)
                                 indici_da_cancellare_addr(j) = indici_da_cancellare_addr(z)
-                                indici_da_cancellare_addr(z) = indice_ADDR
+                                indici_da_cancellare_addr(z) = swap
                             End If
                         Next
                     Next
@@ -379,9 +372,9 @@ Partial Public Class Compiler
                     For j = 0 To indici_da_cancellare_src.Count - 1
                         For z = j + 1 To indici_da_cancellare_src.Count - 1
                             If indici_da_cancellare_src(j) < indici_da_cancellare_src(z) Then
-                                indice_ADDR = indici_da_cancellare_src(j)
+                                swap = indici_da_cancellare_src(j)
                                 indici_da_cancellare_src(j) = indici_da_cancellare_src(z)
-                                indici_da_cancellare_src(z) = indice_ADDR
+                                indici_da_cancellare_src(z) = swap
                             End If
                         Next
                     Next
@@ -391,9 +384,9 @@ Partial Public Class Compiler
                     For j = 0 To indici_da_cancellare_dab.Count - 1
                         For z = j + 1 To indici_da_cancellare_dab.Count - 1
                             If indici_da_cancellare_dab(j) < indici_da_cancellare_dab(z) Then
-                                indice_ADDR = indici_da_cancellare_dab(j)
+                                swap = indici_da_cancellare_dab(j)
                                 indici_da_cancellare_dab(j) = indici_da_cancellare_dab(z)
-                                indici_da_cancellare_dab(z) = indice_ADDR
+                                indici_da_cancellare_dab(z) = swap
                             End If
                         Next
                     Next
@@ -488,7 +481,6 @@ Partial Public Class Compiler
 
         Dim slu_master = master_plant.get_slu()
         Dim kbdList = master_plant.tastiere
-        Dim isMaster As Boolean = False
         Dim hasKBD As Boolean = False
         Dim hasGPI As Boolean = False
 
@@ -702,7 +694,6 @@ Partial Public Class Compiler
         Dim list_slave As New List(Of String)
 
         Dim find As Boolean = False
-        Dim found_origin_id As Boolean = False
 
         'cerco il master
         For i = 0 To lista_impianti.Count - 1
@@ -863,7 +854,7 @@ Partial Public Class Compiler
                 Dim cancella_addr As Boolean = False
                 Dim seq_addr As Short = 0
                 ' DAB rows that use the ADDR row keep it as well.
-                Dim pe_counter As Integer = lista_impianti(i).file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = seq_org_addr).Count
+                Dim addr_users As Integer = lista_impianti(i).file_dab.Where(Function(r) BitConverter.ToInt16(r, 2) = seq_org_addr).Count
 
                 ' Each event owns its PE row, since the write paths always append one, so the row
                 ' is removed without checking for other users.
@@ -884,11 +875,11 @@ Partial Public Class Compiler
                         ' removal.
                         If seq_addr = seq_org_addr Then
                             'stesso ADDR di prima -> CONTO e non CANCELLO
-                            pe_counter += 1
+                            addr_users += 1
                         End If
                     Next
 
-                    If pe_counter = 0 Then
+                    If addr_users = 0 Then
 
                         'cancello un addr
                         If Not seq_org_addr < 0 Then
@@ -903,7 +894,7 @@ Partial Public Class Compiler
                     End If
                 Else 'sono alla fine dei miei eventi di ricarico, cancello lo stesso gli addr
                     'cancello un addr
-                    If Not seq_org_addr < 0 And pe_counter = 0 Then
+                    If Not seq_org_addr < 0 And addr_users = 0 Then
                         addr_files.RemoveAt(seq_org_addr)
                         cancella_addr = True
                         lista_impianti(i).set_file_addr(addr_files)
@@ -1121,7 +1112,6 @@ Partial Public Class Compiler
         Dim btemp As XmlDocument = ProjMan.open_raw_project(path_impianto)
 
 
-        Dim mem_stream_master As New System.IO.MemoryStream
         Dim current_file As New XmlDocument
         current_file.XmlResolver = Nothing
         Dim writer_master As New XmlTextWriter("C:/evtemp/gpi.xml", System.Text.Encoding.ASCII)
@@ -1359,8 +1349,6 @@ Partial Public Class Compiler
 
             'ripristino l'indirizzamento
 
-            Dim bFound As Boolean = False
-            Dim foundID As Integer = 0
             Dim seq As Short = 0
             Dim seq_pe As Byte() = New Byte(1) {}
 
@@ -1370,7 +1358,6 @@ Partial Public Class Compiler
             Dim seq_ext As Byte() = New Byte(1) {}
             Dim opzioni As Byte
 
-            Dim indexFind As Integer = 0
 
             'pe su slave
             Dim pe_slave As Byte()
@@ -1527,7 +1514,7 @@ Partial Public Class Compiler
             Dim seq_pe_buff As Byte() = New Byte(1) {}
             Dim seq_addr_buff As Byte() = New Byte(1) {}
             Dim seq_evt_buff As Byte() = New Byte(1) {}
-            Dim found_pe_id, found_addr_id, found_evt_id As Integer
+            Dim found_pe_id, found_addr_id As Integer
 
             For i = 0 To src_files.Count - 1
                 packed = src_files.Item(i)
@@ -1716,7 +1703,7 @@ Partial Public Class Compiler
             Dim seq_pe_buff As Byte() = New Byte(1) {}
             Dim seq_addr_buff As Byte() = New Byte(1) {}
             Dim seq_evt_buff As Byte() = New Byte(1) {}
-            Dim found_pe_id, found_addr_id, found_evt_id As Integer
+            Dim found_pe_id, found_addr_id As Integer
 
             For i = 0 To src_files.Count - 1
                 packed = src_files.Item(i)
@@ -1772,7 +1759,6 @@ Partial Public Class Compiler
                 pe_slave = compilePE(Key.exPACK, impianto_selezionato.ismaster)
 
                 'addr su slave
-                Dim addr_slave As Byte()
                 'scrivo lindice del punto i pe corrente dentro il binario del pe su slave
                 seq = pe_files.Count
                 Dim bFind As Boolean = False
@@ -1838,11 +1824,7 @@ Partial Public Class Compiler
 
         'Lista degli indirizzi per ogni impianto
 
-        Dim pADDR(lenPE - 1) As Byte
-
-        pADDR = convADDR(stringADDR, nome_gruppo)
-
-        Return pADDR
+        Return convADDR(stringADDR, nome_gruppo)
 
     End Function
 
@@ -1863,7 +1845,7 @@ Partial Public Class Compiler
         ' number, 5 options, 6-7 PE index, 8-9 ADDR index, 10-11 external id. Only 12 of the 16
         ' bytes are filled, so 12-15 stay zero. Each index array must be 2 bytes long to keep this
         ' layout.
-        Dim bEV(15) As Byte
+        Dim bEV(lenSRC - 1) As Byte
 
         Dim idx As Integer = 0
 
@@ -1891,13 +1873,12 @@ Partial Public Class Compiler
         'Verrà messo solo sullo slave il tasto e la destinazione che sarà comune, l'indirizzamento dipende dal nome del mix.
 
         'FILLS
-        Dim myADDR(15) As Byte
-        Dim pNAME(9) As Byte
+        Dim myADDR(lenADDR - 1) As Byte
+        Dim pNAME(lenNAME - 1) As Byte
         Dim pADDR(lenPE - 1) As Byte
         Dim vettore_bit(127) As Char
         Dim n_bus As Byte = 0
         Dim n_slot As Byte = 0
-        Dim sommatore_slot As Byte = 0
         Dim liberoindice As Byte
         Dim isDialer As Boolean = False
 
@@ -2006,7 +1987,7 @@ Partial Public Class Compiler
 
         Dim encoding As New Text.ASCIIEncoding
 
-        Return encoding.GetBytes(CStr(myNAME).PadRight(10, " "c), 0, 10)
+        Return encoding.GetBytes(myNAME.PadRight(lenNAME, " "c), 0, lenNAME)
 
     End Function
 
@@ -2136,7 +2117,6 @@ Partial Public Class Compiler
     ''' bytes would not fit and Array.Copy would throw.
     ''' </summary>
     Public Function convAUDIOINFO(ByVal myAI As audioInfo, ByVal infomaster As Boolean) As Byte()
-        Dim pai As Byte()
         Dim cai_pack(lenAUDIOINFO - 1) As Byte
 
         Dim [ctype] As Byte = convTYPE(myAI.type, infomaster)
@@ -2147,9 +2127,7 @@ Partial Public Class Compiler
         PackBytes(cai_pack, xRFUx(), idx)
         PackBytes(cai_pack, infoM, idx)
 
-        pai = cai_pack
-
-        Return pai
+        Return cai_pack
 
     End Function
 
@@ -2202,7 +2180,7 @@ Partial Public Class Compiler
     Public Function convPE_TYPE(ByVal myTYPE As PackType) As Byte
         Select Case myTYPE
             Case PackType.SOUND_PACKET
-                Return 1
+                Return EP_TYPE_SOUNDPACK
             Case Else
                 Return ERR
         End Select
@@ -2246,8 +2224,7 @@ Partial Public Class Compiler
     End Function
 
     Public Function membri_gruppo_selezionato(ByVal gruppo As tGRP) As List(Of String)
-        Dim members As List(Of String) = gruppo.members
-        Return members
+        Return gruppo.members
 
     End Function
 
