@@ -1,4 +1,3 @@
-Imports SELROVIO_LIB.sel
 Imports SELROVIO_LIB.plant
 Imports System.Windows.Forms.ListBox
 Imports SELROVIO_LIB
