@@ -62,9 +62,9 @@ Public Class K6CFG_CTL
             With treNode
                 .Name = (i + 1).ToString()
                 Select Case meKBD.keys(i).type
-                    Case 0
+                    Case SELROVIO_LIB.header.KeyType.NONE
                         .Text = SELROVIO_LIB.Funzioni.GetMess(212) 'not configured
-                    Case 5
+                    Case SELROVIO_LIB.header.KeyType.ALL_KEY
                         .Text = (i + 1).ToString() + " - " + meKBD.keys(i).exPACK.name + " - ALL"
                         .Nodes.AddRange(get_tree(Me.meKBD.keys(i).exPACK.payload))
                     Case Else
@@ -189,9 +189,9 @@ Public Class K6CFG_CTL
     Public Function keyCONFIG(ByVal i As Integer) As System.Windows.Forms.DialogResult
         Dim tmp_key As SELROVIO_LIB.KeyboardModule.tKey 'appoggio per configurazione tasto
         tmp_key = meKBD.keys(i)
-        ' Type 0 keys can be set up only on a master plant. Otherwise the user gets a warning and
+        ' NONE keys can be set up only on a master plant. Otherwise the user gets a warning and
         ' Cancel is returned.
-        If tmp_key.type = 0 Then 'chiamata master
+        If tmp_key.type = SELROVIO_LIB.header.KeyType.NONE Then 'chiamata master
             If impianto.ismaster Then
                 tmp_key.exPACK.init_pack(SELROVIO_LIB.header.PackType.SOUND_PACKET, False)
                 Dim cfg As New KEY_CONFIG(tmp_key, True, impianto)
@@ -217,7 +217,7 @@ Public Class K6CFG_CTL
                 MessageBox.Show(SELROVIO_LIB.Funzioni.GetMess(403), SELROVIO_LIB.Funzioni.GetMess(402), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return DialogResult.Cancel
             End If
-        ElseIf tmp_key.type = 7 Or tmp_key.type = 8 Or tmp_key.type = 2 Then
+        ElseIf tmp_key.type = SELROVIO_LIB.header.KeyType.ETH_KEY Or tmp_key.type = SELROVIO_LIB.header.KeyType.CMD_KEY Or tmp_key.type = SELROVIO_LIB.header.KeyType.ALARM_KEY Then
             Dim cfg As New KEY_CONFIG(tmp_key, True, impianto)
             cfg.ShowDialog() 'visualizza finestra di configurazione
             Dim dresult As System.Windows.Forms.DialogResult = cfg.DialogResult
@@ -258,8 +258,8 @@ Public Class K6CFG_CTL
 
         Dim i = tasto_premuto
         Dim keyTMP As SELROVIO_LIB.KeyboardModule.tKey = meKBD.keys(i)
-        ' Only type 7 keys can have their configuration removed from this menu.
-        If Not keyTMP.type = 7 Then
+        ' Only ETH_KEY keys can have their configuration removed from this menu.
+        If Not keyTMP.type = SELROVIO_LIB.header.KeyType.ETH_KEY Then
             MsgBox(SELROVIO_LIB.Funzioni.GetMess(395), MsgBoxStyle.Exclamation) 'can not erase configuration
         Else
             Dim msgResult As MsgBoxResult = MsgBox(SELROVIO_LIB.Funzioni.GetMess(108), MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel Or MsgBoxStyle.Question) 'erase configuration?

@@ -262,11 +262,11 @@ Public Class KEY_CONFIG
         AUDIO_1.Items.Add(Funzioni.GetMess(211))
         Select Case a0TYPE
             Case header.AudioType.WAVE_FILE
-                AUDIO_1.Items.Add(Funzioni.convert_audio_names_type(3))
-                AUDIO_1.Items.Add(Funzioni.convert_audio_names_type(4))
+                AUDIO_1.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.WAVE_FILE))
+                AUDIO_1.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.MIC))
                 AUDIO_1.Enabled = True
             Case header.AudioType.MIC
-                AUDIO_1.Items.Add(Funzioni.convert_audio_names_type(3))
+                AUDIO_1.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.WAVE_FILE))
                 AUDIO_1.Enabled = True
             Case header.AudioType.CONFIRM, header.AudioType.TEMPORIZED_LIST, header.AudioType.PRESET_PA, header.AudioType.ETH, header.AudioType.MSG_ZAC_0
                 AUDIO_1.Enabled = False
@@ -402,11 +402,11 @@ Public Class KEY_CONFIG
         AUDIO_2.Items.Add(Funzioni.GetMess(211))
         Select Case a1TYPE
             Case header.AudioType.WAVE_FILE
-                AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(3))
-                ' Entry 4 is left out when the first slot is the microphone.
-                If Not (Funzioni.convert_audio_type_names(AUDIO_0.SelectedItem.ToString) = header.AudioType.MIC) Then AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(4))
+                AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.WAVE_FILE))
+                ' The microphone entry is left out when the first slot is the microphone.
+                If Not (Funzioni.convert_audio_type_names(AUDIO_0.SelectedItem.ToString) = header.AudioType.MIC) Then AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.MIC))
             Case header.AudioType.MIC
-                AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(3))
+                AUDIO_2.Items.Add(Funzioni.convert_audio_names_type(header.AudioType.WAVE_FILE))
             Case header.AudioType.ETH, header.AudioType.PRESET_PA
         End Select
         AUDIO_2.SelectedIndex = 0
