@@ -21,7 +21,7 @@ Public Class DIAL_CFG
     '
     Public Sub update_sel_id_cmb()
         SEL_ID_CMB.Items.Clear()
-        For i = 1 To 999
+        For i = 1 To header.MAXIMUM_DAB_ENTRIES
             ' The entry's own id is added even when it is not in valid_dab_id, so its current
             ' number stays selectable.
             If ProjMan.get_valid_dab_id().Contains(i) Or i = meENTRY.get_id() Then

@@ -107,7 +107,7 @@ Public Class K1CFG_CTL
         ' Offers addresses 1 to 54, minus those used by other keyboards. The station's own id
         ' stays in the list so it can be kept. Every id must be numeric text because CInt is
         ' applied.
-        For i = 1 To 54
+        For i = 1 To header.MAXIMUM_KEYBOARD_BUS
             idEsistente = False
             For j = 0 To lista.Count - 1
                 If CInt(lista(j).get_id()) = i And CInt(lista(j).get_id()) <> CInt(identificativo) Then

@@ -104,7 +104,7 @@ Public Class K6CFG_CTL
 
         Me.KBD_BUS_ID.Items.Clear()
         Dim exist As Boolean
-        For i As Integer = 1 To 54
+        For i As Integer = 1 To SELROVIO_LIB.header.MAXIMUM_KEYBOARD_BUS
             exist = False
             For j As Integer = 0 To kbds.Count - 1
                 If CInt(kbds(j).get_id()) = i And CInt(kbds(j).get_id()) <> CInt(identificativo) Then

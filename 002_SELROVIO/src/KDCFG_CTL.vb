@@ -107,7 +107,7 @@ Partial Public Class KDCFG_CTL
         Dim usato As Boolean
         ' Offers bus IDs 1 to 54 except those used by other keyboards; this keyboard's own ID
         ' stays in the list so it can be kept.
-        For ID = 1 To (54)
+        For ID = 1 To MAXIMUM_KEYBOARD_BUS
             usato = False
             For index = 0 To kkk.Count - 1
                 ' CInt throws if any stored id is not numeric.
