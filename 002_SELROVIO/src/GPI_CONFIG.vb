@@ -288,8 +288,8 @@ Public Class GPI_CONFIG
 
     Private Sub AUDIO_1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles AUDIO_1.SelectedIndexChanged
         If CType(sender, ListBox).SelectedIndex < 0 Then Exit Sub
-        Dim a0typ = convert_audio_type_names(AUDIO_1.SelectedItem.ToString)
-        setupAUDIO2(CStr(a0typ))
+        Dim a1typ = convert_audio_type_names(AUDIO_1.SelectedItem.ToString)
+        setupAUDIO2(CStr(a1typ))
         setAudioPak(meGPI.exPack.payload.seq, 2)
     End Sub
 

@@ -28,11 +28,11 @@ Public Class K1CFG_CTL
         'Initialize equalizer control
         Dim volNum As SByte
         Dim bassNum As SByte
-        Dim tredNum As SByte
         Dim midNum As SByte
-        ' Outputs come back as volume, bass, treble, mid, the order cfgEQ expects.
-        cfgKBD.GetEqualizerMeanValues(volNum, bassNum, tredNum, midNum)
-        EQ_VOL_PAN.cfgEQ(volNum, bassNum, tredNum, midNum, "")
+        Dim trebNum As SByte
+        ' Outputs come back as volume, bass, mid, treble, the order cfgEQ expects.
+        cfgKBD.GetEqualizerMeanValues(volNum, bassNum, midNum, trebNum)
+        EQ_VOL_PAN.cfgEQ(volNum, bassNum, midNum, trebNum, "")
 
         'Link the current kbd to the UI
         meKBD = cfgKBD
