@@ -85,33 +85,33 @@ Partial Public Class KDCFG_CTL
     ''' AUDIO_NULL.
     ''' </summary>
     Function get_tree(snd As exec_pack.soundPak) As TreeNode()
-        Dim sss(2) As TreeNode
+        Dim audio(2) As TreeNode
         For n = 0 To 2
             Dim x As exec_pack.audioInfo = snd.seq(n)
             If x.type = AudioType.NONE Then
                 ' Trims to the sounds before the null one: a null at slot 2 leaves 2 nodes, a null
                 ' at slot 0 gives an empty array.
-                ReDim Preserve sss(n - 1)
+                ReDim Preserve audio(n - 1)
                 Exit For
             End If
-            sss(n) = New TreeNode(Funzioni.convert_audio_names_type(x.type))
+            audio(n) = New TreeNode(Funzioni.convert_audio_names_type(x.type))
         Next
-        Return sss
+        Return audio
     End Function
     Sub update_valid_addresses(identificativo As String)
 
         'ّ rileva gli identificativi n uso
         ' ه popola la comboBox affinché l'utente possa scegliere un identificativo non in uso
-        Dim kkk As List(Of KeyboardModule.Keyboard) = impianto.tastiere
+        Dim kbds As List(Of KeyboardModule.Keyboard) = impianto.tastiere
         KBD_BUS_ID.Items.Clear()
         Dim usato As Boolean
         ' Offers bus IDs 1 to 54 except those used by other keyboards; this keyboard's own ID
         ' stays in the list so it can be kept.
         For ID = 1 To MAXIMUM_KEYBOARD_BUS
             usato = False
-            For index = 0 To kkk.Count - 1
+            For index = 0 To kbds.Count - 1
                 ' CInt throws if any stored id is not numeric.
-                If CInt(kkk(index).get_id()) = ID And CInt(kkk(index).get_id()) <> CInt(identificativo) Then
+                If CInt(kbds(index).get_id()) = ID And CInt(kbds(index).get_id()) <> CInt(identificativo) Then
                     usato = True
                 End If
             Next
@@ -154,8 +154,8 @@ Partial Public Class KDCFG_CTL
         Dim cmd As String = CType(sender, Button).Name
         ' The key number is read from the button name after the second underscore: "K_BUT_2" gives
         ' 2, key index 1, so renaming the buttons breaks this.
-        Dim dm As Integer = cmd.Split("_")(2)
-        edit_key(dm - 1)
+        Dim num As Integer = cmd.Split("_")(2)
+        edit_key(num - 1)
         EnableEqualizer()
     End Sub
     Sub edit_key(i As Integer)
@@ -212,10 +212,10 @@ Partial Public Class KDCFG_CTL
 
     Private Sub show_dropdown(sender As Object, e As MouseEventArgs) Handles K_BUT_1.MouseDown, K_BUT_2.MouseDown, K_BUT_3.MouseDown
         If e.Button = MouseButtons.Right Then
-            Dim dm As String = CType(sender, Button).Name
+            Dim nome As String = CType(sender, Button).Name
             ' Stored for kmnuDelKey_Click, which cannot otherwise tell which button opened the
             ' menu.
-            tasto_premuto = CInt(dm.Split("_")(2)) - 1
+            tasto_premuto = CInt(nome.Split("_")(2)) - 1
             kMNU.Tag = "MENU" & sender.name.ToString.ToCharArray.Last
             kMNU.Show(MousePosition)
         End If
