@@ -100,8 +100,8 @@ Partial Public Class KDCFG_CTL
     End Function
     Sub update_valid_addresses(identificativo As String)
 
-        'ّ rileva gli identificativi n uso
-        ' ه popola la comboBox affinché l'utente possa scegliere un identificativo non in uso
+        ' rileva gli identificativi in uso
+        ' popola la comboBox affinché l'utente possa scegliere un identificativo non in uso
         Dim kbds As List(Of KeyboardModule.Keyboard) = impianto.tastiere
         KBD_BUS_ID.Items.Clear()
         Dim usato As Boolean
@@ -128,9 +128,9 @@ Partial Public Class KDCFG_CTL
     End Sub
 
     Private Sub save_state(sender As Object, e As EventArgs) Handles KBD_OK_BUT.Click
-        ' ّ salva lo stato dei controlli in memoria
-        ' ه aggiorna impianto in memoria
-        ' ُ aggiorna lo stato del project manager
+        ' salva lo stato dei controlli in memoria
+        ' aggiorna impianto in memoria
+        ' aggiorna lo stato del project manager
         If KBD_BUS_0.Checked Then
             meKBD.set_bus("0")
         End If
