@@ -20,7 +20,7 @@ Public Class PLANT_PAN
         myPlant = plantCFG
         colore_originale = Me.BackColor
         PLANT_NAME.Text = myPlant.plant_name
-        PLANT_LOOP_ID.Text = "Loop ID: " & CType(myPlant.get_slu_id(), String)
+        PLANT_LOOP_ID.Text = "Loop ID: " & myPlant.get_slu_id()
         ' Widens the panel when a long plant name makes the label wider than the default size.
         Me.Width = Math.Max(Me.Width, PLANT_NAME.Width)
         PlantMod.Text = GetMess(106)
@@ -72,7 +72,7 @@ Public Class PLANT_PAN
             ' Both positions are held, and the same offset is subtracted while dragging, so the
             ' panel keeps the point that was grabbed under the cursor. Mouse (300,200) and panel
             ' (50,40) give an offset of (250,160).
-            mouseOFFSET = CType(MousePosition - Me.Location, Point) 'Calcola e memorizza l'offset tra il posto dove si è cliccato (mousePosition) e l'angolo in alto a sinistra del Panel
+            mouseOFFSET = MousePosition - Me.Location 'Calcola e memorizza l'offset tra il posto dove si è cliccato (mousePosition) e l'angolo in alto a sinistra del Panel
         End If
     End Sub
 
