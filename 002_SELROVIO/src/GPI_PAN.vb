@@ -154,8 +154,6 @@ Public Class GPI_PAN
             GPI_CFG = meGPI1
         End If
 
-        Dim CtrlNAMES() As String = {"TRIG", "MODE", "BRW"}
-
         Dim CtrlNAME As String = ""
 
         'eventuale checkbox gpio

@@ -245,7 +245,6 @@ Partial Public Class KDCFG_CTL
     End Sub
 
     Private Sub AB_SHOW_BUT_Click(sender As Object, e As EventArgs) Handles AB_SHOW_BUT.Click
-        Dim exP As KeyboardModule.tKey = meKBD.keys(4)
         Dim dialSel As New DIAL_SEL(True, Me.impianto)
         dialSel.ShowDialog()
         dialSel.Dispose()

@@ -76,10 +76,8 @@ Public Class WAV_CONFIG
         OK_BUT.Enabled = WAV_LIST.SelectedIndex >= 0
         selaudioLen = 0
         If WAV_LIST.SelectedIndex >= 0 Then
-            Dim tmplen = meRepo.FileTABLE2(WAV_LIST.Items(WAV_LIST.SelectedIndex))
-
             ' Integer.Parse throws on a non-numeric table entry.
-            selaudioLen = Integer.Parse(tmplen)
+            selaudioLen = Integer.Parse(meRepo.FileTABLE2(WAV_LIST.Items(WAV_LIST.SelectedIndex)))
 
         End If
         ' A length of zero, from no selection or a stored zero, becomes 1.
