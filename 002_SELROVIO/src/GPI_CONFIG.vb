@@ -183,7 +183,7 @@ Public Class GPI_CONFIG
         End If
     End Sub
 
-    Private Sub KBD_CANC_BUT_Click(sender As Object, e As EventArgs) Handles KEY_CANC_BUT.Click
+    Private Sub KEY_CANC_BUT_Click(sender As Object, e As EventArgs) Handles KEY_CANC_BUT.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
@@ -408,7 +408,7 @@ Public Class GPI_CONFIG
 
     End Function
 
-    Private Sub KEY_CONFIG_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub GPI_CONFIG_Load(sender As Object, e As EventArgs) Handles MyBase.Load
     End Sub
 
     Private Sub PLAY_PERIOD_ValueChanged(sender As Object, e As EventArgs) Handles PLAY_PERIOD.ValueChanged
