@@ -354,10 +354,10 @@ Public Class KEY_CONFIG
             Dim a As exec_pack.audioInfo = Nothing
             'inizializzazione audioinfo---
             a.initINFOTYPE()
-            For Each bob As ListBox In AUDIOSEQ_GRP.Controls.OfType(Of ListBox)()
-                If bob.Name = "AUDIO_" & i.ToString Then
-                    If bob.SelectedIndex > -1 Then
-                        a.type = Funzioni.convert_audio_type_names(bob.SelectedItem.ToString)
+            For Each lst As ListBox In AUDIOSEQ_GRP.Controls.OfType(Of ListBox)()
+                If lst.Name = "AUDIO_" & i.ToString Then
+                    If lst.SelectedIndex > -1 Then
+                        a.type = Funzioni.convert_audio_type_names(lst.SelectedItem.ToString)
                         ' Only these types carry a file; for the others the stored choice is
                         ' cleared too, so it cannot reappear if the type is changed back.
                         If a.type = header.AudioType.MSG_ZAC_0 Or a.type = header.AudioType.WAVE_FILE Or a.type = header.AudioType.WAVE_ETH Then
