@@ -183,7 +183,7 @@ Public Class GPI_CONFIG
         End If
     End Sub
 
-    Private Sub KBD_CANC_BUT_Click(sender As Object, e As EventArgs) Handles KEY_CANC_BUT.Click
+    Private Sub KEY_CANC_BUT_Click(sender As Object, e As EventArgs) Handles KEY_CANC_BUT.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
@@ -288,8 +288,8 @@ Public Class GPI_CONFIG
 
     Private Sub AUDIO_1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles AUDIO_1.SelectedIndexChanged
         If CType(sender, ListBox).SelectedIndex < 0 Then Exit Sub
-        Dim a0typ = convert_audio_type_names(AUDIO_1.SelectedItem.ToString)
-        setupAUDIO2(CStr(a0typ))
+        Dim a1typ = convert_audio_type_names(AUDIO_1.SelectedItem.ToString)
+        setupAUDIO2(CStr(a1typ))
         setAudioPak(meGPI.exPack.payload.seq, 2)
     End Sub
 
@@ -408,7 +408,7 @@ Public Class GPI_CONFIG
 
     End Function
 
-    Private Sub KEY_CONFIG_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub GPI_CONFIG_Load(sender As Object, e As EventArgs) Handles MyBase.Load
     End Sub
 
     Private Sub PLAY_PERIOD_ValueChanged(sender As Object, e As EventArgs) Handles PLAY_PERIOD.ValueChanged
