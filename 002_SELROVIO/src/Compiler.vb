@@ -742,10 +742,12 @@ Partial Public Class Compiler
                             ' gives "a_b" and "plant/ZAC_b" gives "1_b"; any other form is ignored.
                             If dialer_selected_group_members(k).Split("/"c)(0) = lista_impianti(i).plant_name Then 'escludo master
                                 find = True
-                                If If(dialer_selected_group_members(k).Split("/"c)(1).StartsWith("ZAC_"), dialer_selected_group_members(k).Split("/"c)(1).Split("_"c).Length - 1, 0) = 2 Then
-                                    list_slave.Add(dialer_selected_group_members(k).Split("/"c)(1).Split("_"c)(1) & "_" & dialer_selected_group_members(k).Split("/"c)(1).Split("_"c)(2))
-                                ElseIf If(dialer_selected_group_members(k).Split("/"c)(1).StartsWith("ZAC_"), dialer_selected_group_members(k).Split("/"c)(1).Split("_"c).Length - 1, 0) = 1 Then
-                                    list_slave.Add(1 & "_" & dialer_selected_group_members(k).Split("/"c)(1).Split("_"c)(1))
+                                If dialer_selected_group_members(k).Split("/"c)(1).StartsWith("ZAC_") Then
+                                    If dialer_selected_group_members(k).Split("/"c)(1).Split("_"c).Length - 1 = 2 Then
+                                        list_slave.Add(dialer_selected_group_members(k).Split("/"c)(1).Split("_"c)(1) & "_" & dialer_selected_group_members(k).Split("/"c)(1).Split("_"c)(2))
+                                    ElseIf dialer_selected_group_members(k).Split("/"c)(1).Split("_"c).Length - 1 = 1 Then
+                                        list_slave.Add(1 & "_" & dialer_selected_group_members(k).Split("/"c)(1).Split("_"c)(1))
+                                    End If
                                 End If
                             End If
                         Next
