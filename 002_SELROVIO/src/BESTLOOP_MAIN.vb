@@ -182,23 +182,9 @@ Public Class BESTLOOP_MAIN
         Me.areaBAM.HorizontalScroll.Visible = True
         Me.areaBAM.VerticalScroll.Visible = True
 
-        ' Clearing first keeps the icons from piling up when the view is switched again; the old
-        ' panels are disposed, not just removed.
-        For n As Integer = Me.areaBAM.Controls.Count - 1 To 0 Step -1
-            Me.areaBAM.Controls.Item(n).Dispose()
-        Next
-        Me.areaBAM.Controls.Clear()
-        ' creazione icone
-        Dim iPlant As Integer
-        With ProjMan
-            For iPlant = 0 To .get_plant_count() - 1
-                Dim myPLANT As tPLANT = ProjMan.get_plant(iPlant)
-
-                ' create icon, control, save positions and control
-                Call ObjManager.create_plant_pan(myPLANT, False)
-
-            Next
-        End With
+        ' The old panels are disposed first, which keeps the icons from piling up when the view is
+        ' switched again; then one panel per plant is created.
+        Call ObjManager.update_plant_pans()
 
         Call ObjManager.save_current_positions()
     End Sub
